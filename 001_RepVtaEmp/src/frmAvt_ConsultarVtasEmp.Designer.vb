@@ -1,0 +1,86 @@
+Namespace RepVtaEmp
+Partial Class frmAvt_ConsultarVtasEmp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Efectivo As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents lbl92 As System.Windows.Forms.Label
+    Friend WithEvents lblDep As System.Windows.Forms.Label
+    Friend WithEvents lbl91 As System.Windows.Forms.Label
+    Friend WithEvents lbl93 As System.Windows.Forms.Label
+    Friend WithEvents lbl97 As System.Windows.Forms.Label
+    Friend WithEvents lbl98 As System.Windows.Forms.Label
+    Friend WithEvents lbl99 As System.Windows.Forms.Label
+    Friend WithEvents lblVentaNeta As System.Windows.Forms.Label
+    Friend WithEvents lblIvaTotal As System.Windows.Forms.Label
+    Friend WithEvents lblVentaTotal As System.Windows.Forms.Label
+    Friend WithEvents lblDoc As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents lblCanc As System.Windows.Forms.Label
+    Friend WithEvents lblPrmCli As System.Windows.Forms.Label
+    Friend WithEvents lblCli As System.Windows.Forms.Label
+    Friend WithEvents lblPorcIva As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblCla1 As System.Windows.Forms.Label
+    Friend WithEvents txtCla5 As System.Windows.Forms.Label
+    Friend WithEvents lblCla5 As System.Windows.Forms.Label
+    Friend WithEvents txtCla4 As System.Windows.Forms.Label
+    Friend WithEvents lblCla4 As System.Windows.Forms.Label
+    Friend WithEvents txtCla3 As System.Windows.Forms.Label
+    Friend WithEvents lblCla3 As System.Windows.Forms.Label
+    Friend WithEvents txtCla2 As System.Windows.Forms.Label
+    Friend WithEvents lblCla2 As System.Windows.Forms.Label
+    Friend WithEvents lblCor1 As System.Windows.Forms.Label
+    Friend WithEvents lblCor2 As System.Windows.Forms.Label
+    Friend WithEvents lblCor3 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents lblCort2 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents lblCor4 As System.Windows.Forms.Label
+    Friend WithEvents lblCor5 As System.Windows.Forms.Label
+    Friend WithEvents lblCortesias As System.Windows.Forms.Label
+    Friend WithEvents lblComp As System.Windows.Forms.Label
+    Friend WithEvents txtCla1 As System.Windows.Forms.Label
+    Friend WithEvents lblCobradoNeto As System.Windows.Forms.Label
+    Friend WithEvents lblPco1 As System.Windows.Forms.Label
+    Friend WithEvents lblPco2 As System.Windows.Forms.Label
+    Friend WithEvents lblPco3 As System.Windows.Forms.Label
+    Friend WithEvents lblPco4 As System.Windows.Forms.Label
+    Friend WithEvents lblPco5 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtLoc As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents lblImpAnt As System.Windows.Forms.Label
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents LblTotVenta As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents lblTotCor As System.Windows.Forms.Label
+    Friend WithEvents lblTotClaCon As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents lblCobNeto As System.Windows.Forms.Label
+    Friend WithEvents lblEntEfe As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents lblSalEfe As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace RepVtaEmp
+Partial Public Class frmAvt_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

@@ -1,0 +1,53 @@
+''' <summary>
+''' Cache wrapper for cyrConcVta. Properties are constants behind empty setters, so changing
+''' behaviour means editing the getters.
+''' </summary>
+<System.Drawing.ToolboxBitmapAttribute(GetType(CrystalDecisions.[Shared].ExportOptions), "report.bmp")> _
+Public Class CachedcyrConcVta
+    Inherits System.ComponentModel.Component
+
+    Implements CrystalDecisions.ReportSource.ICachedReport
+    Public Overridable Property IsCacheable() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.IsCacheable
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overridable Property ShareDBLogonInfo() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.ShareDBLogonInfo
+        Get
+            Return False
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Always the library's default timeout; assigned values are dropped.
+    ''' </summary>
+    Public Overridable Property CacheTimeOut() As TimeSpan Implements CrystalDecisions.ReportSource.ICachedReport.CacheTimeOut
+        Get
+            Return CrystalDecisions.ReportSource.CachedReportConstants.DEFAULT_TIMEOUT
+        End Get
+        Set(ByVal value As TimeSpan)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' New cyrConcVta per call, sharing this component's Site.
+    ''' </summary>
+    Public Overridable Function CreateReport() As CrystalDecisions.CrystalReports.Engine.ReportDocument Implements CrystalDecisions.ReportSource.ICachedReport.CreateReport
+        Dim rpt As cyrConcVta = New cyrConcVta()
+        rpt.Site = Me.Site
+        Return rpt
+    End Function
+
+    ''' <summary>
+    ''' Ignores the request and returns Nothing, so keys never vary per request.
+    ''' </summary>
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.[Shared].RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
+        Dim key As String = Nothing
+        Return key
+    End Function
+End Class

@@ -1,0 +1,2 @@
+Partial Class DataSetCyrQuincena
+End Class

@@ -1,0 +1,2 @@
+Partial Class DataSetOperaciones
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmAvt_AltaLoc
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtCC3 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txtCC2 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents txtCC1 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtPropInc As ControlTextBoxEntero.clase_TextBoxEntero
+    Friend WithEvents fraCIbanco As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMonMax As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cmbBco As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCod As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtPsw As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtUsu As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtEma5 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtEma4 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txtEma3 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtEma2 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents txtEma1 As ControlTextBoxString.clase_TextBoxString
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents fraBanorte As System.Windows.Forms.GroupBox
+    Friend WithEvents txtEnt As System.Windows.Forms.TextBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txtCveEco As System.Windows.Forms.TextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents txtEmi As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txtID As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BorrarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConsultarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmAvt_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents picNet As System.Windows.Forms.PictureBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblVer As System.Windows.Forms.Label
+    Friend WithEvents lblNomMes As System.Windows.Forms.Label
+    Friend WithEvents picLogoM As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents AltasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InstalarVentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ACercaDeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpcionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InstalarVentaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalculadoraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasTotalesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorEmpresaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorHoraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VentasPorClasificaciónContableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorHorarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorTipoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VentasPorPluToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorSupercategoríaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorCategoríaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorSUbcategoríaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorPluToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PorRangoDeHorasCuentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConcursoDeVentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PorEmpleadoQueAbreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PorEmpleadoQueOrdenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorEmpleadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorEmpleadoQueAbreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VentasPorEmpleadoQueOrdenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuditoríaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AUditoríaDeCuentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuditoríaPorMeseroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuditoríaPorCajeroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AuditoríaPorNotaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AuditoríaDeCancelacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancelacionesPorMeseroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancelacionesPorCajeroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PlusCanceladosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuditoríaDeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EfectivoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TarjetasDeCréditoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CréditosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CortesíasYDescuentosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
