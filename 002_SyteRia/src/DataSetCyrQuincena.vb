@@ -1,2 +1,3 @@
 Partial Class DataSetCyrQuincena
+    Public Delegate Sub LiquidacionColaboradoresTRowChangeEventHandler(ByVal sender As Object, ByVal e As LiquidacionColaboradoresTRowChangeEvent)
 End Class
