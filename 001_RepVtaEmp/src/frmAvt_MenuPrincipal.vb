@@ -8,7 +8,7 @@ Namespace RepVtaEmp
         ''' Each helper object below starts as Nothing, so it has to be created before any member is
         ''' called on it, or a NullReferenceException is thrown.
         ''' </summary>
-        Private frmMsgConecSql As frmAvt_MsgConecSql
+        Private frmMsgConecSql As frmAvt_MsgConectSql
         Private claExhibeLogo As claseExhibeLogo
         Private claLicMacAdr As claseMacAdr
         Private claLicMacAdrVista As claseMacAdrVista
