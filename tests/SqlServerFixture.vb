@@ -1,3 +1,6 @@
+' The programs keep their state in Module1, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the SQL Server stand-in (stubs/SqlServer, built with the tests) on a free port with a temporary
 ''' data folder, for the tests of the "SqlServer" collection; kills it at the end.
