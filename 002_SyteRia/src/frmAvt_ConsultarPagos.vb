@@ -323,10 +323,12 @@ Public Class frmAvt_ConsultarPagos
             Exit Sub
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        ' Location changes refilter the rows and also recompute the totals. Name changes only
-        ' refilter.
+        ' Location changes reload and refilter the rows and recompute the totals, so Total Pagos
+        ' covers only that location's folios. Name changes only refilter.
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
+        Exhibe_grid()
         Procesa_grid()
+        Cargar_Grid()
 
         Calcular_Totales()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -443,8 +445,8 @@ Public Class frmAvt_ConsultarPagos
         End Try
     End Sub
     Private Sub Cargar_Grid()
-        ' With no rows the totals are not computed, and the summary labels keep their designer
-        ' text.
+        mdecTotCob = 0
+        ' With no rows the totals are not computed here.
         If davPlu.Count <= 0 Then
             Exit Sub
         End If
@@ -455,7 +457,6 @@ Public Class frmAvt_ConsultarPagos
         cnnBDAvtHor.Open()
         '-----------------------------------------------
         strCveFolAnt = ""
-        mdecTotCob = 0
 
         For intI = 0 To davPlu.Count - 1
             Try
