@@ -29,10 +29,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
             p.Valor = val
         End Sub
 
-        Public Sub SetParameterValue(index As Integer, val As Object)
-            DataDefinition.ParameterFields(index).Valor = val
-        End Sub
-
         Public Sub ExportToDisk(formatType As CrystalDecisions.Shared.ExportFormatType, fileName As String)
             IO.File.WriteAllBytes(fileName, Pdf(Lineas(True)))
         End Sub
@@ -155,11 +151,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Default Public ReadOnly Property Item(name As String) As ParameterFieldDefinition
             Get
                 Return items.Find(Function(p) String.Equals(p.Name, name, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
-        Public ReadOnly Property Count As Integer
-            Get
-                Return items.Count
             End Get
         End Property
         Public Function GetEnumerator() As IEnumerator(Of ParameterFieldDefinition) Implements IEnumerable(Of ParameterFieldDefinition).GetEnumerator
