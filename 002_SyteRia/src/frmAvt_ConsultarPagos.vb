@@ -328,9 +328,11 @@ Public Class frmAvt_ConsultarPagos
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         Exhibe_grid()
         Procesa_grid()
+        ' Cargar_Grid recomputes the totals itself when the location has rows.
         Cargar_Grid()
-
-        Calcular_Totales()
+        If davPlu.Count = 0 Then
+            Calcular_Totales()
+        End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
     Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
