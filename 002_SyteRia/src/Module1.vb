@@ -71,6 +71,11 @@ Public Module Module1
         <VBFixedString(94)> Public Linea As String
     End Structure
 
+    ' Registro de longitud fija del archivo POS-B (encabezados de la empresa)
+    Public Structure POSB2
+        <VBFixedString(128)> Public Linea2 As String
+    End Structure
+
     ' Anota en la bitácora de BDSeg la entrada (E), salida (S) o actividad (R, A, M, B) del usuario.
     Public Sub Registra_seguridad()
         Dim datAhora As Date = Now

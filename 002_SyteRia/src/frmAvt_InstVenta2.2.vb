@@ -3,20 +3,20 @@ Imports System.Data.SqlClient
 Partial Public Class frmAvt_InstVenta2
     Inherits System.Windows.Forms.Form
 
-    Private cnnBDAvtPos As SqlConnection
-    Private cnnBDSum As SqlConnection
-    Private cnnBDImp As SqlConnection
+    Private cnnBDAvtPos As New SqlConnection
+    Private cnnBDSum As New SqlConnection
+    Private cnnBDImp As New SqlConnection
 
 
     Private cmdImp As SqlCommand
     Private dasImp As DataSet
-    Private dapImp As SqlDataAdapter
+    Private dapImp As New SqlDataAdapter
     Private davImp As DataView
     Private DarImp As SqlDataReader
     Private datImp As DataTable
     Private strImp As String
 
-    Private dapPos As SqlDataAdapter
+    Private dapPos As New SqlDataAdapter
     Private cmdPos As SqlCommand
     Private darPos As SqlDataReader
 
@@ -25,7 +25,7 @@ Partial Public Class frmAvt_InstVenta2
     Private cmdSum As SqlCommand
     Private strSum As String
 
-    Private dapCta As SqlDataAdapter
+    Private dapCta As New SqlDataAdapter
     Private dasCta As DataSet
     Private strCta As String
     Private davCta As DataView
@@ -117,6 +117,324 @@ Partial Public Class frmAvt_InstVenta2
 
         Cursor.Current = Cursors.Default
 
+    End Sub
+
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    ' Altas de la venta: leen las vistas de BDPdv y graban en BDAvt
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    Private Sub Leer_mVecLic()
+        ' El vector de la licencia lo deja el arranque del sistema; sin él queda vacío y se usa modClaveLicencia
+        If mVecLic Is Nothing Then mVecLic = ""
+    End Sub
+
+    Private Function PruebaConexion_BDOpe(Optional ByVal UserName As String = "", Optional ByVal Password As String = "", Optional ByVal DataSource As String = "") As String
+        Try
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        Finally
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
+    End Function
+
+    Private Sub Actualizar_TiposVta()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwTip "
+        Cargar_Plus()
+        cnnBDAvt.ConnectionString = modstrcnnBDAvt
+        cnnBDAvt.Open()
+        For intI = 0 To davPlu.Count - 1
+            strCve = Campo(davPlu(intI), "aCve")
+            strLocal = Campo(davPlu(intI), "aLoc")
+            strDatos = "DELETE FROM AvtTip WHERE AvtTip_Cve = @Cve AND AvtTip_Loc = @Loc"
+            Actualiza_datos2("@Cve", strCve, "@Loc", strLocal)
+            strDatos = "INSERT INTO AvtTip VALUES (@Cve, @Loc, @Cla, @Des)"
+            Actualiza_datos2("@Cve", strCve, "@Loc", strLocal, "@Cla", Campo(davPlu(intI), "aCla"), "@Des", Campo(davPlu(intI), "aDes"))
+        Next intI
+        cnnBDAvt.Close()
+        cnnBDAvt.Dispose()
+    End Sub
+
+    Private Sub Alta_Empleados()
+        PBar1.PerformStep()
+        Cargar_Emps()
+        cnnBDAvt.ConnectionString = modstrcnnBDAvt
+        cnnBDAvt.Open()
+        cnnBDEmp.ConnectionString = modstrcnnBDAvt
+        cnnBDEmp.Open()
+        For intI = 0 To davEmp.Count - 1
+            strCve = Campo(davEmp(intI), "aCve")
+            strNol = EliminaComillas(Campo(davEmp(intI), "aNom"))
+            strNoc = EliminaComillas(Campo(davEmp(intI), "aNomC"))
+            strAut = "0"
+            strStaCat = "0"
+            Leer_Emp()
+            If strCve >= "0001" And strCve <= "9999" Then
+                Grabar_Emp()
+            End If
+        Next intI
+        cnnBDEmp.Close()
+        cnnBDEmp.Dispose()
+        cnnBDAvt.Close()
+        cnnBDAvt.Dispose()
+    End Sub
+
+    Private Sub Alta_Cuentas()
+        PBar1.PerformStep()
+        Cargar_Ctas()
+        Abrir_Conexiones()
+        For intI = 0 To davCta.Count - 1
+            Leer_Cuenta(davCta(intI))
+            Leer_Local(davCta(intI))
+            Grabar_Cta()
+        Next intI
+        Cerrar_Conexiones()
+    End Sub
+
+    Private Sub Actualizar_Tc()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwPrm "
+        Cargar_Plus()
+        cnnBDAvt.ConnectionString = modstrcnnBDAvt
+        cnnBDAvt.Open()
+        For intI = 0 To davPlu.Count - 1
+            strDatos = "UPDATE AvtPrm SET AvtPrm_Tc = @Tc WHERE AvtPrm_Cve = @Cve"
+            Actualiza_datos2("@Tc", Importe(davPlu(intI), "aTc"), "@Cve", strClavePrm)
+        Next intI
+        cnnBDAvt.Close()
+        cnnBDAvt.Dispose()
+    End Sub
+
+    Private Sub Alta_Plus()
+        PBar1.PerformStep()
+        Cargar_Ctas()                                                   ' Grabar_Plus toma de las cuentas el cambio de los certificados
+        strPlu = "SELECT * FROM vwPlus "
+        Cargar_Plus()
+        Grabar_Lineas()
+    End Sub
+
+    Private Sub Alta_Pagos()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwPag "
+        Cargar_Plus()
+        Grabar_Lineas()
+    End Sub
+
+    Private Sub Alta_EysEfe()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwEfe "
+        Cargar_Plus()
+        Grabar_Lineas()
+    End Sub
+
+    ''' <summary>
+    ''' Graba en AvtPlus cada renglón de davPlu y en AvtPlu los que no están cancelados.
+    ''' </summary>
+    Private Sub Grabar_Lineas()
+        Abrir_Conexiones()
+        For intI = 0 To davPlu.Count - 1
+            strPlux = Campo(davPlu(intI), "aPlu")
+            strHor = Campo(davPlu(intI), "aHor")
+            strCta = Campo(davPlu(intI), "aCta")
+            strNot = Campo(davPlu(intI), "aNot")
+            strQty = Campo(davPlu(intI), "aQty")
+            strVod = Campo(davPlu(intI), "aVod")
+            strNoc = Campo(davPlu(intI), "aNoc")
+            strNolPlu = Campo(davPlu(intI), "aNol")
+            decCan = Importe(davPlu(intI), "aCan")
+            decImp = Importe(davPlu(intI), "aImp")
+            decDes = Importe(davPlu(intI), "aDes")
+            decPro = Importe(davPlu(intI), "aPro")
+            strMea = Campo(davPlu(intI), "aMea")
+            strMeo = Campo(davPlu(intI), "aMeo")
+            strGer = Campo(davPlu(intI), "aGer")
+            strRcd = Apuntador(Campo(davPlu(intI), "aCon"))
+            strPtr = Apuntador(Campo(davPlu(intI), "aPtr"))
+            strGteCanc = Campo(davPlu(intI), "aCancel")
+            decDscPlu = Importe(davPlu(intI), "aDscPlu")
+            strAutDsc = Campo(davPlu(intI), "aAutDsc")
+            strCveSku = Campo(davPlu(intI), "aSku")
+            decSubCalc = Importe(davPlu(intI), "aSubCalc")
+            decIvaCalc = Importe(davPlu(intI), "aIvaCalc")
+            decIepsCalc = Importe(davPlu(intI), "aIepsCalc")
+            decDscCalc = Importe(davPlu(intI), "aDscCalc")
+            decCto = Importe(davPlu(intI), "aCto")
+            Leer_Local(davPlu(intI))
+            Grabar_Plus()
+            If strVod <> "V" Then
+                Grabar_Plu()
+            End If
+        Next intI
+        Cerrar_Conexiones()
+    End Sub
+
+    Private Sub Alta_TrfCta()
+        PBar1.PerformStep()
+        Cargar_Ctas()
+        strPlu = "SELECT * FROM vwTrf "
+        Cargar_Plus()
+        Abrir_Conexiones()
+        For intI = 0 To davPlu.Count - 1
+            ' La cuenta transferida con los datos de su cuenta de origen
+            For intJ = 0 To davCta.Count - 1
+                If Campo(davCta(intJ), "aCon") = Campo(davPlu(intI), "aPtr") Then
+                    Leer_Cuenta(davCta(intJ))
+                End If
+            Next intJ
+            strHor = Campo(davPlu(intI), "aHor")
+            strMeo = Campo(davPlu(intI), "aMeo")
+            strCt2 = Campo(davPlu(intI), "aCt2")
+            strTrf = "A"
+            decImp = Importe(davPlu(intI), "aImp")
+            Leer_Local(davPlu(intI))
+            Grabar_TrfCta()
+        Next intI
+        Cerrar_Conexiones()
+    End Sub
+
+    Private Sub Alta_TrfPlu()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwTrfPlu "
+        Cargar_Plus()
+        Abrir_Conexiones()
+        For intI = 0 To davPlu.Count - 1
+            Leer_Local(davPlu(intI))
+            strDatos = "INSERT INTO AvtPlt VALUES (@Hor, @Cta, @Ct2, @Men, @Mre, @Plu, @Pos, @Not, @Can, @Imp, @Ptr, @Rcd, @Loc)"
+            Actualiza_datos2("@Hor", Campo(davPlu(intI), "aHor"), "@Cta", Campo(davPlu(intI), "aCta"), "@Ct2", Campo(davPlu(intI), "aCt2"), _
+                             "@Men", Campo(davPlu(intI), "aMea"), "@Mre", Campo(davPlu(intI), "aMeo"), "@Plu", Campo(davPlu(intI), "aPlu"), _
+                             "@Pos", strTPos, "@Not", Campo(davPlu(intI), "aNot"), "@Can", Importe(davPlu(intI), "aCan"), "@Imp", Importe(davPlu(intI), "aImp"), _
+                             "@Ptr", Apuntador(Campo(davPlu(intI), "aPtr")), "@Rcd", Apuntador(Campo(davPlu(intI), "aCon")), "@Loc", strLocal)
+        Next intI
+        Cerrar_Conexiones()
+    End Sub
+
+    Private Sub Alta_Eys()
+        PBar1.PerformStep()
+        strPlu = "SELECT * FROM vwEys "
+        Cargar_Plus()
+        cnnBDAvt.ConnectionString = modstrcnnBDAvt
+        cnnBDAvt.Open()
+        For intI = 0 To davPlu.Count - 1
+            ' El día es el número de día del año de la venta
+            strDatos = "INSERT INTO AvtEys VALUES (@Cve, @Dia, @Pue, @Hen, @Hsa, @Htr, @Loc)"
+            Actualiza_datos2("@Cve", Campo(davPlu(intI), "aCve"), "@Dia", Format(intDia, "000"), "@Pue", Campo(davPlu(intI), "aPue"), _
+                             "@Hen", Campo(davPlu(intI), "aHen"), "@Hsa", Campo(davPlu(intI), "aHsa"), "@Htr", Campo(davPlu(intI), "aHtr"), "@Loc", Campo(davPlu(intI), "aLoc"))
+        Next intI
+        cnnBDAvt.Close()
+        cnnBDAvt.Dispose()
+    End Sub
+
+    Private Sub Leer_Cuenta(ByVal drvCta As DataRowView)
+        strPtr = Apuntador(Campo(drvCta, "aCon"))
+        strRcd = strPtr
+        strHor = Campo(drvCta, "aHor")
+        strCta = Campo(drvCta, "aCta")
+        strNot = Campo(drvCta, "aNot")
+        intPer = CInt(Importe(drvCta, "aPer"))
+        strNma = Campo(drvCta, "aNma")
+        strMea = Campo(drvCta, "aMea")
+        strMet = Campo(drvCta, "aMet")
+        strCla = Campo(drvCta, "aCla")
+        decCar = Importe(drvCta, "aCar")
+        decIva = Importe(drvCta, "aIva")
+        decCob = Importe(drvCta, "aCob")
+        decCam = Importe(drvCta, "aCam")
+        strCli = Campo(drvCta, "aCli")
+        strPen = Campo(drvCta, "aPen")
+        strCaj = Campo(drvCta, "aCaj")
+        strFol = Campo(drvCta, "aFol")
+        strHco = Campo(drvCta, "aHco")
+        strTrf = Campo(drvCta, "aTrf")
+        strCt2 = Campo(drvCta, "aCt2")
+        intTip = CInt(Importe(drvCta, "aTip"))
+        decSubCalc = Importe(drvCta, "aSubCalc")
+        decIvaCalc = Importe(drvCta, "aIvaCalc")
+        decIepsCalc = Importe(drvCta, "aIepsCalc")
+        decDscCalc = Importe(drvCta, "aDscCalc")
+    End Sub
+
+    ''' <summary>
+    ''' La localización del renglón, o la de su terminal en AvtPos; fuera de rango es la 1.
+    ''' </summary>
+    Private Sub Leer_Local(ByVal drv As DataRowView)
+        strLocal = Campo(drv, "aLoc")
+        strTPos = Campo(drv, "aPos")
+        Leer_Pos()
+        If strLocal < "1" Or strLocal > "U" Then
+            strLocal = "1"
+        End If
+    End Sub
+
+    Private Function Campo(ByVal drv As DataRowView, ByVal strCol As String) As String
+        Try
+            Return drv(strCol).ToString.Trim
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+    Private Function Importe(ByVal drv As DataRowView, ByVal strCol As String) As Decimal
+        Try
+            Return CDec(drv(strCol))
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' La clave del POS a cinco dígitos, como en Verificar_IepsCalc: 42 es "00042".
+    ''' </summary>
+    Private Function Apuntador(ByVal strCon As String) As String
+        If strCon = "" Then Return ""
+        Return StrDup(5 - Len(strCon), "0") & strCon
+    End Function
+
+    Private Sub Abrir_Conexiones()
+        cnnBDAvt.ConnectionString = modstrcnnBDAvt
+        cnnBDAvt.Open()
+        cnnBDAvtPos.ConnectionString = modstrcnnBDAvt
+        cnnBDAvtPos.Open()
+    End Sub
+
+    Private Sub Cerrar_Conexiones()
+        cnnBDAvtPos.Close()
+        cnnBDAvtPos.Dispose()
+        cnnBDAvt.Close()
+        cnnBDAvt.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Ejecuta strDatos en cnnBDAvt, ya abierta; los valores de sus @ van en pares nombre, valor.
+    ''' </summary>
+    Private Sub Actualiza_datos2(ByVal ParamArray prmDatos() As Object)
+        Try
+            cmdDatos = New SqlCommand(strDatos, cnnBDAvt)
+            For intP As Integer = 0 To prmDatos.Length - 2 Step 2
+                cmdDatos.Parameters.AddWithValue(CStr(prmDatos(intP)), prmDatos(intP + 1))
+            Next
+            cmdDatos.ExecuteNonQuery()
+        Catch ex As Exception
+            Select Case mMet
+                Case 0
+                    MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Case 1, 2
+                    strMsgLog = "Actualiza_datos2 - " & strDatos & " - " & ex.ToString
+                    Grabar_ErrLog()
+            End Select
+        Finally
+            cmdDatos.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Actualiza_datosEmp()
+        Actualiza_datos2()
+    End Sub
+
+    Private Sub Actualiza_datosCat()
+        Actualiza_datos2()
     End Sub
 
     Private Sub Verificar_IepsCalc()

@@ -14,22 +14,22 @@ Partial Public Class frmAvt_InstVenta2
 #Region " Accesos a Datos "
 
     '--- Declaraciones para acceder a acceder a SQL Server
-    Private cnnBDPdv As SqlClient.SqlConnection
-    Private cnnBDCli As SqlClient.SqlConnection
-    Private cnnBDEmp As SqlClient.SqlConnection
-    Private dapPlu As SqlDataAdapter
+    Private cnnBDPdv As New SqlClient.SqlConnection
+    Private cnnBDCli As New SqlClient.SqlConnection
+    Private cnnBDEmp As New SqlClient.SqlConnection
+    Private dapPlu As New SqlDataAdapter
     Private dasPlu As DataSet
     Private strPlu As String
     Private davPlu As DataView
     Private datPlu As DataTable
-    Private dapEmp As SqlDataAdapter
+    Private dapEmp As New SqlDataAdapter
     Private darEmp As SqlDataReader
     Private dasEmp As DataSet
     Private cmdEmp As SqlCommand
     Private strEmp As String
     Private davEmp As DataView
     Private datEmp As DataTable
-    Private dapCli As SqlDataAdapter
+    Private dapCli As New SqlDataAdapter
     Private darCli As SqlDataReader
     Private dasCli As DataSet
     Private cmdCli As SqlCommand

@@ -5,15 +5,15 @@ Partial Public Class frmAvt_InstVenta2
 
 #Region "Declaraciones"
 
-    Dim cnnBDCat As SqlConnection
+    Dim cnnBDCat As New SqlConnection
     Dim cmdLoc As SqlCommand
-    Dim dapLoc As SqlDataAdapter
+    Dim dapLoc As New SqlDataAdapter
     Dim DarLoc As SqlDataReader
     Dim strLoc As String
-    Dim dapCat As SqlDataAdapter
+    Dim dapCat As New SqlDataAdapter
     Dim cmdCat As SqlCommand
     Dim darCat As SqlDataReader
-    Dim dasCat As DataSet
+    Dim dasCat As New DataSet
     Dim strCat As String
     Dim proLoc As Process
     Dim strDirUti As String
@@ -259,6 +259,48 @@ Partial Public Class frmAvt_InstVenta2
         ' This runs outside the Try, so an error writing the line end reaches the caller.
         PrintLine(2)
 
+    End Sub
+    Private Sub Validar_CarpetaAvt()
+        Try
+            MkDir(Mid$(CurDir(), 1, 2) & "\TrfAvt")
+        Catch ex As Exception
+
+        End Try
+        Try
+            MkDir(Mid$(CurDir(), 1, 2) & "\TrfAvt\Bak")
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub Actualizar_Moc()
+        ' Motivos de cancelación de las partidas; se dan de alta cuando AvtMoc está vacía
+        Dim strMoc() As String = {"COMIDA FRIA", "MAL SERVICIO", "QUEMADO", "CRUDO", "TIEMPO DE ESPERA", "ERROR DE MESERO", "CUENTA EQUIVOCADA", "CAMBIO DE MESA", "NO GUSTO"}
+        Try
+            cnnBDAvt.ConnectionString = modstrcnnBDAvt
+            cnnBDAvt.Open()
+            cmdLoc = New SqlCommand("SELECT COUNT(*) FROM AvtMoc", cnnBDAvt)
+            If CInt(cmdLoc.ExecuteScalar) = 0 Then
+                For intJ = 0 To 8
+                    strDatos = "INSERT INTO AvtMoc VALUES (@Cve, @Des)"
+                    Actualiza_datos2("@Cve", CStr(intJ + 1), "@Des", strMoc(intJ))
+                Next
+            End If
+        Catch ex As Exception
+            Select Case mMet
+                Case 0
+                    MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                Case 1, 2
+                    strMsgLog = "Actualizar_Moc - " & ex.ToString
+                    Grabar_ErrLog()
+            End Select
+        Finally
+            cnnBDAvt.Close()
+            cnnBDAvt.Dispose()
+        End Try
+    End Sub
+    Private Sub Reasignar_NombreLargo()
+        strNomPlu = UCase(strNomPlu)
+        strNcoPlu = UCase(strNcoPlu)
     End Sub
     Private Sub Validar_CarpetaBdrive()
 

@@ -1,4 +1,4 @@
-Option Strict On
+﻿Option Strict On
 Option Explicit On
 Imports System.IO
 Partial Public Class frmAvt_InstVenta2
@@ -24,20 +24,20 @@ Partial Public Class frmAvt_InstVenta2
     '-------------------------------------------------------------------------------------------------------------------------------------------
     ' Declaración de variables
     '-------------------------------------------------------------------------------------------------------------------------------------------
-    Dim claExhibeLogo As claseExhibeLogo                                ' Clase para leer el logotipo guardado en la tabla de parámetros
+    Dim claExhibeLogo As New claseExhibeLogo                                ' Clase para leer el logotipo guardado en la tabla de parámetros
 
     '-------------------------------------------------------------------------------------------------------------------------------------------
     ' Se declaran las conexiones a las bases de datos para conectar las tablas de la base de datos de análisis
     '-------------------------------------------------------------------------------------------------------------------------------------------
-    Private cnnBDAvt As SqlClient.SqlConnection                         ' Conexión de la base de datos que se copiará a las Localizaciones
-    Private cnnBD As SqlClient.SqlConnection                            ' Conexión a la base de datos general
-    Private dapAvt As SqlClient.SqlDataAdapter
+    Private cnnBDAvt As New SqlClient.SqlConnection                         ' Conexión de la base de datos que se copiará a las Localizaciones
+    Private cnnBD As New SqlClient.SqlConnection                            ' Conexión a la base de datos general
+    Private dapAvt As New SqlClient.SqlDataAdapter
     Private strAvt As String                                            ' String de asignación de query para ejecutar como adaptador
 
     '-------------------------------------------------------------------------------------------------------------------------------------------
     ' Declaración de variables para la parametrización de la tabla
     '-------------------------------------------------------------------------------------------------------------------------------------------
-    Private cmdDatos As SqlClient.SqlCommand
+    Private cmdDatos As New SqlClient.SqlCommand
     Private strDatos As String
     ''' <summary>
     ''' Name of the zipped backup file, also deleted by Borrar_archivos.
@@ -48,12 +48,12 @@ Partial Public Class frmAvt_InstVenta2
     ''' </summary>
     Private strFechaBk As String
 
-    Private ZipForge1 As ComponentAce.Compression.ZipForge.ZipForge     ' Control necesario para descomprimir los archivos que se van a copiar a la otra base de datos
+    Private ZipForge1 As New ComponentAce.Compression.ZipForge.ZipForge     ' Control necesario para descomprimir los archivos que se van a copiar a la otra base de datos
     Private strZip As String
     Private strPF As String
     Private strPathWget As String
 
-    Dim strClavePrm As String
+    Dim strClavePrm As String = "0001"
     Dim strPrm As String
 
     Dim intDia As Integer
@@ -68,6 +68,58 @@ Partial Public Class frmAvt_InstVenta2
     Dim strDesconecBD As String
     Dim strCnnBd As String
     Dim strCnnBDm As String
+
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    ' Campos de la cuenta, del plu y del registro que leen las altas y graban los Grabar_*
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    Private dapNomAvt As New SqlClient.SqlDataAdapter
+    Private strNomAvt As String
+    Private cnnBDOpe As New SqlClient.SqlConnection
+    Private MsgErr(10) As String
+    Private intReg As Integer
+    Private intMensaje As Integer
+    Private Respuesta As Object
+    Private bolErrTransf As Boolean = False
+    Private strPathTrfAvt As String = Mid(CurDir(), 1, 2) & "\TrfAvt"
+    Private strFecVta As String
+    Private datFecVta As DateTime
+    Private strFue As String
+    Private strDes As String
+    Private intJ As Integer
+    Private intPtr As Integer
+    Private intPer As Integer
+    Private intTip As Integer
+    Private strHor As String
+    Private strNot As String
+    Private strNma As String
+    Private strMea As String
+    Private strMet As String
+    Private strCla As String
+    Private strPen As String
+    Private strCaj As String
+    Private strFol As String
+    Private strHco As String
+    Private strRcd As String
+    Private strTrf As String
+    Private strCt2 As String
+    Private strPlux As String
+    Private strQty As String
+    Private strVod As String
+    Private strGer As String
+    Private strNolPlu As String
+    Private strGteCanc As String
+    Private strAutDsc As String
+    Private strCveSku As String
+    Private decCar As Decimal
+    Private decIva As Decimal
+    Private decCob As Decimal
+    Private decCam As Decimal
+    Private decCamb As Decimal
+    Private decCan As Decimal
+    Private decDes As Decimal
+    Private decPro As Decimal
+    Private decDscPlu As Decimal
+    Private decCto As Decimal
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -266,7 +318,11 @@ Partial Public Class frmAvt_InstVenta2
 
     End Sub
 
-    Private Sub frmCnt_ManCarVta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub frmCnt_ManCarVta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '--------------------------------------------------------------------------------------------------------------------
         claExhibeLogo.clase_ExhibeLogo()
@@ -381,7 +437,7 @@ Partial Public Class frmAvt_InstVenta2
     '-------------------------------------------------------------------------------------------------------------------------------------------
     ' Evento de Terminación
     '-------------------------------------------------------------------------------------------------------------------------------------------
-    Private Sub frmEys_RegEntSal_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmEys_RegEntSal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
         ' The label holds a short date in the current culture; that text is what modFechaVta
         ' receives.
@@ -390,6 +446,58 @@ Partial Public Class frmAvt_InstVenta2
     '-------------------------------------------------------------------------------------------------------------------------------------------
     ' Fin de Evento de Terminación
     '-------------------------------------------------------------------------------------------------------------------------------------------
+
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    ' Instalar la venta del día desde el respaldo del POS
+    '-------------------------------------------------------------------------------------------------------------------------------------------
+    Private Sub IniciarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IniciarToolStripButton.Click
+        intDia = dtpFecha.Value.DayOfYear
+        Instalar_Venta()
+    End Sub
+
+    Private Sub Instalar_Venta()
+        ' El POS deja en la carpeta de trabajo el respaldo BKaaaammdd.zip con la base BDPdvaaaammdd
+        strFechaBk = Format(dtpFecha.Value.Date, "yyyyMMdd")
+        strBKaaaammdd = "BK" & strFechaBk & ".zip"
+        strFecG = strFechaBk
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        intMax = 24
+        Parametros_ProgressBar()
+        ChDir(mstrPathAvt)
+        Copiar_BKmmddaaaa()                                             ' Copia el respaldo a la carpeta de ventas; sin respaldo marca bolErrTransf
+
+        If Not bolErrTransf Then
+            Descompacta_Bk()
+            Asignar_conexion()
+            Adjuntar_BD()
+            Registrar_Venta()
+            Separar_BD()
+            Borrar_Bd()
+            Grabar_parametros()
+            strTipo = "A"
+            strActividad = "Proceso automático: Instalar día  " & dtpFecha.Value.ToShortDateString
+            Registra_seguridad()
+            PBar1.Visible = False
+            Select Case mMet
+                Case 0
+                    MessageBox.Show("Venta del dia " & dtpFecha.Value.ToShortDateString & " instalada", "Satus", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    modDatVenta = dtpFecha.Value.Date
+                    lblVta.Text = modDatVenta.ToShortDateString
+                Case 1
+                Case 2
+            End Select
+            Me.Close()
+        Else
+            PBar1.Visible = False
+            Select Case mMet
+                Case 0
+                    MessageBox.Show("Error al instalar día " & dtpFecha.Value.ToShortDateString & "." & vbCr & "No existe la venta, o " & vbCr & "El servidor está apagado, o " & vbCr & "No hay internet.", "Venta no instalada...", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Case 1
+                Case 2
+            End Select
+        End If
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
 
 
     Private Sub Borrar_Bd()

@@ -314,8 +314,10 @@ Public Class Engine
             Case "sp_attach_db"
                 Dim n = args(0)
                 If CatalogPath(n) IsNot Nothing Then Throw New SqlErr(1801, $"Database '{n}' already exists. Choose a different database name.")
-                If Not File.Exists(args(1)) Then Throw New SqlErr(5120, $"Unable to open the physical file ""{args(1)}"". Operating system error 2: ""2(The system cannot find the file specified.)"".")
-                SetAttached(n, Path.GetFullPath(args(1)))
+                ' A client's Windows path (C:\TrfAvt\...) names the same file here as Mono's path mapping does: no drive, / between folders.
+                Dim f = If(Path.DirectorySeparatorChar = "\"c, args(1), Regex.Replace(args(1), "^[A-Za-z]:", "").Replace("\"c, "/"c))
+                If Not File.Exists(f) Then Throw New SqlErr(5120, $"Unable to open the physical file ""{args(1)}"". Operating system error 2: ""2(The system cannot find the file specified.)"".")
+                SetAttached(n, Path.GetFullPath(f))
             Case "sp_detach_db"
                 Dim n = args(0)
                 If CatalogPath(n) Is Nothing Then Throw New SqlErr(15010, $"The database '{n}' does not exist. Supply a valid database name.")

@@ -15,11 +15,14 @@ Namespace ComponentAce.Compression.ZipForge
             archivo = New ZipArchive(New FileStream(FileName, mode), ZipArchiveMode.Read)
         End Sub
 
-        ' Extracts every entry whose name fits the mask (* and ?, any case) into BaseDir, overwriting.
+        ' Extracts every entry whose name fits the mask (* and ?, any case) into BaseDir, overwriting;
+        ' an entry stored under a folder goes to that folder under BaseDir, which is made when missing.
         Public Sub ExtractFiles(ByVal mask As String)
             For Each entrada As ZipArchiveEntry In archivo.Entries
                 If entrada.Name <> "" AndAlso Microsoft.VisualBasic.CompilerServices.LikeOperator.LikeString(entrada.Name, mask, Microsoft.VisualBasic.CompareMethod.Text) Then
-                    entrada.ExtractToFile(Path.Combine(BaseDir, entrada.Name), True)
+                    Dim destino As String = Path.Combine(BaseDir, entrada.FullName)
+                    Directory.CreateDirectory(Path.GetDirectoryName(destino))
+                    entrada.ExtractToFile(destino, True)
                 End If
             Next
         End Sub
