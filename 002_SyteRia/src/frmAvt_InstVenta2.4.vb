@@ -70,7 +70,7 @@ Partial Public Class frmAvt_InstVenta2
     Private strCiu As String
     Private strStaCat As String
     Private bolExisteEmp As Boolean
-    Private strVacio As String
+    Private strVacio As String = ""
 #End Region
 
 
