@@ -58,8 +58,8 @@ Public Class InstVenta2Tests
         Return msgs
     End Function
 
-    <Fact>
-    Public Sub InstalaElDiaDelRespaldoDelPos()
+    ' El POS de prueba deja en la carpeta de trabajo el respaldo del día.
+    Sub Respaldo()
         Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While Not Directory.Exists(Path.Combine(d.FullName, "stubs", "PosBD"))
             d = d.Parent
@@ -79,6 +79,11 @@ Public Class InstVenta2Tests
         File.Delete(txt)
         Assert.True(File.Exists(Path.Combine(dir, "BK" & Format(dia, "yyyyMMdd") & ".zip")))
 
+    End Sub
+
+    <Fact>
+    Public Sub InstalaElDiaDelRespaldoDelPos()
+        Respaldo()
         Dim msgs = Instalar()
         Assert.Equal({"Satus: Venta del dia " & dia.ToShortDateString & " instalada"}, msgs)
         Assert.Equal(dia, CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
@@ -100,6 +105,21 @@ Public Class InstVenta2Tests
         Assert.Equal("0830", CStr(Valor("SELECT AvtEys_Htr FROM AvtEys")).Trim)
         ' BDPdv quedó separada y la carpeta limpia.
         Assert.Throws(Of SqlException)(Function() Valor("SELECT COUNT(*) FROM vwCta", "BDPdv" & Format(dia, "yyyyMMdd") & ";ConnectRetryCount=0"))
+        Assert.Empty(Directory.GetFileSystemEntries(dir))
+    End Sub
+
+    <Fact>
+    Public Sub Desatendida_InstalaAyerYCierra()
+        Respaldo()
+        Valor("UPDATE AvtPrm SET AvtPrm_UltFec = '20000101'")
+        Valor("DELETE FROM AvtCta")
+        SyteRia.mMet = 1
+        Dim cwd = Environment.CurrentDirectory, frm As New SyteRia.frmAvt_InstVenta2
+        frm.Show()
+        Environment.CurrentDirectory = cwd
+        Assert.True(frm.IsDisposed)
+        Assert.Equal(dia, CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
         Assert.Empty(Directory.GetFileSystemEntries(dir))
     End Sub
 
