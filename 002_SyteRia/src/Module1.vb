@@ -1,4 +1,4 @@
-' Variables globales del sistema (001 las usa por Imports SyteRia) y la bitácora de seguridad.
+﻿' Variables globales del sistema (001 las usa por Imports SyteRia) y la bitácora de seguridad.
 Public Module Module1
 
     ' Servidor, bases de datos y conexiones
@@ -70,6 +70,44 @@ Public Module Module1
     Public Structure RegistroTem
         <VBFixedString(94)> Public Linea As String
     End Structure
+
+    ' Renglón del archivo POS-B del punto de venta (encabezado de la empresa: tipo 001600)
+    Public Structure POSB2
+        <VBFixedString(128)> Public Linea2 As String
+    End Structure
+
+    ' Renglón del archivo de selección de carpeta
+    Public Structure CARPETA
+        <VBFixedString(100)> Public Linea As String
+    End Structure
+
+    ' Registros de licencia y servidor que los menús declaran y no usan
+    Public Structure RegistroLicencia
+        Public Linea As String
+    End Structure
+    Public Structure LicenciaTemporal
+        Public Linea As String
+    End Structure
+    Public Structure RegistroServidor
+        Public Linea As String
+    End Structure
+
+    ' Valor de la clave strNombre en el archivo de configuración Avt.cfg (renglones Nombre=Valor) que
+    ' viene junto al programa; "" si no está.
+    Public Function Leer_Config(ByVal strNombre As String) As String
+        For Each strLinea In IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Avt.cfg"))
+            If strLinea.StartsWith(strNombre & "=") Then Return strLinea.Substring(strNombre.Length + 1).Trim
+        Next
+        Return ""
+    End Function
+
+    ' Lee la clave del usuario (mPswUsr) del archivo ss.dat de las utilerías; vacía si no está.
+    Public Sub Leer_SsDat()
+        Dim strPF = Environment.GetEnvironmentVariable("programfiles")
+        Dim strArch = strPF & Leer_Config("DirUtiSs") & "ss.dat"
+        mPswUsr = ""
+        If IO.File.Exists(strArch) Then mPswUsr = New EncDecMD5().DecryptPassword(IO.File.ReadAllText(strArch).Trim).ToString
+    End Sub
 
     ' Anota en la bitácora de BDSeg la entrada (E), salida (S) o actividad (R, A, M, B) del usuario.
     Public Sub Registra_seguridad()

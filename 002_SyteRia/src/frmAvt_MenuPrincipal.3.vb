@@ -711,33 +711,33 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
 
-    Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpresaToolStripMenuItem.Click
     End Sub
 
 
-    Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSupercategoríaToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorCategoríaToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSUbcategoríaToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorPluToolStripMenuItem1.Click
     End Sub
 
 
-    Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorRangoDeHorasCuentasToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueAbreToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueOrdenaToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpleadoQueAbreToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -750,7 +750,7 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuVtaMesOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaMesOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpleadoQueOrdenaToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -761,32 +761,32 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHoraToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorClasificaciónContableToolStripMenuItem.Click
     End Sub
 
 
-    Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHorarioToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorTipoToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AUditoríaDeCuentasToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorMeseroToolStripMenuItem.Click
     End Sub
 
-    Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorCajeroToolStripMenuItem.Click
     End Sub
 
     Private Sub mnuAudNot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub mnuAudNot2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudNot2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorNotaToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -798,35 +798,62 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuAudCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelacionesPorMeseroToolStripMenuItem.Click
+        modRep = 12
+        Mostrar_Consulta(New frmAvt_ConsultarCanc)
     End Sub
 
-    Private Sub mnuAudCanGte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCanGte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelacionesPorCajeroToolStripMenuItem.Click
+        modRep = 13
+        Mostrar_Consulta(New frmAvt_ConsultarCanc)
     End Sub
 
-    Private Sub mnuAudPluCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudPluCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlusCanceladosToolStripMenuItem.Click
+        modRep = 14
+        Mostrar_Consulta(New frmAvt_ConsultarPluCanc)
     End Sub
 
-    Private Sub mnuPagTod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPagTod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TodasLasformasDePagoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 15
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag91_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag91_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EfectivoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 16
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
 
-    Private Sub mnuPag92_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag92_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TarjetasDeCréditoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 17
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag93_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag93_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CréditosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 18
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag94_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag94_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CortesíasYDescuentosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 19
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag95_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag95_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 20
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag96_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag96_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PuntosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 21
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
 

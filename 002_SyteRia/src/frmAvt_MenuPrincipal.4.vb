@@ -7,11 +7,20 @@ Partial Public Class frmAvt_MenuPrincipal
 #Region "MNU REPORTES "
 
 #Region "CONSULTAS"
-    Private Sub mnuPag97_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag97_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntSalEfectivoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 22
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
-    Private Sub mnuPag98_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag98_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CargoACuartosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 23
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
-    Private Sub mnuPag99_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag99_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValesYCuponesToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 24
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
     Private Sub mnuRepCtaDiv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The wait cursor covers opening the dialog. It is reset once the modal dialog closes.
@@ -75,44 +84,64 @@ Partial Public Class frmAvt_MenuPrincipal
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
-    Private Sub mnuRepPropEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepPropEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropinasResumenToolStripMenuItem.Click
+        modRep = 58
+        Mostrar_Consulta(New frmAvt_ConsultarPropEmp)
     End Sub
-    Private Sub mnuRepPropDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepPropDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropinasDetalleToolStripMenuItem.Click
+        modRep = 59
+        Mostrar_Consulta(New frmAvt_ConsultarPropDet)
     End Sub
-    Private Sub mnuRepTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransferenciasDeCuentasToolStripMenuItem.Click
+        modRep = 60
+        Mostrar_Consulta(New frmAvt_ConsultarTransf)
     End Sub
-    Private Sub mnuPluTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPluTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlusTransferidosToolStripMenuItem.Click
+        modRep = 64
+        Mostrar_Consulta(New frmAvt_ConsultarPlusTransf)
     End Sub
-    Private Sub mnuRepCxc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepCxc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CuentasPorCobrarToolStripMenuItem.Click
     End Sub
-    Private Sub mnuRegEntSal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRegEntSal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntradasYSalidasToolStripMenuItem.Click
+        modRep = 62
+        Mostrar_Consulta(New frmAvt_ConsultarEys)
     End Sub
-    Private Sub mnuAnticipos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAnticipos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnticiposToolStripMenuItem.Click
+        modRep = 69
+        Mostrar_Consulta(New frmAvt_ConsultarAnticipos)
     End Sub
-    Private Sub mnuSalidas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSalidas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalidasDeEfectivoToolStripMenuItem.Click
+        modRep = 69
+        Mostrar_Consulta(New frmAvt_ConsultarSalidas)
     End Sub
-    Private Sub mnuCatPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCatPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CatálogosDePlusToolStripMenuItem.Click
+        modRep = 56
+        Mostrar_Consulta(New frmAvt_ConsultarCatPlus)
     End Sub
-    Private Sub mnuRepEmpleados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepEmpleados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CatálogoDeEmpleadosToolStripMenuItem.Click
+        modRep = 57
+        Mostrar_Consulta(New frmAVt_ConsultarEmpleados)
     End Sub
-    Private Sub mnuRepCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRepCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CatálogoDeClientesToolStripMenuItem.Click
+        modRep = 63
+        Mostrar_Consulta(New frmAvt_ConsultarClientes)
     End Sub
-    Private Sub mnuManPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuManPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ParámetrosToolStripMenuItem.Click
     End Sub
 #End Region
 
 #Region " SEGURIDAD "
-    Private Sub mnuConSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultarSeguridadToolStripMenuItem.Click
     End Sub
 #End Region 'Fin de seguridad 
 
 #Region "BORRAR"
-    Private Sub mnuBorSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuBorSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorrarSeguridadToolStripMenuItem.Click
     End Sub
 #End Region
 
 #Region "ACERCA DE"
-    Private Sub mnuAcercaDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAcercaDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ACercaDeToolStripMenuItem.Click
     End Sub
 #End Region 'Fin ACERCA DE
 

@@ -7,30 +7,30 @@ Partial Public Class frmAvt_MenuPrincipal
     ''' than rely on the first-use defaults (Nothing for strings, 0 for numbers, False for
     ''' Booleans).
     ''' </summary>
-    Dim frmMsgConecSql As SyteRia.frmAvt_MsgConectSql
+    Dim frmMsgConecSql As New SyteRia.frmAvt_MsgConectSql
     Dim claExhibeLogo As claseExhibeLogo
-    Dim claLicMacAdr As claseMacAdr
-    Dim claLicMacAdrVista As claseMacAdrVista
-    Dim claLeerSSkey As claseLeerSSkey
+    Dim claLicMacAdr As New claseMacAdr
+    Dim claLicMacAdrVista As New claseMacAdrVista
+    Dim claLeerSSkey As New claseLeerSSkey
     Dim frmAcceso As frmAvt_Acceso
-    Dim claValFormatoFecha As claseValidarFormatoFecha
+    Dim claValFormatoFecha As New claseValidarFormatoFecha
     Dim claLicsServidor As claseLicsServidor
-    Dim InstalaLicencia As claseInstalaLicencia
+    Dim InstalaLicencia As New claseInstalaLicencia
     Dim claVersionAut As claseVersionAutorizada
     Dim ActualizaSsDat As dllActualizaSsDat.claActSsDat
     Dim ActualizaSskey As dllActualizaSsKey.claActSsKey
-    Dim ActualizaBDAvt As dllActualizaBDAvt.claActBDAvt
-    Dim InstServSierra As dllInstServSierra.claInstServSierra
+    Dim ActualizaBDAvt As New dllActualizaBDAvt.claActBDAvt
+    Dim InstServSierra As New dllInstServSierra.claInstServSierra
     ''' <summary>
     ''' A SqlConnection stays open until Close or Dispose is called. Fields like these are not
     ''' disposed automatically when the form is disposed, because they are not in components.
     ''' </summary>
-    Dim cnnBDOpe As SqlClient.SqlConnection
+    Dim cnnBDOpe As New SqlClient.SqlConnection
     Dim cnnBDPdv As SqlClient.SqlConnection
-    Dim cnnBDAvt As System.Data.SqlClient.SqlConnection
+    Dim cnnBDAvt As New System.Data.SqlClient.SqlConnection
     Dim cnnBDAvtPag As System.Data.SqlClient.SqlConnection
-    Dim cnnBDAvtMoc As System.Data.SqlClient.SqlConnection
-    Dim cnnBDAvtLoc As System.Data.SqlClient.SqlConnection
+    Dim cnnBDAvtMoc As New System.Data.SqlClient.SqlConnection
+    Dim cnnBDAvtLoc As New System.Data.SqlClient.SqlConnection
     Dim cnnBDCnt As System.Data.SqlClient.SqlConnection
     Dim cnnBDEmp As System.Data.SqlClient.SqlConnection
     Dim strcnnBDOpe As String
@@ -73,7 +73,7 @@ Partial Public Class frmAvt_MenuPrincipal
     Dim davPdv As DataView
     Dim datPdv As DataTable
 
-    Dim dapLoc As SqlClient.SqlDataAdapter
+    Dim dapLoc As New SqlClient.SqlDataAdapter
     Dim dasLoc As DataSet
     Dim cmdLoc As SqlClient.SqlCommand
     Dim strLoc As String
@@ -93,7 +93,7 @@ Partial Public Class frmAvt_MenuPrincipal
     Dim darCnt As SqlClient.SqlDataReader
     Dim cmdCnt As SqlClient.SqlCommand
 
-    Dim dapAvt As SqlClient.SqlDataAdapter
+    Dim dapAvt As New SqlClient.SqlDataAdapter
     Dim dasAvt As DataSet
     ''' <summary>
     ''' SqlClient allows only one open SqlDataReader per connection unless MultipleActiveResultSets
@@ -157,7 +157,7 @@ Partial Public Class frmAvt_MenuPrincipal
     Dim strNombre As String
     Dim strVectorOpciones As String
 
-    Dim cnnBDSEG As SqlClient.SqlConnection
+    Dim cnnBDSEG As New SqlClient.SqlConnection
     Dim dapAnos As SqlClient.SqlDataAdapter
     Dim dasAnos As DataSet
     Dim darTemp As SqlClient.SqlDataReader
@@ -390,9 +390,9 @@ Partial Public Class frmAvt_MenuPrincipal
 
     Dim ExisteCarpeta As Boolean
     Dim strDirUtiSs As String
-    Dim claValUtiKeyDoc As claseValidaUtiKeyDoc
+    Dim claValUtiKeyDoc As New claseValidaUtiKeyDoc
 
-    Dim FuncCls As EncDecMD5
+    Dim FuncCls As New EncDecMD5
     Dim strNomSvr As String
     Dim strPathSsDat As String
     Dim objStreamReader As IO.StreamReader
@@ -407,9 +407,9 @@ Partial Public Class frmAvt_MenuPrincipal
     Dim cnnBDAut As System.Data.SqlClient.SqlConnection
     Dim strCnnBDAut As String
 
-    Dim claLic As claseLicenciamiento
-    Dim claManUsu As claseManualUsuario
-    Dim claLeerLicmacAdr As claseLeerLicMacAdr
+    Dim claLic As New claseLicenciamiento
+    Dim claManUsu As New claseManualUsuario
+    Dim claLeerLicmacAdr As New claseLeerLicMacAdr
 
     Dim dapLic As SqlClient.SqlDataAdapter
     Dim cmdLic As SqlClient.SqlCommand
