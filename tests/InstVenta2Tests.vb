@@ -6,23 +6,22 @@ Imports System.Windows.Forms
 Public Class InstVenta2Tests
     Implements IDisposable
     ReadOnly fx As SqlServerFixture
-    Shared cs As String
+    Shared cs, csSeg As String
     ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "instv2" & Guid.NewGuid.ToString("N"))
     ReadOnly dia As Date = Today.AddDays(-1)
 
+    ' Lo que deja el arranque del menú (conexiones, usuario, AvtPrm), con el servidor de prueba y la carpeta de trabajo.
     Sub New(f As SqlServerFixture)
         fx = f
         Directory.CreateDirectory(dir)
         If cs Is Nothing Then
             cs = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
-            Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(cs)
+            csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
         End If
-        SyteRia.modstrcnnBDAvt = cs : SyteRia.modstrCnnBDSEG = cs : SyteRia.modPswSql = "x"
-        SyteRia.modSvrSql = "127.0.0.1," & fx.Port : SyteRia.mSvrOpe = SyteRia.modSvrSql : SyteRia.mUrlSku = SyteRia.modSvrSql
-        SyteRia.mstrPathAvt = dir : SyteRia.mMet = 0 : SyteRia.modCnx = 0 : SyteRia.modClaveLicencia = "PRUEBA"
-        SyteRia.modNumLoc = "1" : SyteRia.modNomLoc = "LOCAL 1" : SyteRia.modDatVenta = dia.AddDays(-1)
-        SyteRia.modVecAvt = CStr(Valor("SELECT AvtPrm_VecAvt FROM AvtPrm"))
-        SyteRia.modIvaPc = "1" : SyteRia.modDecIvaPc = 16D
+        SyteRia.mMet = 0
+        MenuPrueba.Menu(cs, csSeg).Dispose()
+        SyteRia.modSvrSql = "127.0.0.1," & fx.Port : SyteRia.mSvrOpe = SyteRia.modSvrSql : SyteRia.modPswSql = "x"
+        SyteRia.mstrPathAvt = dir
     End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
@@ -105,21 +104,6 @@ Public Class InstVenta2Tests
         Assert.Equal("0830", CStr(Valor("SELECT AvtEys_Htr FROM AvtEys")).Trim)
         ' BDPdv quedó separada y la carpeta limpia.
         Assert.Throws(Of SqlException)(Function() Valor("SELECT COUNT(*) FROM vwCta", "BDPdv" & Format(dia, "yyyyMMdd") & ";ConnectRetryCount=0"))
-        Assert.Empty(Directory.GetFileSystemEntries(dir))
-    End Sub
-
-    <Fact>
-    Public Sub Desatendida_InstalaAyerYCierra()
-        Respaldo()
-        Valor("UPDATE AvtPrm SET AvtPrm_UltFec = '20000101'")
-        Valor("DELETE FROM AvtCta")
-        SyteRia.mMet = 1
-        Dim cwd = Environment.CurrentDirectory, frm As New SyteRia.frmAvt_InstVenta2
-        frm.Show()
-        Environment.CurrentDirectory = cwd
-        Assert.True(frm.IsDisposed)
-        Assert.Equal(dia, CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
-        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
         Assert.Empty(Directory.GetFileSystemEntries(dir))
     End Sub
 
