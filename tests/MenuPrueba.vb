@@ -6,9 +6,11 @@ Imports CrystalDecisions.Windows.Forms
 Public Module MenuPrueba
 
     ' El menú (sin mostrarlo) como lo deja su arranque cuando la licencia pasa: las conexiones a csAvt y csSeg,
-    ' lo que lee Leer_Opc, y la entrada del usuario strUsuario (Iniciar_Sesion: opciones, BDAvt, AvtPrm).
+    ' la empresa de la licencia, lo que lee Leer_Opc, y la entrada del usuario strUsuario (Iniciar_Sesion:
+    ' opciones, BDAvt, AvtPrm).
     Public Function Menu(csAvt As String, csSeg As String, Optional strUsuario As String = "9999") As SyteRia.frmAvt_MenuPrincipal
         SyteRia.modstrcnnBDAvt = csAvt : SyteRia.modstrCnnBDSEG = csSeg
+        SyteRia.modClaveLicencia = "000001" : SyteRia.modNombreEmpresa = "EMPRESA DE PRUEBA"
         Dim frm As New SyteRia.frmAvt_MenuPrincipal
         Privado(frm, "Leer_Opc")
         Esperar(Of SyteRia.frmAvt_Acceso)(Sub(a)

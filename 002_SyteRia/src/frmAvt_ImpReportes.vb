@@ -2,7 +2,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 ' Ventana de reportes. Toma el reporte de modRep, le pasa los renglones de modDataView (27, 77 y 87 también
 ' modDataView2 y modDataView3) y los parámetros que la consulta dejó en Module1, y lo muestra. Sin operador
-' (mMet 1 o 2) lo exporta a PDF y se cierra.
+' (mMet 1 o 2) lo exporta a PDF y se cierra; los cobros en dólares (88) siempre se exportan.
 Public Class frmAvt_ImpReportes
     Inherits System.Windows.Forms.Form
 
@@ -34,12 +34,15 @@ Public Class frmAvt_ImpReportes
             rptReporte.SetParameterValue(parRep.Name, Valor_Parametro(parRep.Name))
         Next
         crvReporte.ReportSource = rptReporte
+        ' Sin operador, y los cobros en dólares (88) que Enviar_Dolares envía, se exportan a PDF.
+        If mMet = 1 OrElse mMet = 2 OrElse modRep = 88 Then
+            Try
+                rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Archivo_Pdf())
+            Catch ex As Exception
+            End Try
+        End If
         Select Case mMet
             Case 1, 2
-                Try
-                    rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Archivo_Pdf())
-                Catch ex As Exception
-                End Try
                 Me.Close()
         End Select
     End Sub

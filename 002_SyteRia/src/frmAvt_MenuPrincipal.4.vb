@@ -142,6 +142,7 @@ Partial Public Class frmAvt_MenuPrincipal
 
 #Region "ACERCA DE"
     Private Sub mnuAcercaDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ACercaDeToolStripMenuItem.Click
+        Mostrar_Consulta(New frmAvt_Fin)
     End Sub
 #End Region 'Fin ACERCA DE
 

@@ -174,6 +174,36 @@ Partial Public Class frmAvt_MenuPrincipal
         lblNomLoc.Text = modNomLoc.Trim
     End Sub
 
+    Private Sub ExportarPagosEnDólaresToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportarPagosEnDólaresToolStripMenuItem.Click
+        ' mTipRep 1: sólo los cobros en dólares (plu 91102), que se imprimen como reporte 88.
+        mTipRep = 1
+        Enviar_Dolares()
+    End Sub
+
+    Private Sub CalculadoraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalculadoraToolStripMenuItem.Click
+        strPathCalc = strPF + strDirUti + "\Utilerias de Base de Datos SQL\Calc.exe"
+        Try
+            Process.Start(strPathCalc)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub ManualDelusuarioToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManualDelusuarioToolStripMenuItem1.Click, ManualDeactualizacionesToolStripMenuItem.Click
+        Cursor.Current = Cursors.WaitCursor
+        If sender Is ManualDelusuarioToolStripMenuItem1 Then
+            modManualSis = "Man_AuditoriaDeVentas.pdf"
+        Else
+            modManualSis = "Man_Actualizaciones.pdf"
+        End If
+        modPathMan = "/NorvaliaDocumentacion/Norvalia/Manuales/Software/Ventas/"
+        Try
+            claManUsu.Proc_ManualUsuario()
+        Catch ex As Exception
+        End Try
+        Cursor.Current = Cursors.Default
+    End Sub
+
     ''' <summary>
     ''' Abre una consulta como diálogo, con modRep ya asignado, y la libera al cerrarla.
     ''' </summary>
