@@ -233,6 +233,7 @@ Public Class frmAvt_ConsultarAnticipos
     Private Sub txtLoc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLoc.TextChanged
         If bLoad = False Then
             Procesa_grid()
+            Calcular_Totales()
         End If
     End Sub
 
@@ -276,9 +277,11 @@ Public Class frmAvt_ConsultarAnticipos
 
     Private Sub Procesa_grid()
         Ejecuta_Proceso()
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdPlu.DataSource = Nothing
         grdPlu.DataSource = davPlu
         Calcular_Grid()
-        If Me.grdPlu.CurrentRowIndex <> -1 Then
+        If davPlu.Count > 0 Then
             'PROGRAMADO PARA QUE SEA NECESARIO HACER CLICK EN LA CELDA PARA QUE LEA EL DATAVIEW
             Me.grdPlu.Select(0)
         End If
@@ -335,9 +338,10 @@ Public Class frmAvt_ConsultarAnticipos
             cnnBDAvt.Open()
             Select Case modRep
                 Case 69
-                    ' The query is built only for modRep 69. For other values, strPlu keeps its
-                    ' previous content.
                     strPlu = "SELECT * FROM vwAnticipos "
+                Case 61
+                    ' The day's accounts charged to credit: their 93 payment lines.
+                    strPlu = "SELECT aCta, aHor, aPlu, aNoc, aNol, '-' AS aDe1, '-' AS aDe2, '-' AS aDe3, '-' AS aDe4, aImp, 0.00 AS a91, 0.00 AS a92, 0.00 AS aTot, aMea, aMeo, aPtr, aRcd, aLoc FROM vw93"
             End Select
 
             'Llena el dataset a partir del dataadapter
@@ -448,7 +452,7 @@ Public Class frmAvt_ConsultarAnticipos
                     ' and SUM(aImp) in Calcular_Totales see the flipped value. Cargar_Grid must
                     ' therefore run exactly once per fresh load from Exhibe_grid; a second pass
                     ' over the same table would flip every amount back.
-                    dr1.Item("aImp") = (-1) * dr1.Item("aImp")
+                    If modRep = 69 Then dr1.Item("aImp") = (-1) * dr1.Item("aImp")
 
                     strMem = "SELECT * FROM vwAn9 WHERE aPtr = " + PreparaStr(strPtr)
                     Leer_Memo()

@@ -250,7 +250,7 @@ Public Class frmAvt_ConsultarCanc
         Calcular_Totales()
         ' CurrentRowIndex is -1 when the view is empty, and Select(0) would then have no row to
         ' select.
-        If grdPlu.CurrentRowIndex <> -1 Then
+        If davPlu.Count > 0 Then
             grdPlu.Select(0)
         End If
     End Sub

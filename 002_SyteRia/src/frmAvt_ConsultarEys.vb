@@ -315,6 +315,8 @@ Public Class frmAvt_ConsultarEys
     ''' </summary>
     Private Sub Procesa_grid()
         Ejecuta_Proceso()
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdPlu.DataSource = Nothing
         grdPlu.DataSource = davPlu
         Calcular_Grid()
     End Sub

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Sales audit screen. It lists the day's accounts in grdCta with derived payment columns. For the
@@ -194,6 +194,15 @@ Public Class frmAvt_ConsultarNota2
         Select Case modRep
             Case 26
                 Me.Text = "Sistema Auditoría de Ventas - Consultar Auditoría de Notas"
+                Dg.AllowSorting = True
+            Case 8
+                Me.Text = "Sistema Auditoría de Ventas - Consultar Auditoría de Cuentas"
+                Dg.AllowSorting = True
+            Case 9
+                Me.Text = "Sistema Auditoría de Ventas - Consultar Auditoría por Mesero"
+                Dg.AllowSorting = True
+            Case 11
+                Me.Text = "Sistema Auditoría de Ventas - Consultar Auditoría por Cajero"
                 Dg.AllowSorting = True
         End Select
         lblVta.Text = modDatVenta.ToShortDateString
@@ -429,7 +438,7 @@ Public Class frmAvt_ConsultarNota2
         lblPagado.Text = Format(decTot + decCamb, "#,##0.00").ToString
         strHor2 = ""
         intReg = davPag.Count
-        If grdPag.CurrentRowIndex <> -1 Then
+        If intReg > 0 Then
             ' The end time is taken from the last payment row in view order.
             grdPag.CurrentRowIndex = intReg - 1
             strHor2 = davPag(grdPag.CurrentRowIndex).Item("aHor").ToString.Trim
@@ -470,9 +479,12 @@ Public Class frmAvt_ConsultarNota2
             cnnBDAvt.ConnectionString = modstrcnnBDAvt
             cnnBDAvt.Open()
             Select Case modRep
-                Case 26
-                    ' Only report 26 has a query here.
+                Case 8, 26
                     strCta = "SELECT * FROM vwAudCta ORDER BY aFol"
+                Case 9
+                    strCta = "SELECT * FROM vwAudCta ORDER BY aMea, aFol"
+                Case 11
+                    strCta = "SELECT * FROM vwAudCta ORDER BY aCaj, aFol"
             End Select
             dapCta.SelectCommand = New SqlCommand(strCta, cnnBDAvt)
             dasCta = New DataSet
@@ -944,6 +956,9 @@ Public Class frmAvt_ConsultarNota2
                     ' The report prints davPag, which after Leer_Pagos holds the payment rows of
                     ' the selected note.
                     modDataView = davPag
+                Case 8, 9, 11
+                    ' The account audits print the accounts as listed.
+                    modDataView = davCta
             End Select
 
             modFecha = modDatVenta.ToShortDateString
@@ -957,7 +972,12 @@ Public Class frmAvt_ConsultarNota2
             Select Case modRep
                 Case 26
                     strActividad = "Reporte: Auditoría Nota de Venta del " & modDatVenta.ToShortDateString
-
+                Case 8
+                    strActividad = "Reporte: Auditoría de Cuentas del " & modDatVenta.ToShortDateString
+                Case 9
+                    strActividad = "Reporte: Auditoría por Mesero del " & modDatVenta.ToShortDateString
+                Case 11
+                    strActividad = "Reporte: Auditoría por Cajero del " & modDatVenta.ToShortDateString
             End Select
             Call Registra_seguridad()
 

@@ -201,6 +201,7 @@ Public Class frmAvt_ConsultarPluCanc
             Exhibe_grid()
             Cargar_Grid()
             Procesa_grid()
+            Calcular_Totales()
             Cursor.Current = Cursors.Default
         End If
     End Sub

@@ -245,6 +245,8 @@ Public Class frmAvt_ConsultarPlusTransf
     Private Sub Procesa_grid()
         ' The filter is set before Calcular_Grid, which sums only the rows the view still shows.
         Ejecuta_Proceso()
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdPlu.DataSource = Nothing
         grdPlu.DataSource = davPlu
         Calcular_Grid()
     End Sub

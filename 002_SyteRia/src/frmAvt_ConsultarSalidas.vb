@@ -234,6 +234,8 @@ Public Class frmAvt_ConsultarSalidas
 
         Procesa_grid()
 
+        Calcular_Totales()
+
     End Sub
 
     '***************************************************************
@@ -294,6 +296,8 @@ Public Class frmAvt_ConsultarSalidas
         ' matching rows.
         Ejecuta_Proceso()
 
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdPlu.DataSource = Nothing
         grdPlu.DataSource = davPlu
 
         Calcular_Grid()

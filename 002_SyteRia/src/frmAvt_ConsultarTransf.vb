@@ -246,6 +246,8 @@ Partial Public Class frmAvt_ConsultarTransf
 
         Ejecuta_Proceso()
 
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdPlu.DataSource = Nothing
         grdPlu.DataSource = davPlu
         Calcular_Grid()
 

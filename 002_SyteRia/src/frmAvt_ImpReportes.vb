@@ -53,6 +53,9 @@ Public Class frmAvt_ImpReportes
             Case 23 : Return New cyrPagos98
             Case 24 : Return New cyrPagos99
             Case 26 : Return New cyrNotaVenta
+            Case 8 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCta, ReportDocument), New cyrAudCtac)
+            Case 9 : Return New cyrAudCtaMro
+            Case 11 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCtaCajsc, ReportDocument), New cyrAudCtaCajc)
             Case 27 : Return New cyrVtasEmp
             Case 77 : Return New cyrVtasEmp3
             Case 87 : Return New cyrVtasEmp_E
@@ -78,7 +81,8 @@ Public Class frmAvt_ImpReportes
             Case 57 : Return New cyrEmpleados2
             Case 58 : Return New cyrCxc2e
             Case 59 : Return New cyrCxc2
-            Case 61, 69 : Return New cyrAnticipos
+            Case 61 : Return New cyrCxc2
+            Case 69 : Return New cyrAnticipos
             Case 63 : Return New cyrClientes
             Case 78 : Return New cyrAudDscPlu
             Case Else : Return New cyrLista

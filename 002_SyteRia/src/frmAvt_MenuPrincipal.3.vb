@@ -775,12 +775,21 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        modRep = 8
+        Dim frmVta As New frmAvt_ConsultarNota2
+        frmVta.ShowDialog()
     End Sub
 
     Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        modRep = 9
+        Dim frmVta As New frmAvt_ConsultarNota2
+        frmVta.ShowDialog()
     End Sub
 
     Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        modRep = 11
+        Dim frmVta As New frmAvt_ConsultarNota2
+        frmVta.ShowDialog()
     End Sub
 
     Private Sub mnuAudNot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

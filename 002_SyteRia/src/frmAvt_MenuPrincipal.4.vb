@@ -84,6 +84,9 @@ Partial Public Class frmAvt_MenuPrincipal
     Private Sub mnuPluTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub mnuRepCxc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        modRep = 61
+        Dim frmVta As New frmAvt_ConsultarAnticipos
+        frmVta.ShowDialog()
     End Sub
     Private Sub mnuRegEntSal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
