@@ -356,7 +356,7 @@ Public Class frmAvt_ConsultarAnticipos
                 davPlu = New DataView
                 davPlu = dasPlu.Tables("tabPlu").DefaultView
                 grdPlu.DataSource = davPlu
-                If Me.grdPlu.CurrentRowIndex <> -1 Then
+                If davPlu.Count > 0 Then
                     'PROGRAMADO PARA QUE SEA NECESARIO HACER CLICK EN LA CELDA PARA QUE LEA EL DATAVIEW
                     Me.grdPlu.Select(0)
                 End If
@@ -448,8 +448,9 @@ Public Class frmAvt_ConsultarAnticipos
                         End Select
                     Next
 
-                    ' The sign of aImp is flipped in place in the loaded table, so both the grid
-                    ' and SUM(aImp) in Calcular_Totales see the flipped value. Cargar_Grid must
+                    ' For advances (69) the sign of aImp is flipped in place in the loaded table, so
+                    ' both the grid and SUM(aImp) in Calcular_Totales see the flipped value; the
+                    ' credit lines of 61 keep their amount. Cargar_Grid must
                     ' therefore run exactly once per fresh load from Exhibe_grid; a second pass
                     ' over the same table would flip every amount back.
                     If modRep = 69 Then dr1.Item("aImp") = (-1) * dr1.Item("aImp")

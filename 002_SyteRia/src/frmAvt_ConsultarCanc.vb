@@ -248,8 +248,7 @@ Public Class frmAvt_ConsultarCanc
         Ejecuta_Proceso()
         grdPlu.DataSource = davPlu
         Calcular_Totales()
-        ' CurrentRowIndex is -1 when the view is empty, and Select(0) would then have no row to
-        ' select.
+        ' An empty view has no row to select.
         If davPlu.Count > 0 Then
             grdPlu.Select(0)
         End If
@@ -336,7 +335,7 @@ Public Class frmAvt_ConsultarCanc
                 davPlu = New DataView
                 davPlu = dasPlu.Tables("tabPlu").DefaultView
                 grdPlu.DataSource = davPlu
-                If grdPlu.CurrentRowIndex <> -1 Then
+                If davPlu.Count > 0 Then
                     grdPlu.Select(0)
                 End If
             End If
@@ -732,7 +731,7 @@ Public Class frmAvt_ConsultarCanc
                 davPlu = New DataView
                 davPlu = dasPlu.Tables("tabPlu").DefaultView
                 grdPlu.DataSource = davPlu
-                If grdPlu.CurrentRowIndex <> -1 Then
+                If davPlu.Count > 0 Then
                     grdPlu.Select(0)
                 End If
             End If
