@@ -1,4 +1,4 @@
-﻿Imports System.Data.SqlClient
+Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Sales audit screen. It lists the day's accounts in grdCta with derived payment columns. For the

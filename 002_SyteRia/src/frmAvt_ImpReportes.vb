@@ -53,6 +53,7 @@ Public Class frmAvt_ImpReportes
             Case 23 : Return New cyrPagos98
             Case 24 : Return New cyrPagos99
             Case 26 : Return New cyrNotaVenta
+            ' Bandera 18 (no exhibir efectivo neto en auditoría de cuentas y cajeros): el diseño sin él.
             Case 8 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCta, ReportDocument), New cyrAudCtac)
             Case 9 : Return New cyrAudCtaMro
             Case 11 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCtaCajsc, ReportDocument), New cyrAudCtaCajc)
