@@ -26,9 +26,14 @@ Public Class CajaTests
             Localizacion(frm, "3")
             Assert.Equal({"0.00", "0"}, Totales(frm, "lblCan", "lblReg"))
             Localizacion(frm, "")
+            ' Sólo tarjetas: las propinas de los pagos 92.
+            CType(frm.Controls.Find("chkTar", True)(0), CheckBox).Checked = True
+            Assert.Equal({"0001"}, Columna(Vista(frm), "aMea"))
+            Assert.Equal({"14.00", "1"}, Totales(frm, "lblCan", "lblReg"))
             Dim n As Integer
-            Assert.Equal("cyrCxc2e", Imprimir(frm, n)(0))
-            Assert.Equal(2, n)
+            Dim lineas = Imprimir(frm, n)
+            Assert.Equal({"cyrCxc2e", "Tarjeta: SOLO TARJETAS DE CREDITO"}, {lineas(0), lineas.Single(Function(l) l.StartsWith("Tarjeta"))})
+            Assert.Equal(1, n)
         End Using
         Using frm = Abrir(Of SyteRia.frmAvt_ConsultarPropDet)(fx, 59)
             Assert.Equal({"91101", "92101", "93101"}, Columna(Vista(frm), "aPlu"))
