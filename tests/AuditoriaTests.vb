@@ -12,7 +12,7 @@ Public Class AuditoriaTests
 
     <Fact>
     Public Sub PorNota_PlusPagosYCuentaSinPagos()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarNota2)(fx, 26)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarNota2)(MenuDia(fx), "AuditoríaPorNotaToolStripMenuItem", Sub(frm)
             Dim cta = Vista(frm, "grdCta")
             Assert.Equal({"000100", "000101", "000102"}, Columna(cta, "aFol"))
             ' Cada cuenta suma sus pagos por forma y su propina; la pagada no queda abierta.
@@ -30,30 +30,32 @@ Public Class AuditoriaTests
             Assert.Equal({"100.00", "14.00", "114.00", "130.00", "00:50"},
                          {"lblSubNot", "lblProp", "lblTotNot", "lblPag", "lblHor"}.Select(Function(l) Texto(frm, l)))
             Dim n As Integer
-            Assert.Equal("cyrNotaVenta", Imprimir(frm, n)(0))
+            Assert.Equal("cyrNotaVenta", Reporte(frm, n)(0))
             Assert.Equal(2, n)
-        End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub CuentasMeseroYCajero_OrdenNombresEImpresion()
-        For Each c In {(8, {"000100", "000101", "000102"}, "cyrAudCtac", {"-", "-", "-"}),
-                       (9, {"000101", "000100", "000102"}, "cyrAudCtaMro", {"JUAN PEREZ", "ANA LOPEZ", "EVA RUIZ"}),
-                       (11, {"000102", "000101", "000100"}, "cyrAudCtaCajc", {"JUAN PEREZ", "ANA LOPEZ", "LUIS GOMEZ"})}
-            Using frm = Abrir(Of SyteRia.frmAvt_ConsultarNota2)(fx, c.Item1)
+        For Each c In {(8, {"000100", "000101", "000102"}, "cyrAudCtac", {"-", "-", "-"}, "AUditoríaDeCuentasToolStripMenuItem"),
+                       (9, {"000101", "000100", "000102"}, "cyrAudCtaMro", {"JUAN PEREZ", "ANA LOPEZ", "EVA RUIZ"}, "AuditoríaPorMeseroToolStripMenuItem"),
+                       (11, {"000102", "000101", "000100"}, "cyrAudCtaCajc", {"JUAN PEREZ", "ANA LOPEZ", "LUIS GOMEZ"}, "AuditoríaPorCajeroToolStripMenuItem")}
+            MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarNota2)(MenuDia(fx), c.Item5, Sub(frm)
+                Assert.Equal(c.Item1, SyteRia.modRep)
                 Assert.Equal(c.Item2, Columna(Vista(frm, "grdCta"), "aFol"))
                 Assert.Equal(c.Item4, Columna(Vista(frm, "grdCta"), "aNom"))
                 Dim n As Integer
-                Assert.Equal(c.Item3, Imprimir(frm, n)(0))
+                Assert.Equal(c.Item3, Reporte(frm, n)(0))
                 Assert.Equal(3, n)
-            End Using
+            End Sub)
         Next
     End Sub
 
     <Fact>
     Public Sub Cancelaciones_PorMeseroYPorGerente()
-        For Each c In {(12, {"0001", "0002", "0004"}, "Mesero", {"JUAN PEREZ", "LUIS GOMEZ"}), (13, {"0001", "0003", "0003"}, "Gerente", {"ANA LOPEZ", "JUAN PEREZ"})}
-            Using frm = Abrir(Of SyteRia.frmAvt_ConsultarCanc)(fx, c.Item1)
+        For Each c In {(12, {"0001", "0002", "0004"}, "Mesero", {"JUAN PEREZ", "LUIS GOMEZ"}, "CancelacionesPorMeseroToolStripMenuItem"),
+                       (13, {"0001", "0003", "0003"}, "Gerente", {"ANA LOPEZ", "JUAN PEREZ"}, "CancelacionesPorCajeroToolStripMenuItem")}
+            MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarCanc)(MenuDia(fx), c.Item5, Sub(frm)
                 Dim dav = Vista(frm)
                 Assert.Equal(c.Item2, Columna(dav, If(c.Item1 = 12, "aMea", "aGer")))
                 ' Los nombres del mesero y del gerente salen de AvtEmp.
@@ -65,20 +67,20 @@ Public Class AuditoriaTests
                 Assert.Equal({"0", "0", "0.00"}, {Texto(frm, "lblReg"), Texto(frm, "lblCan"), Texto(frm, "lblImp")})
                 Localizacion(frm, "")
                 Dim n As Integer
-                Assert.Equal("cyrCorrGte", Imprimir(frm, n)(0))
+                Assert.Equal("cyrCorrGte", Reporte(frm, n)(0))
                 Assert.Equal(3, n)
                 ' La casilla cambia a las correcciones.
                 CType(frm.Controls.Find("chkVcr", True)(0), CheckBox).Checked = True
                 Assert.Equal(1, Vista(frm).Count)
                 Assert.Contains("Corre", frm.Text)
                 Assert.EndsWith(c.Item3 & "    1 LOCAL 1", frm.Text)
-            End Using
+            End Sub)
         Next
     End Sub
 
     <Fact>
     Public Sub PlusCancelados_NombresTotalesYLocalizacion()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarPluCanc)(fx, 14)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarPluCanc)(MenuDia(fx), "PlusCanceladosToolStripMenuItem", Sub(frm)
             Dim dav = Vista(frm)
             Assert.Equal({"10101", "10102", "20101"}, Columna(dav, "aPlu"))
             Assert.Equal({"TACOS AL PASTOR", "REFRESCO DE COLA", "CERVEZA CLARA"}, Columna(dav, "aNol"))
@@ -89,8 +91,8 @@ Public Class AuditoriaTests
             Assert.Equal({"0", "0", "0.00"}, {Texto(frm, "lblReg"), Texto(frm, "lblCan"), Texto(frm, "lblImp")})
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrLista", Imprimir(frm, n)(0))
+            Assert.Equal("cyrLista", Reporte(frm, n)(0))
             Assert.Equal(3, n)
-        End Using
+        End Sub)
     End Sub
 End Class

@@ -16,7 +16,7 @@ Public Class CajaTests
 
     <Fact>
     Public Sub Propinas_ResumenYDetalle()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarPropEmp)(fx, 58)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarPropEmp)(MenuDia(fx), "PropinasResumenToolStripMenuItem", Sub(frm)
             Dim dav = Vista(frm)
             Assert.Equal({"0001", "0004"}, Columna(dav, "aMea"))
             Assert.Equal({"JUAN PEREZ", "EVA RUIZ"}, Columna(dav, "aNma"))
@@ -31,11 +31,11 @@ Public Class CajaTests
             Assert.Equal({"0001"}, Columna(Vista(frm), "aMea"))
             Assert.Equal({"14.00", "1"}, Totales(frm, "lblCan", "lblReg"))
             Dim n As Integer
-            Dim lineas = Imprimir(frm, n)
+            Dim lineas = Reporte(frm, n)
             Assert.Equal({"cyrCxc2e", "Tarjeta: SOLO TARJETAS DE CREDITO"}, {lineas(0), lineas.Single(Function(l) l.StartsWith("Tarjeta"))})
             Assert.Equal(1, n)
-        End Using
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarPropDet)(fx, 59)
+        End Sub)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarPropDet)(MenuDia(fx), "PropinasDetalleToolStripMenuItem", Sub(frm)
             Assert.Equal({"91101", "92101", "93101"}, Columna(Vista(frm), "aPlu"))
             Assert.Equal({"000101", "000101", "000102"}, Columna(Vista(frm), "aFol"))
             Assert.Equal({"14.00", "464.00", "3"}, Totales(frm, "lblCan", "lblImp", "lblReg"))
@@ -43,14 +43,14 @@ Public Class CajaTests
             Assert.Equal({"0.00", "0.00", "0"}, Totales(frm, "lblCan", "lblImp", "lblReg"))
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrCxc2", Imprimir(frm, n)(0))
+            Assert.Equal("cyrCxc2", Reporte(frm, n)(0))
             Assert.Equal(3, n)
-        End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Transferencias_DeCuentasYDePlus()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarTransf)(fx, 60)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarTransf)(MenuDia(fx), "TransferenciasDeCuentasToolStripMenuItem", Sub(frm)
             Dim dav = Vista(frm)
             Assert.Equal({"000099", "000098"}, Columna(dav, "aCt2"))
             Assert.Equal({"JUAN", "EVA"}, Columna(dav, "aNma"))
@@ -62,24 +62,24 @@ Public Class CajaTests
             Localizacion(frm, "")
             Assert.Equal("2", Texto(frm, "lblReg"))
             Dim n As Integer
-            Assert.Equal("cyrLista", Imprimir(frm, n)(0))
+            Assert.Equal("cyrLista", Reporte(frm, n)(0))
             Assert.Equal(2, n)
-        End Using
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarPlusTransf)(fx, 64)
+        End Sub)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarPlusTransf)(MenuDia(fx), "PlusTransferidosToolStripMenuItem", Sub(frm)
             Assert.Equal({"TACOS AL PASTOR"}, Columna(Vista(frm), "aNol"))
             Assert.Equal({"50.00", "1"}, Totales(frm, "lblCan", "lblReg"))
             Localizacion(frm, "2")
             Assert.Equal({"0.00", "0"}, Totales(frm, "lblCan", "lblReg"))
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrLista", Imprimir(frm, n)(0))
+            Assert.Equal("cyrLista", Reporte(frm, n)(0))
             Assert.Equal(1, n)
-        End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub EntradasYSalidas_HorasPorLocalizacion()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarEys)(fx, 62)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarEys)(MenuDia(fx), "EntradasYSalidasToolStripMenuItem", Sub(frm)
             Dim dav = Vista(frm)
             Assert.Equal({"JUAN PEREZ", "EVA RUIZ"}, Columna(dav, "aNol"))
             Assert.Equal({8D, 4.5D}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aHrs"))))
@@ -90,14 +90,14 @@ Public Class CajaTests
             Assert.Equal({"0.00", "0"}, Totales(frm, "lblCan", "lblReg"))
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrLista", Imprimir(frm, n)(0))
+            Assert.Equal("cyrLista", Reporte(frm, n)(0))
             Assert.Equal(2, n)
-        End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub AnticiposYSalidasDeEfectivo()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarAnticipos)(fx, 69)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarAnticipos)(MenuDia(fx), "AnticiposToolStripMenuItem", Sub(frm)
             Dim dav = Vista(frm)
             ' El anticipo se muestra en positivo, con su memo y cómo se pagó.
             Assert.Equal({"BODA SABADO"}, Columna(dav, "aDe1"))
@@ -107,24 +107,25 @@ Public Class CajaTests
             Localizacion(frm, "")
             Assert.Equal({"300.00", "1"}, Totales(frm, "lblAnt", "lblReg"))
             Dim n As Integer
-            Assert.Equal("cyrAnticipos", Imprimir(frm, n)(0))
+            Assert.Equal("cyrAnticipos", Reporte(frm, n)(0))
             Assert.Equal(1, n)
-        End Using
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarSalidas)(fx, 69)
+        End Sub)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarSalidas)(MenuDia(fx), "SalidasDeEfectivoToolStripMenuItem", Sub(frm)
             Assert.Equal({"PROVEEDOR"}, Columna(Vista(frm), "aNoc"))
             Assert.Equal({"80.00", "1"}, Totales(frm, "lblAnt", "lblReg"))
             Localizacion(frm, "1")
             Assert.Equal({"0.00", "0"}, Totales(frm, "lblAnt", "lblReg"))
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrAnticipos", Imprimir(frm, n)(0))
+            Assert.Equal("cyrAnticipos", Reporte(frm, n)(0))
             Assert.Equal(1, n)
-        End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub CuentasPorCobrar_LasCuentasACredito()
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarAnticipos)(fx, 61)
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarAnticipos)(MenuDia(fx), "CuentasPorCobrarToolStripMenuItem", Sub(frm)
+            Assert.Equal(61, SyteRia.modRep)
             Assert.StartsWith("Sistema Auditoría de Ventas - Consultar Cuentas por Cobrar", frm.Text)
             Dim dav = Vista(frm)
             Assert.Equal({"000012"}, Columna(dav, "aCta"))
@@ -134,8 +135,8 @@ Public Class CajaTests
             Assert.Equal({"0.00", "0"}, Totales(frm, "lblAnt", "lblReg"))
             Localizacion(frm, "")
             Dim n As Integer
-            Assert.Equal("cyrCxc2", Imprimir(frm, n)(0))
+            Assert.Equal("cyrCxc2", Reporte(frm, n)(0))
             Assert.Equal(1, n)
-        End Using
+        End Sub)
     End Sub
 End Class

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' 000102) en dos localizaciones, sus plus, pagos y propinas, cancelaciones, transferencias, entradas y salidas,
 ' anticipos y salidas de efectivo.
 Public Module VentaDia
-    Private cs As String
+    Private cs, csSeg As String
 
     Function Catalogo(fx As SqlServerFixture) As String
         If cs IsNot Nothing Then Return cs
@@ -63,24 +63,10 @@ Public Module VentaDia
         Return cs
     End Function
 
-    ' Deja el módulo como lo deja el menú (parámetros de AvtPrm leídos, fecha de venta) y abre la forma.
-    Function Abrir(Of T As {Form, New})(fx As SqlServerFixture, intRep As Integer) As T
-        Dim strCs = Catalogo(fx)
-        SyteRia.modstrcnnBDAvt = strCs : SyteRia.modstrCnnBDSEG = strCs
-        SyteRia.mMet = 0 : SyteRia.modRep = intRep
-        Using c As New SqlConnection(strCs)
-            c.Open()
-            Using r = New SqlCommand("SELECT * FROM AvtPrm", c).ExecuteReader()
-                r.Read()
-                SyteRia.modVecAvt = r.GetString(7) : SyteRia.modNumLoc = r.GetString(8) : SyteRia.modNomLoc = r.GetString(9)
-            End Using
-        End Using
-        SyteRia.modDatVenta = New Date(2026, 12, 14)
-        SyteRia.modEmp0 = "EMPRESA" : SyteRia.modDom0 = "" : SyteRia.modCol0 = "" : SyteRia.modCiu0 = "" : SyteRia.modRfc0 = ""
-        Dim frm As New T
-        frm.Show()
-        Application.DoEvents()
-        Return frm
+    ' El menú principal detrás de la licencia, sobre la venta del día y una BDSeg con el usuario de todas las opciones.
+    Function MenuDia(fx As SqlServerFixture) As SyteRia.frmAvt_MenuPrincipal
+        If csSeg Is Nothing Then csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
+        Return MenuPrueba.Menu(Catalogo(fx), csSeg)
     End Function
 
     Function Vista(frm As Form, Optional grid As String = "grdPlu") As DataView
@@ -102,21 +88,14 @@ Public Module VentaDia
     End Function
 
     ' Pulsa Imprimir y devuelve las líneas de la ventana de reportes (clase, parámetros) y sus renglones.
-    Function Imprimir(frm As Form, ByRef intRenglones As Integer) As String()
+    Function Reporte(frm As Form, ByRef intRenglones As Integer) As String()
         Dim lineas As String() = Nothing, n As Integer
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 Dim imp = Application.OpenForms.OfType(Of SyteRia.frmAvt_ImpReportes).FirstOrDefault()
-                                 If imp Is Nothing Then Return
-                                 tmr.Stop()
-                                 Dim crv = imp.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
-                                 lineas = crv.Controls.OfType(Of TextBox).Single().Lines
-                                 n = crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count
-                                 imp.Close()
-                             End Sub
-        tmr.Start()
-        CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("ImprimirToolStripButton").PerformClick()
-        tmr.Stop()
+        MenuPrueba.Esperar(Of SyteRia.frmAvt_ImpReportes)(
+            Sub(imp)
+                Dim crv = imp.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer).Single()
+                lineas = crv.Controls.OfType(Of TextBox).Single().Lines
+                n = crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count
+            End Sub, Sub() CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("ImprimirToolStripButton").PerformClick())
         intRenglones = n
         Return lineas
     End Function
