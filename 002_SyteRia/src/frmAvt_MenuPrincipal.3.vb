@@ -775,12 +775,18 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AUditoríaDeCuentasToolStripMenuItem.Click
+        modRep = 8
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
     Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorMeseroToolStripMenuItem.Click
+        modRep = 9
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
     Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorCajeroToolStripMenuItem.Click
+        modRep = 11
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
     Private Sub mnuAudNot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

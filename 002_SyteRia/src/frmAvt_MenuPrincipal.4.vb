@@ -101,6 +101,8 @@ Partial Public Class frmAvt_MenuPrincipal
         Mostrar_Consulta(New frmAvt_ConsultarPlusTransf)
     End Sub
     Private Sub mnuRepCxc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CuentasPorCobrarToolStripMenuItem.Click
+        modRep = 61
+        Mostrar_Consulta(New frmAvt_ConsultarAnticipos)
     End Sub
     Private Sub mnuRegEntSal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntradasYSalidasToolStripMenuItem.Click
         modRep = 62
