@@ -8,17 +8,17 @@ Namespace RepVtaEmp
         ''' Each helper object below starts as Nothing, so it has to be created before any member is
         ''' called on it, or a NullReferenceException is thrown.
         ''' </summary>
-        Private frmMsgConecSql As frmAvt_MsgConectSql
+        Private frmMsgConecSql As New frmAvt_MsgConectSql
         Private claExhibeLogo As claseExhibeLogo
-        Private claLicMacAdr As claseMacAdr
-        Private claLicMacAdrVista As claseMacAdrVista
-        Private claLeerSSkey As claseLeerSSkey
-        Private claValFormatoFecha As claseValidarFormatoFecha
+        Private claLicMacAdr As New claseMacAdr
+        Private claLicMacAdrVista As New claseMacAdrVista
+        Private claLeerSSkey As New claseLeerSSkey
+        Private claValFormatoFecha As New claseValidarFormatoFecha
         Private claLicsServidor As claseLicsServidor
-        Private InstalaLicencia As claseInstalaLicencia
+        Private InstalaLicencia As New claseInstalaLicencia
         Private ActualizaSsDat As dllActualizaSsDat.claActSsDat
         Private ActualizaSskey As dllActualizaSsKey.claActSsKey
-        Private InstServSierra As dllInstServSierra.claInstServSierra
+        Private InstServSierra As New dllInstServSierra.claInstServSierra
 
         ''' <summary>
         ''' Every connection field starts as Nothing and, once created, closed. By default a
@@ -26,11 +26,11 @@ Namespace RepVtaEmp
         ''' enables MARS. A reader such as darLoc or darCnt therefore has to be closed before its
         ''' connection runs another command.
         ''' </summary>
-        Private cnnBDOpe As SqlClient.SqlConnection
-        Private cnnBDAvt As SqlClient.SqlConnection
-        Private cnnBDAvtMoc As SqlClient.SqlConnection
-        Private cnnBDAvtLoc As SqlClient.SqlConnection
-        Private cnnBDCnt As SqlClient.SqlConnection
+        Private cnnBDOpe As New SqlClient.SqlConnection
+        Private cnnBDAvt As New SqlClient.SqlConnection
+        Private cnnBDAvtMoc As New SqlClient.SqlConnection
+        Private cnnBDAvtLoc As New SqlClient.SqlConnection
+        Private cnnBDCnt As New SqlClient.SqlConnection
         Private strcnnBDOpe As String
         Private cnnBDOpeCdx As SqlClient.SqlConnection
         Private dapCiudades As SqlClient.SqlDataAdapter
@@ -40,7 +40,7 @@ Namespace RepVtaEmp
         Private windir As String
         Private strBDOpe As String
         Private strDir As String
-        Private dapLoc As SqlClient.SqlDataAdapter
+        Private dapLoc As New SqlClient.SqlDataAdapter
         Private dasLoc As DataSet
         Private cmdLoc As SqlClient.SqlCommand
         Private strLoc As String
@@ -55,13 +55,13 @@ Namespace RepVtaEmp
         Private dapCnt As SqlClient.SqlDataAdapter
         Private darCnt As SqlClient.SqlDataReader
         Private cmdCnt As SqlClient.SqlCommand
-        Private dapAvt As SqlClient.SqlDataAdapter
+        Private dapAvt As New SqlClient.SqlDataAdapter
         Private dasAvt As DataSet
         Private darAvt As SqlClient.SqlDataReader
         Private cmdAvt As SqlClient.SqlCommand
         Private davAvt As DataView
         Private strAvt As String
-        Private dapCdx As SqlClient.SqlDataAdapter
+        Private dapCdx As New SqlClient.SqlDataAdapter
         Private dasCdx As DataSet
         Private cmdCdx As SqlClient.SqlCommand
         Private strCdx As String
@@ -95,7 +95,7 @@ Namespace RepVtaEmp
         Private strPlu As String
         Private davPlu As DataView
         Private datPlu As DataTable
-        Private dapParametros As SqlClient.SqlDataAdapter
+        Private dapParametros As New SqlClient.SqlDataAdapter
         Private dasParametros As DataSet
         Private darParametros As SqlClient.SqlDataReader
         Private cmdParametros As SqlClient.SqlCommand
@@ -111,14 +111,14 @@ Namespace RepVtaEmp
         Private strOpciones As String
         Private strNombre As String
         Private strVectorOpciones As String
-        Private cnnBDSEG As SqlClient.SqlConnection
+        Private cnnBDSEG As New SqlClient.SqlConnection
         Private dapAnos As SqlClient.SqlDataAdapter
         Private dasAnos As DataSet
         Private darTemp As SqlClient.SqlDataReader
         Private strAnos As String
         Private cmdAnos As SqlClient.SqlCommand
         Private strClaveAnos As String
-        Private dapVersion As SqlClient.SqlDataAdapter
+        Private dapVersion As New SqlClient.SqlDataAdapter
         Private dasVersion As DataSet
         Private cmdVersion As SqlClient.SqlCommand
         Private darVersion As SqlClient.SqlDataReader
@@ -130,7 +130,7 @@ Namespace RepVtaEmp
         Private intKont As Integer
         Private strDatos As String
         Private cmdDatos As SqlClient.SqlCommand
-        Private dapDatos As SqlClient.SqlDataAdapter
+        Private dapDatos As New SqlClient.SqlDataAdapter
         Private intIr As Integer
         Private intJr As Integer
         Private intSegundos As Integer
@@ -299,8 +299,8 @@ Namespace RepVtaEmp
 
         Friend WithEvents lblVer As System.Windows.Forms.Label
         Private ExisteCarpeta As Boolean
-        Private claValUtiKeyDoc As claseValidaUtiKeyDoc
-        Private FuncCls As EncDecMD5
+        Private claValUtiKeyDoc As New claseValidaUtiKeyDoc
+        Private FuncCls As New EncDecMD5
         Private strNomSvr As String
         Private strPathSsDat As String
         ''' <summary>
@@ -315,10 +315,10 @@ Namespace RepVtaEmp
 
         Private cnnBDAut As SqlClient.SqlConnection
         Private strCnnBDAut As String
-        Private claLic As claseLicenciamiento
-        Private claManUsu As claseManualUsuario
+        Private claLic As New claseLicenciamiento
+        Private claManUsu As New claseManualUsuario
 
-        Private claLeerLicmacAdr As claseLeerLicMacAdr
+        Private claLeerLicmacAdr As New claseLeerLicMacAdr
         Private dapLic As System.Data.SqlClient.SqlDataAdapter
         Private cmdLic As System.Data.SqlClient.SqlCommand
         Private darLic As System.Data.SqlClient.SqlDataReader

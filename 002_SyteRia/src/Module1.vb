@@ -17,7 +17,7 @@ Public Module Module1
 
     ' Rutas, logos y manual
     Public mstrPathAvt, modPathLics, modPathImag, modPathDirUti, modPathUrl, modUrl, mUrlSku, mPathUrl, mPathPdf, _
-        modManualSis, modPathMan, mArchExpDls As String
+        modManualSis, modPathMan, mArchExpDls, mArchPdf As String
     Public modPathVenta, modPathVenta2, modPathVentaStd, modPathVentaStd2, modPathVentaRes, modPathVentaRes2 As String
     Public modLogoChico, modLogoGrande, modLogoSolo, modLogoSierra, modSierraNet As String
 

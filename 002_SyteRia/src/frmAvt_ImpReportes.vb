@@ -37,7 +37,8 @@ Public Class frmAvt_ImpReportes
         ' Sin operador, y los cobros en dólares (88) que Enviar_Dolares envía, se exportan a PDF.
         If mMet = 1 OrElse mMet = 2 OrElse modRep = 88 Then
             Try
-                rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Archivo_Pdf())
+                mArchPdf = Archivo_Pdf()
+                rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, mArchPdf)
             Catch ex As Exception
             End Try
         End If
