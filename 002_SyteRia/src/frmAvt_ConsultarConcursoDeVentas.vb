@@ -339,9 +339,6 @@ Public Class frmAvt_ConsultarConcursoDeVentas
         ' expression. The asterisks match the text anywhere in the name, so "D'A" becomes (aNol
         ' LIKE '*D''A*').
         strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
-        ' This is built even when the location is empty. It is only joined into the filter when
-        ' txtLoc has text, and Calcular_Totales reuses it.
-        strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         strFiltro = ""
 
         If Not txtNombre.Text = "" Then
@@ -352,13 +349,6 @@ Public Class frmAvt_ConsultarConcursoDeVentas
             End If
         End If
 
-        If Not txtLoc.Text = "" Then
-            If strFiltro = "" Then
-                strFiltro = strFilLoc
-            Else
-                strFiltro = strFiltro & " AND " & strFilLoc
-            End If
-        End If
 
         davPlu.RowFilter = strFiltro
         ' The filter is also kept in modStrFiltro so that printing uses the same rows the grid
@@ -563,16 +553,12 @@ Public Class frmAvt_ConsultarConcursoDeVentas
     End Sub
 
     ''' <summary>
-    ''' Totals respect the location but not the name filter. Percentages stay shares of the whole
+    ''' Totals sum the whole table, which holds the location last calculated, not the name filter. Percentages stay shares of the whole
     ''' location, even while the grid shows only matching names. SUM over no rows gives DBNull, the
     ''' conversion throws, and the total falls back to 0.
     ''' </summary>
     Private Sub Calcular_Totales()
-        If txtLoc.Text = "" Then
-            strFiltro = ""
-        Else
-            strFiltro = strFilLoc
-        End If
+        strFiltro = ""
         Try
             decTotVta = datPlu.Compute("SUM(aImp)", strFiltro)
         Catch ex As Exception

@@ -172,7 +172,7 @@ Public Class frmAvt_ConsultarPlus
     Private Sub Ejecuta_Proceso()
         ' Quotes are doubled so a name containing an apostrophe stays a valid RowFilter literal;
         ' the asterisks match the text anywhere in the name.
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
         strFilPlu = "(aPlu >= " & PreparaStr(ctxtPluIni.Text) & " AND aPlu <= " & PreparaStr(ctxtPluFin.Text) & ")"
         strFilMod = "(aMo1 <> " & PreparaStr(CStr(0)) & " AND aMo2 <> " & PreparaStr(CStr(0)) & ")"
         strFilPag = "(aSup <> " & PreparaStr(CStr(9)) & ")"
@@ -330,6 +330,8 @@ Public Class frmAvt_ConsultarPlus
             modLoca = "Loc: " & modLoca
         End If
         modFecha = modDatVenta.ToShortDateString
+        ' The form that opened this lookup keeps its own report number once the catalogue is printed.
+        Dim intRep As Integer = modRep
         modRep = 55
 
         ' The report receives the filtered view, so the printout matches the screen.
@@ -337,6 +339,7 @@ Public Class frmAvt_ConsultarPlus
         Dim frmNew As New frmAvt_ImpReportes
         frmNew.ShowDialog()
         frmNew.Dispose()
+        modRep = intRep
 
         ' Para registrar evento de acceso
         strTipo = "R"

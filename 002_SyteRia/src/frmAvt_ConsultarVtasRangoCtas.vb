@@ -301,7 +301,6 @@ Public Class frmAvt_ConsultarVtasRangoCtas
         ' Inicialización de filtros.
         strFilNombre = "(aNol LIKE '*" + Replace(txtNombre.Text, "'", "''") + "*')"
         strFilPlu = "(aPlu LIKE " + (PreparaStr((txtPlu.Text) + "*")) + ")"
-        strFilLoc = "(aLoc = " + (PreparaStr(txtLoc.Text)) + ")"
         strFiltro = ""
 
         If txtNombre.Text <> "" Then
@@ -316,13 +315,6 @@ Public Class frmAvt_ConsultarVtasRangoCtas
                 strFiltro = strFilPlu
             Else
                 strFiltro = strFiltro + " AND " + strFilPlu
-            End If
-        End If
-        If txtLoc.Text <> "" Then
-            If strFiltro = "" Then
-                strFiltro = strFilLoc
-            Else
-                strFiltro = strFiltro + " AND " + strFilLoc
             End If
         End If
         davPlu.RowFilter = strFiltro
@@ -430,14 +422,10 @@ Public Class frmAvt_ConsultarVtasRangoCtas
         lblImp.Text = Format(decTotVta, "#,##0.00").ToString
     End Sub
     Private Sub Calcular_Totales()
-        ' Totals use only the location filter last built by Ejecuta_Proceso, not the name or code
+        ' Totals sum the whole table, which holds the location last calculated, not the name or code
         ' filters. Percentages are therefore shares of the whole location, or of everything when
         ' no location is given.
-        If txtLoc.Text = "" Then
-            strFiltro = ""
-        Else
-            strFiltro = strFilLoc
-        End If
+        strFiltro = ""
         Try
             ' Compute runs on the table, so the view's filters do not apply. SUM over no matching
             ' rows returns DBNull, CDec then throws, and the total becomes 0.

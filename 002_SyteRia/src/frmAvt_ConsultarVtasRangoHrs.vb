@@ -273,15 +273,14 @@ Public Class frmAvt_ConsultarVtasRangoHrs
     End Sub
 
     ''' <summary>
-    ''' Builds the DataView filter from the name, PLU and location boxes. An empty box adds no
-    ''' condition. Quotes are doubled so the text stays inside its literal.
+    ''' Builds the DataView filter from the name and PLU boxes. An empty box adds no condition; the
+    ''' location is already applied by Calcular_Grid, which reloads the rows of that location. Quotes are doubled so the text stays inside its literal.
     ''' </summary>
     Private Sub Ejecuta_Proceso()
         ' The name matches anywhere in aNol.
         strFilNombre = "(" & "aNol LIKE " & "'*" + Replace(txtNombre.Text, "'", "''") & "*'" & ")"
         ' The PLU matches as a prefix, so "12" keeps "12" and "123".
         strFilPlu = "(" & "aPlu LIKE " & PreparaStr(txtPlu.Text & "*") & ")"
-        strFilLoc = "(" & "aLoc = " & PreparaStr(txtLoc.Text) & ")"
         strFiltro = ""
         If txtNombre.Text <> "" Then
             If strFiltro = "" Then
@@ -295,13 +294,6 @@ Public Class frmAvt_ConsultarVtasRangoHrs
                 strFiltro = strFilPlu
             Else
                 strFiltro = strFiltro + " AND " & strFilPlu
-            End If
-        End If
-        If txtLoc.Text <> "" Then
-            If strFiltro = "" Then
-                strFiltro = strFilLoc
-            Else
-                strFiltro = strFiltro + " AND " & strFilLoc
             End If
         End If
         davPlu.RowFilter = strFiltro
@@ -404,15 +396,11 @@ Public Class frmAvt_ConsultarVtasRangoHrs
     End Sub
 
     ''' <summary>
-    ''' Totals use only the location filter last built by Ejecuta_Proceso. Name and PLU filters do
-    ''' not change them, so percentages stay shares of all sales at that location.
+    ''' Totals sum the whole table, which holds the sales of the location last calculated. Name and
+    ''' PLU filters do not change them, so percentages stay shares of all sales at that location.
     ''' </summary>
     Private Sub Calcular_Totales()
-        If txtLoc.Text = "" Then
-            strFiltro = ""
-        Else
-            strFiltro = strFilLoc
-        End If
+        strFiltro = ""
         Try
             ' SUM over no matching rows gives DBNull. That fails the conversion and is caught as
             ' 0.

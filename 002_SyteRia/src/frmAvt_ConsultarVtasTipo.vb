@@ -545,8 +545,8 @@ Public Class frmAvt_ConsultarVtasTipo
                             If txtLoc.Text = "" Then
                                 strSum = "SELECT COUNT(aPlu) FROM vwPlus18 WHERE aPlu = " & PreparaStr(modPlu(intI + 1))
                             Else
-                                ' This count is limited to the typed location. The count in the
-                                ' position-22 branch below is not.
+                                ' This count is limited to the typed location, as is the count in
+                                ' the position-22 branch below.
                                 strSum = "SELECT COUNT(aPlu) FROM vwPlus18 WHERE aPlu = " & PreparaStr(modPlu(intI + 1)) & " AND " & strFilLoc
                             End If
                             cmdSum = New SqlCommand(strSum, cnnBDSum)
@@ -621,16 +621,15 @@ Public Class frmAvt_ConsultarVtasTipo
                 ' this path needs at least five rows in tabCla.
                 For intI = 1 To 5
                     strSum = "SELECT COUNT(aFol) FROM vwAudCta WHERE aTip = " & PreparaStr(CStr(intI))
+                    If txtLoc.Text <> "" Then strSum = strSum & " AND aLoc = @aLoc"
                     cmdSum = New SqlCommand(strSum, cnnBDSum)
+                    cmdSum.Parameters.AddWithValue("@aLoc", txtLoc.Text.Trim)
                     Try
                         Dim Valor As Object = cmdSum.ExecuteScalar()
                         If IsDBNull(Valor) Then
                             decTot = 0
                             Exit Try
                         Else
-                            ' decTot and decPor are also read by Exhibe_Totales for lblCan and
-                            ' lblPor. Whatever this block and the commission loop leave in them is
-                            ' what those labels show until Calcular_Totales runs again.
                             decTot = Valor
                         End If
                     Catch exc As Exception
@@ -661,6 +660,8 @@ Public Class frmAvt_ConsultarVtasTipo
                 ' gives 280.00.
                 davCla(intI)("aImpCms") = decTot * (decPor / 100)
             Next
+            ' The loops above reuse decTot and decPor, so the totals are summed again for the labels.
+            Calcular_Totales()
 
             Exhibe_Totales()
         End If
