@@ -48,6 +48,8 @@ Public Class frmAvt_ImpReportes
         Select Case modRep
             Case 5 : Return New cyrVtasMesAbr
             Case 6 : Return New cyrVtasMesOrd
+            Case 7 : Return New cyrVtasHor
+            Case 8 : Return New cyrGrafSup1
             Case 12, 13, 80 : Return New cyrCorrGte
             Case 15 To 22, 88 : Return New cyrPagos
             Case 23 : Return New cyrPagos98
@@ -56,7 +58,7 @@ Public Class frmAvt_ImpReportes
             Case 27 : Return New cyrVtasEmp
             Case 77 : Return New cyrVtasEmp3
             Case 87 : Return New cyrVtasEmp_E
-            Case 28 : Return New cyrVtasPlu
+            Case 1 To 4, 28 : Return New cyrVtasPlu
             Case 29 : Return New cyrVtasPlu1
             Case 51 : Return New cyrVtasPlu2
             Case 30 : Return New cyrVtasHorario
