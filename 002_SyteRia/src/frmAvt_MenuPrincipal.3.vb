@@ -716,25 +716,76 @@ Partial Public Class frmAvt_MenuPrincipal
 
 
     Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 1
+        Dim frmVta As New frmAvt_ConsultarVtas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 2
+        Dim frmVta As New frmAvt_ConsultarVtas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 3
+        Dim frmVta As New frmAvt_ConsultarVtas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 4
+        Dim frmVta As New frmAvt_ConsultarVtas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
 
     Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 51
+        Dim frmVta As New frmAvt_ConsultarVtasRangoHrs
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 54
+        modConc = 1
+        Dim frmVta As New frmAvt_ConsultarConcursoDeVentas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 54
+        modConc = 2
+        Dim frmVta As New frmAvt_ConsultarConcursoDeVentas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -762,16 +813,44 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 7
+        Dim frmVta As New frmAvt_ConsultarVtas
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 28
+        Dim frmVta As New frmAvt_ConsultarVtaClasif
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
 
     Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 30
+        Dim frmVta As New frmAvt_ConsultarVtasHorario
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 29
+        Dim frmVta As New frmAvt_ConsultarVtasTipo
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
