@@ -92,142 +92,205 @@ Public Class AnalisisVentasTests
         Return frm.Controls.Find(nombre, True)(0).Text
     End Function
 
+    Shared Function Boton(frm As Form, nombre As String) As ToolStripItem
+        Return CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items(nombre)
+    End Function
+
     Shared Function Vista(frm As Form) As DataView
         Return CType(CType(frm.Controls.Find("grdPlu", True)(0), DataGrid).DataSource, DataView)
     End Function
 
-    Shared Function Renglones(frm As Form, ParamArray cols() As String) As String()
-        Return Vista(frm).Cast(Of DataRowView).Select(Function(r) String.Join(" ", cols.Select(Function(c) If(TypeOf r(c) Is Decimal, CDec(r(c)).ToString("0.##"), CStr(r(c)).Trim())))).ToArray()
+    ' Los renglones que muestra la lista, con las columnas pedidas separadas por espacios.
+    Shared Function Renglones(frm As Form, columnas As String) As String()
+        Return Vista(frm).Cast(Of DataRowView).Select(Function(r) String.Join(" ", columnas.Split(" "c).Select(
+            Function(c) If(TypeOf r(c) Is Decimal, CDec(r(c)).ToString("0.##", Globalization.CultureInfo.InvariantCulture), CStr(r(c)).Trim())))).ToArray()
     End Function
 
-    Shared Sub Etiquetas(frm As Form, ParamArray pares() As String)
-        For Each p In pares
-            Dim kv = p.Split("="c)
-            Assert.Equal(kv(0) & "=" & kv(1), kv(0) & "=" & Texto(frm, kv(0)))
-        Next
+    ' Etiquetas de totales: registros, cantidad, venta, cortesías, porcentaje y venta sin cortesías.
+    Shared Sub Totales(frm As Form, intReg As Integer, decCan As Decimal, decImp As Decimal, Optional decAju As Decimal = 0, Optional decPor As Decimal = 0)
+        Assert.Equal({intReg.ToString, Format(decCan, "#,##0"), Format(decImp, "#,##0.00")}, {Texto(frm, "lblReg"), Texto(frm, "lblCan"), Texto(frm, "lblImp")})
+        If frm.Controls.Find("lblAju", True).Length = 0 Then Return
+        Assert.Equal({Format(decAju, "#,##0.00"), Format(decPor, "##0.0"), Format(decImp - decAju, "#,##0.00")}, {Texto(frm, "lblAju"), Texto(frm, "lblPor"), Texto(frm, "lblTot")})
     End Sub
 
-    ' Oprime el botón de la barra y devuelve el texto de la ventana de reportes y su número de renglones.
-    Shared Function Imprimir(frm As Form, boton As String) As (Lineas As String(), Renglones As Integer)
-        Dim lineas As String() = Nothing, intRen As Integer
+    ' Abre la forma modal que muestra la acción y devuelve lo que leer sacó de ella antes de cerrarla.
+    Shared Function Dialogo(Of T As Form)(accion As Action, leer As Func(Of T, Object)) As Object
+        Dim res As Object = Nothing, intEspera = 0
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
-                                 Dim imp = Application.OpenForms.OfType(Of SyteRia.frmAvt_ImpReportes).FirstOrDefault()
-                                 If imp Is Nothing Then Return
+                                 Dim frm = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                 intEspera += 1
+                                 If frm Is Nothing AndAlso intEspera < 100 Then Return
                                  tmr.Stop()
-                                 Dim crv = imp.Controls.OfType(Of CrystalReportViewer).Single()
-                                 lineas = crv.Controls.OfType(Of TextBox).Single().Lines
-                                 intRen = crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count
-                                 imp.Close()
+                                 If frm Is Nothing Then Return
+                                 Try
+                                     res = leer(frm)
+                                 Catch ex As Exception
+                                     res = ex
+                                 End Try
+                                 frm.Close()
                              End Sub
         tmr.Start()
-        CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items(boton).PerformClick()
+        accion()
         tmr.Stop()
-        Return (lineas, intRen)
+        If TypeOf res Is Exception Then Throw New Exception("Dialogo", CType(res, Exception))
+        Return res
+    End Function
+
+    ' Oprime cada botón de impresión o gráfica: la ventana de reportes muestra el reporte esperado con los
+    ' renglones de la lista. Devuelve las líneas de texto de todos.
+    Shared Function Reportes(frm As Form, ParamArray clases() As String) As String()
+        Dim botones = {"ImprimirToolStripButton", "BarrasToolStripButton", "PastelToolStripButton"}, lineas As New List(Of String)
+        For i = 0 To clases.Length - 1
+            Dim r = CType(Dialogo(Of SyteRia.frmAvt_ImpReportes)(Sub() Boton(frm, botones(i)).PerformClick(),
+                Function(imp)
+                    Dim crv = imp.Controls.OfType(Of CrystalReportViewer).Single()
+                    Return Tuple.Create(crv.Controls.OfType(Of TextBox).Single().Lines, crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count)
+                End Function), Tuple(Of String(), Integer))
+            Assert.Equal(clases(i), r.Item1(0))
+            Assert.Equal(Vista(frm).Count, r.Item2)
+            lineas.AddRange(r.Item1)
+        Next
+        Return lineas.ToArray()
     End Function
 
     <Fact>
-    Public Sub Clasificacion()
+    Public Sub Clasificacion_RepartoDeCortesiasPorLocalizacionEImpresion()
         Abrir(Of SyteRia.frmAvt_ConsultarVtaClasif)(28,
             Sub(frm)
-                Console.WriteLine(String.Join(vbLf, Renglones(frm, "aCve", "aDes", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")))
-                Console.WriteLine(String.Join(" ", {"lblReg", "lblCan", "lblImp", "lblAju", "lblPor", "lblTot"}.Select(Function(n) Texto(frm, n))))
+                ' Cada supercategoría cae en la clasificación que AvtLoc_VecSup le da; la cortesía de 25 de la cuenta
+                ' 000011 se reparte entre sus renglones de 200 y 50.
+                Assert.Equal({"ALIMENTOS 2 200 20 180", "BEBIDAS 3 150 5 145", "ALCOHOL 3 300 0 300", "OTROS 0 0 0 0", "VARIOS 0 0 0 0"}, Renglones(frm, "aDes aCan aImp aAju aTot"))
+                Totales(frm, 5, 8, 650, 25, 3.8D)
                 frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                Console.WriteLine(String.Join(vbLf, Renglones(frm, "aCve", "aDes", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")))
-                Console.WriteLine(String.Join(" ", {"lblReg", "lblCan", "lblImp", "lblAju", "lblPor", "lblTot"}.Select(Function(n) Texto(frm, n))))
-                Dim p = Imprimir(frm, "ImprimirToolStripButton")
-                Console.WriteLine(String.Join(vbLf, p.Lineas) & " rows " & p.Renglones)
-                p = Imprimir(frm, "BarrasToolStripButton")
-                Console.WriteLine(String.Join(vbLf, p.Lineas) & " rows " & p.Renglones)
+                Assert.Equal({"0 0", "0 0", "300 100", "0 0", "0 0"}, Renglones(frm, "aImp aPor"))
+                Totales(frm, 5, 3, 300)
+                Assert.Contains("Loc: Loc: 2", Reportes(frm, "cyrVtasPlu", "cyrGrafSub1", "cyrGrafSub2"))
             End Sub)
-    End Sub
-    Shared Sub Dump(frm As Form, ParamArray cols() As String)
-        Console.WriteLine(frm.Text)
-        Console.WriteLine(String.Join(vbLf, Renglones(frm, cols)))
-        Console.WriteLine(String.Join(" ", {"lblReg", "lblCan", "lblCtas", "lblImp", "lblAju", "lblPor", "lblTot"}.Where(Function(n) frm.Controls.Find(n, True).Length > 0).Select(Function(n) n & "=" & Texto(frm, n))))
-    End Sub
-    Shared Sub DumpImp(frm As Form, b As String)
-        Dim p = Imprimir(frm, b)
-        Console.WriteLine(If(p.Lineas Is Nothing, "NO REPORT", String.Join(" | ", p.Lineas)) & " rows " & p.Renglones)
     End Sub
 
     <Fact>
-    Public Sub Horario()
+    Public Sub Horario_VentasYCortesiasPorFranja()
         Abrir(Of SyteRia.frmAvt_ConsultarVtasHorario)(30,
             Sub(frm)
-                Dump(frm, "aCve", "aDes", "aHr1", "aHr2", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")
+                Assert.Equal({"MADRUGADA 0 0 0 0", "MAÑANA 2 100 0 100", "COMIDA 3 250 25 225", "CENA 3 300 0 300", "NOCHE 0 0 0 0"}, Renglones(frm, "aDes aCan aImp aAju aTot"))
+                Totales(frm, 5, 8, 650, 25, 3.8D)
                 frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                Dump(frm, "aCve", "aDes", "aHr1", "aHr2", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")
-                DumpImp(frm, "ImprimirToolStripButton")
-                DumpImp(frm, "BarrasToolStripButton")
-                DumpImp(frm, "PastelToolStripButton")
+                Assert.Equal({"0", "0", "0", "300", "0"}, Renglones(frm, "aImp"))
+                Totales(frm, 5, 3, 300)
+                Dim lineas = Reportes(frm, "cyrVtasHorario", "cyrGrafHorario1", "cyrGrafHorario2")
+                Assert.Contains(lineas, Function(l) l.StartsWith("VtaNet: ") AndAlso CDec(l.Substring(8)) = 300D)
             End Sub)
     End Sub
 
     <Fact>
-    Public Sub Tipo()
+    Public Sub Tipo_CuentasCortesiasYComisionPorTipoDeVenta()
         Abrir(Of SyteRia.frmAvt_ConsultarVtasTipo)(29,
             Sub(frm)
-                Dump(frm, "aCve", "aDes", "aPlu", "aCta", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj", "aCms", "aImpCms")
+                ' Tipo 1: cuentas 000011 (250, cortesía 25) y 000012 (300); tipo 2: 000013. Comisión 5% y 10%.
+                Assert.Equal({"COMEDOR 2 6 550 25 525 26.25", "LLEVAR 1 2 100 0 100 10", "DOMICILIO 0 0 0 0 0 0", "EVENTOS 0 0 0 0 0 0", "OTROS 0 0 0 0 0 0"},
+                             Renglones(frm, "aDes aCta aCan aImp aAju aTot aImpCms"))
+                Totales(frm, 5, 8, 650, 25, 3.8D)
+                Assert.Equal("3", Texto(frm, "lblCtas"))
                 frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                Dump(frm, "aCve", "aDes", "aPlu", "aCta", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj", "aCms", "aImpCms")
-                DumpImp(frm, "ImprimirToolStripButton")
-                DumpImp(frm, "BarrasToolStripButton")
-                DumpImp(frm, "PastelToolStripButton")
+                Assert.Equal({"COMEDOR 1 3 300 15", "LLEVAR 0 0 0 0"}, Renglones(frm, "aDes aCta aCan aImp aImpCms").Take(2))
+                Totales(frm, 5, 3, 300)
+                Assert.Equal("1", Texto(frm, "lblCtas"))
+                Reportes(frm, "cyrVtasPlu1", "cyrGrafPlu1", "cyrGrafPlu2")
             End Sub)
     End Sub
 
     <Fact>
-    Public Sub Rango()
+    Public Sub Rango_HorasYCuentas()
         Abrir(Of SyteRia.frmAvt_ConsultarVtasRangoHrs)(51,
             Sub(frm)
-                Dump(frm, "aPlu", "aNol", "aCan", "aImp", "aPor")
+                Assert.Equal({"10101 2 200", "20101 3 150", "30101 3 300"}, Renglones(frm, "aPlu aCan aImp"))
+                Totales(frm, 3, 8, 650)
+                ' Cambiar una hora apaga la impresión hasta recalcular.
                 frm.Controls.Find("txtHorI", True)(0).Text = "1200"
-                frm.Controls.Find("txtHorF", True)(0).Text = "2359"
-                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("CalcularToolStripButton1").PerformClick()
-                Dump(frm, "aPlu", "aNol", "aCan", "aImp", "aPor")
-                frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                Dump(frm, "aPlu", "aNol", "aCan", "aImp", "aPor")
-                frm.Controls.Find("txtPlu", True)(0).Text = "3"
-                Dump(frm, "aPlu", "aNol", "aCan", "aImp", "aPor")
-                DumpImp(frm, "ImprimirToolStripButton")
-                DumpImp(frm, "BarrasToolStripButton")
-                DumpImp(frm, "PastelToolStripButton")
+                Assert.False(Boton(frm, "ImprimirToolStripButton").Enabled)
+                Boton(frm, "CalcularToolStripButton1").PerformClick()
+                Assert.Equal({"10101 2 200", "20101 1 50", "30101 3 300"}, Renglones(frm, "aPlu aCan aImp"))
+                Totales(frm, 3, 6, 550)
+                frm.Controls.Find("txtLoc", True)(0).Text = "1"
+                Assert.Equal({"10101 2 200", "20101 1 50"}, Renglones(frm, "aPlu aCan aImp"))
+                frm.Controls.Find("txtPlu", True)(0).Text = "2"
+                Assert.Equal({"20101 1 50"}, Renglones(frm, "aPlu aCan aImp"))
+                Totales(frm, 1, 3, 250)
+                Assert.Contains("Rango: Horas: 1200 - 2359", Reportes(frm, "cyrVtasPlu2", "cyrGrafRango1", "cyrGrafRango2"))
+                ' Rango de cuentas: 000012 y 000013.
+                Dim ren = CType(Dialogo(Of SyteRia.frmAvt_ConsultarVtasRangoCtas)(Sub() Boton(frm, "RangoToolStripButton1").PerformClick(),
+                    Function(ctas)
+                        ctas.Controls.Find("txtHorI", True)(0).Text = "000012"
+                        ctas.Controls.Find("txtHorF", True)(0).Text = "000013"
+                        Boton(ctas, "CalcularToolStripButton1").PerformClick()
+                        Return Renglones(ctas, "aPlu aCan aImp")
+                    End Function), String())
+                Assert.Equal({"20101 2 100", "30101 3 300"}, ren)
             End Sub)
     End Sub
 
     <Fact>
-    Public Sub Concurso()
-        For Each c In {1, 2}
+    Public Sub Concurso_PorEmpleadoQueAbreYQueOrdena()
         Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)(54,
             Sub(frm)
-                Dump(frm, "aPos", "aCve", "aNol", "aNoc", "aCan", "aImp", "aPor")
-                frm.Controls.Find("txtPlu", True)(0).Text = "2"
-                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("CalcularToolStripButton").PerformClick()
-                Dump(frm, "aPos", "aCve", "aNol", "aNoc", "aCan", "aImp", "aPor")
-                frm.Controls.Find("txtLoc", True)(0).Text = "1"
-                Dump(frm, "aPos", "aCve", "aNol", "aNoc", "aCan", "aImp", "aPor")
-                DumpImp(frm, "ImprimirToolStripButton")
-                DumpImp(frm, "BarrasToolStripButton")
-                DumpImp(frm, "PastelToolStripButton")
-            End Sub, c)
-        Next
-    End Sub
-    <Fact>
-    Public Sub Vtas()
-        For Each r In {1, 2, 3, 4, 5, 6, 7}
-        Abrir(Of SyteRia.frmAvt_ConsultarVtas)(r,
+                Assert.Equal({"1 0002 ANA LOPEZ 5 400", "2 0001 JUAN PEREZ 3 250"}, Renglones(frm, "aPos aCve aNol aCan aImp"))
+                Totales(frm, 2, 8, 650)
+                ' El plu se escoge en la consulta de plus, buscándolo por nombre.
+                Dim intEnc = CInt(Dialogo(Of SyteRia.frmAvt_ConsultarPlus)(Sub() frm.Controls.Find("txtPlu", True)(0).ContextMenu.MenuItems(0).PerformClick(),
+                    Function(plus)
+                        plus.Controls.Find("txtNombre", True)(0).Text = "REFRES"
+                        Boton(plus, "InsertarToolStripButton1").PerformClick()
+                        Return CType(CType(plus.Controls.Find("grdIns", True)(0), DataGrid).DataSource, DataView).Count
+                    End Function))
+                Assert.Equal(1, intEnc)
+                Assert.Equal("20101", Texto(frm, "txtPlu"))
+                Assert.False(Boton(frm, "ImprimirToolStripButton").Enabled)
+                Boton(frm, "CalcularToolStripButton").PerformClick()
+                Assert.Equal({"1 0002 2 100", "2 0001 1 50"}, Renglones(frm, "aPos aCve aCan aImp"))
+                Totales(frm, 2, 3, 150)
+                Dim lineas = Reportes(frm, "cyrConcVta", "cyrGrafMea1", "cyrGrafMea2")
+                Assert.Contains("NomPlu: REFRESCO", lineas)
+                Assert.Contains("Empleado: EMPLEADO QUE ABRE", lineas)
+            End Sub, 1)
+        Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)(54,
             Sub(frm)
-                Dump(frm, "aCve", "aNom", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")
-                frm.Controls.Find("txtLoc", True)(0).Text = "1"
-                Dump(frm, "aCve", "aNom", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")
-                frm.Controls.Find("txtLoc", True)(0).Text = "3"
-                Dump(frm, "aCve", "aNom", "aCan", "aImp", "aAju", "aTot", "aPor", "aPaj")
+                Assert.Equal({"1 0002 5 350", "2 0001 3 300"}, Renglones(frm, "aPos aCve aCan aImp"))
                 frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                DumpImp(frm, "ImprimirToolStripButton")
-                DumpImp(frm, "BarrasToolStripButton")
-                Console.WriteLine(SyteRia.modRep)
-            End Sub)
+                Assert.Equal({"2 0001 3 300"}, Renglones(frm, "aPos aCve aCan aImp"))
+                Reportes(frm, "cyrConcVta", "cyrGrafMeo1", "cyrGrafMeo2")
+            End Sub, 2)
+    End Sub
+
+    <Fact>
+    Public Sub Ventas_PorGrupoLocalizacionEImpresion()
+        ' modRep: renglones de la localización 2 y reporte; los demás renglones son de la 1.
+        Dim casos As New Dictionary(Of Integer, String()) From {
+            {1, {"cyrVtasPlu", "3 3 300 0 300", "1 2 200 20 180", "2 3 150 5 145"}},
+            {2, {"cyrVtasPlu", "30 3 300 0 300", "10 2 200 20 180", "20 3 150 5 145"}},
+            {3, {"cyrVtasPlu", "301 3 300 0 300", "101 2 200 20 180", "201 3 150 5 145"}},
+            {4, {"cyrVtasPlu", "30101 3 300 0 300", "10101 2 200 20 180", "20101 3 150 5 145"}},
+            {5, {"cyrVtasMesAbr", "0002 ANA LOPEZ 3 300 0 300", "0001 JUAN PEREZ 3 250 25 225", "0002 ANA LOPEZ 2 100 0 100"}},
+            {6, {"cyrVtasMesOrd", "0001 JUAN PEREZ 3 300 0 300", "0002 ANA LOPEZ 5 350 25 325"}},
+            {7, {"cyrVtasHor", "20 3 300 0 300", "09 2 100 0 100", "13 3 250 25 225"}}}
+        For Each c In casos
+            Abrir(Of SyteRia.frmAvt_ConsultarVtas)(c.Key,
+                Sub(frm)
+                    Dim strCol = If(c.Key = 5 OrElse c.Key = 6, "aCve aNom aCan aImp aAju aTot", "aCve aCan aImp aAju aTot")
+                    Assert.Equal(c.Value.Skip(1).OrderBy(Function(x) x), Renglones(frm, strCol).OrderBy(Function(x) x))
+                    Totales(frm, Vista(frm).Count, 8, 650, 25, 3.8D)
+                    frm.Controls.Find("txtLoc", True)(0).Text = "1"
+                    Assert.Equal(c.Value.Skip(2), Renglones(frm, strCol))
+                    Totales(frm, Vista(frm).Count, 5, 350, 25, 7.1D)
+                    frm.Controls.Find("txtLoc", True)(0).Text = "2"
+                    Reportes(frm, c.Value(0), "cyrGrafSup1")
+                    Assert.Equal(c.Key, SyteRia.modRep)
+                    If c.Key <> 1 Then Return
+                    ' Una localización sin ventas deja la lista vacía y los totales en cero.
+                    frm.Controls.Find("txtLoc", True)(0).Text = "3"
+                    Assert.Empty(Renglones(frm, strCol))
+                    Totales(frm, 0, 0, 0)
+                End Sub)
         Next
     End Sub
 End Class
