@@ -446,8 +446,8 @@ Public Class frmAvt_ConsultarVtas
     End Sub
 
     Private Sub BarrasToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarrasToolStripButton.Click
-        ' 8 is the bar chart of these sales.
-        Imprimir_Reporte(8, "Reporte: Gráfica de Barras de ")
+        ' 10 is the bar chart of these sales.
+        Imprimir_Reporte(10, "Reporte: Gráfica de Barras de ")
     End Sub
 
     Private Sub Imprimir_Reporte(ByVal intRepImp As Integer, ByVal strRep As String)

@@ -2,7 +2,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 ' Ventana de reportes. Toma el reporte de modRep, le pasa los renglones de modDataView (27, 77 y 87 también
 ' modDataView2 y modDataView3) y los parámetros que la consulta dejó en Module1, y lo muestra. Sin operador
-' (mMet 1 o 2) lo exporta a PDF y se cierra.
+' (mMet 1 o 2) lo exporta a PDF y se cierra; los cobros en dólares (88) siempre se exportan.
 Public Class frmAvt_ImpReportes
     Inherits System.Windows.Forms.Form
 
@@ -34,12 +34,16 @@ Public Class frmAvt_ImpReportes
             rptReporte.SetParameterValue(parRep.Name, Valor_Parametro(parRep.Name))
         Next
         crvReporte.ReportSource = rptReporte
+        ' Sin operador, y los cobros en dólares (88) que Enviar_Dolares envía, se exportan a PDF.
+        If mMet = 1 OrElse mMet = 2 OrElse modRep = 88 Then
+            Try
+                mArchPdf = Archivo_Pdf()
+                rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, mArchPdf)
+            Catch ex As Exception
+            End Try
+        End If
         Select Case mMet
             Case 1, 2
-                Try
-                    rptReporte.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Archivo_Pdf())
-                Catch ex As Exception
-                End Try
                 Me.Close()
         End Select
     End Sub
@@ -49,12 +53,16 @@ Public Class frmAvt_ImpReportes
             Case 5 : Return New cyrVtasMesAbr
             Case 6 : Return New cyrVtasMesOrd
             Case 7 : Return New cyrVtasHor
-            Case 8 : Return New cyrGrafSup1
+            Case 10 : Return New cyrGrafSup1
             Case 12, 13, 80 : Return New cyrCorrGte
             Case 15 To 22, 88 : Return New cyrPagos
             Case 23 : Return New cyrPagos98
             Case 24 : Return New cyrPagos99
             Case 26 : Return New cyrNotaVenta
+            ' Bandera 18 (no exhibir efectivo neto en auditoría de cuentas y cajeros): el diseño sin él.
+            Case 8 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCta, ReportDocument), New cyrAudCtac)
+            Case 9 : Return New cyrAudCtaMro
+            Case 11 : Return If(Mid(modVecAvt, 18, 1) = "1", CType(New cyrAudCtaCajsc, ReportDocument), New cyrAudCtaCajc)
             Case 27 : Return New cyrVtasEmp
             Case 77 : Return New cyrVtasEmp3
             Case 87 : Return New cyrVtasEmp_E
@@ -80,7 +88,8 @@ Public Class frmAvt_ImpReportes
             Case 57 : Return New cyrEmpleados2
             Case 58 : Return New cyrCxc2e
             Case 59 : Return New cyrCxc2
-            Case 61, 69 : Return New cyrAnticipos
+            Case 61 : Return New cyrCxc2
+            Case 69 : Return New cyrAnticipos
             Case 63 : Return New cyrClientes
             Case 78 : Return New cyrAudDscPlu
             Case Else : Return New cyrLista

@@ -711,84 +711,47 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
 
-    Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpresaToolStripMenuItem.Click
     End Sub
 
 
-    Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSupercategoríaToolStripMenuItem.Click
         modRep = 1
-        Dim frmVta As New frmAvt_ConsultarVtas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
-    Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorCategoríaToolStripMenuItem.Click
         modRep = 2
-        Dim frmVta As New frmAvt_ConsultarVtas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
-    Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSUbcategoríaToolStripMenuItem.Click
         modRep = 3
-        Dim frmVta As New frmAvt_ConsultarVtas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
-    Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorPluToolStripMenuItem1.Click
         modRep = 4
-        Dim frmVta As New frmAvt_ConsultarVtas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
 
-    Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorRangoDeHorasCuentasToolStripMenuItem.Click
         modRep = 51
-        Dim frmVta As New frmAvt_ConsultarVtasRangoHrs
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtasRangoHrs)
     End Sub
 
-    Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
-        modRep = 54
-        modConc = 1
-        Dim frmVta As New frmAvt_ConsultarConcursoDeVentas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+    Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueAbreToolStripMenuItem.Click
+        modRep = 54 : modConc = 1
+        Mostrar_Consulta(New frmAvt_ConsultarConcursoDeVentas)
     End Sub
 
-    Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
-        modRep = 54
-        modConc = 2
-        Dim frmVta As New frmAvt_ConsultarConcursoDeVentas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+    Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueOrdenaToolStripMenuItem.Click
+        modRep = 54 : modConc = 2
+        Mostrar_Consulta(New frmAvt_ConsultarConcursoDeVentas)
     End Sub
 
-    Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpleadoQueAbreToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -801,7 +764,7 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuVtaMesOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuVtaMesOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpleadoQueOrdenaToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -812,60 +775,46 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHoraToolStripMenuItem.Click
         modRep = 7
-        Dim frmVta As New frmAvt_ConsultarVtas
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
-    Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorClasificaciónContableToolStripMenuItem.Click
         modRep = 28
-        Dim frmVta As New frmAvt_ConsultarVtaClasif
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtaClasif)
     End Sub
 
 
-    Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHorarioToolStripMenuItem.Click
         modRep = 30
-        Dim frmVta As New frmAvt_ConsultarVtasHorario
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtasHorario)
     End Sub
 
-    Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Cursor.Current = Cursors.WaitCursor
-
+    Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorTipoToolStripMenuItem.Click
         modRep = 29
-        Dim frmVta As New frmAvt_ConsultarVtasTipo
-        frmVta.ShowDialog()
-
-        Cursor.Current = Cursors.Default
+        Mostrar_Consulta(New frmAvt_ConsultarVtasTipo)
     End Sub
 
-    Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AUditoríaDeCuentasToolStripMenuItem.Click
+        modRep = 8
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
-    Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudMes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorMeseroToolStripMenuItem.Click
+        modRep = 9
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
-    Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorCajeroToolStripMenuItem.Click
+        modRep = 11
+        Mostrar_Consulta(New frmAvt_ConsultarNota2)
     End Sub
 
     Private Sub mnuAudNot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub mnuAudNot2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudNot2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuditoríaPorNotaToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -877,35 +826,62 @@ Partial Public Class frmAvt_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuAudCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelacionesPorMeseroToolStripMenuItem.Click
+        modRep = 12
+        Mostrar_Consulta(New frmAvt_ConsultarCanc)
     End Sub
 
-    Private Sub mnuAudCanGte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudCanGte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelacionesPorCajeroToolStripMenuItem.Click
+        modRep = 13
+        Mostrar_Consulta(New frmAvt_ConsultarCanc)
     End Sub
 
-    Private Sub mnuAudPluCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAudPluCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlusCanceladosToolStripMenuItem.Click
+        modRep = 14
+        Mostrar_Consulta(New frmAvt_ConsultarPluCanc)
     End Sub
 
-    Private Sub mnuPagTod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPagTod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TodasLasformasDePagoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 15
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag91_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag91_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EfectivoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 16
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
 
-    Private Sub mnuPag92_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag92_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TarjetasDeCréditoToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 17
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag93_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag93_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CréditosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 18
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag94_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag94_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CortesíasYDescuentosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 19
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag95_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag95_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 20
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
-    Private Sub mnuPag96_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPag96_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PuntosToolStripMenuItem.Click
+        mTipRep = 0
+        modRep = 21
+        Mostrar_Consulta(New frmAvt_ConsultarPagos)
     End Sub
 
 
