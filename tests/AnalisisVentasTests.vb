@@ -6,10 +6,11 @@ Imports CrystalDecisions.Windows.Forms
 ' venta instalada: dos cuentas en la localización 1 y una en la 2; la 3 no tiene ventas.
 <Collection("SqlServer")>
 Public Class AnalisisVentasTests
-    Shared cs As String
+    Shared cs, csSeg As String
 
     Sub New(fx As SqlServerFixture)
         If cs IsNot Nothing Then Return
+        csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
         cs = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
         Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(cs)
         Dim lst As New List(Of String) From {
@@ -49,43 +50,9 @@ Public Class AnalisisVentasTests
         End Using
     End Sub
 
-    ' Deja Module1 como lo deja el menú al abrir una consulta, con los parámetros de AvtPrm.
-    Shared Sub Modulo(intRep As Integer, Optional intConc As Integer = 0)
-        SyteRia.modstrcnnBDAvt = cs : SyteRia.modstrCnnBDSEG = cs
-        SyteRia.mMet = 0 : SyteRia.modRep = intRep : SyteRia.modConc = intConc
-        Using c As New SqlConnection(cs)
-            c.Open()
-            Using r = New SqlCommand("SELECT * FROM AvtPrm", c).ExecuteReader()
-                r.Read()
-                SyteRia.modVecAvt = r.GetString(7) : SyteRia.modNumLoc = r.GetString(8).Trim : SyteRia.modNomLoc = r.GetString(9)
-            End Using
-        End Using
-        SyteRia.modDatVenta = New Date(2026, 12, 14)
-        SyteRia.modEmp0 = "EMPRESA" : SyteRia.modDom0 = "" : SyteRia.modCol0 = "" : SyteRia.modCiu0 = "" : SyteRia.modRfc0 = ""
-    End Sub
-
-    ' Muestra la forma; todo cuadro de mensaje que aparezca se cierra y hace fallar la prueba.
-    Shared Sub Abrir(Of T As {Form, New})(intRep As Integer, accion As Action(Of T), Optional intConc As Integer = 0)
-        Modulo(intRep, intConc)
-        Dim mensajes As New List(Of String)
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name.Contains("MessageBox")).ToList()
-                                     mensajes.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(x) x.Text)))
-                                     f.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            Using frm As New T
-                frm.Show()
-                Application.DoEvents()
-                accion(frm)
-            End Using
-        Finally
-            tmr.Stop()
-        End Try
-        Assert.Empty(mensajes)
+    ' Da clic a la opción del menú principal (detrás de la licencia) y aplica la acción a la forma que abre.
+    Shared Sub Abrir(Of T As Form)(strOpcion As String, accion As Action(Of T))
+        MenuPrueba.Abrir(MenuPrueba.Menu(cs, csSeg), strOpcion, accion)
     End Sub
 
     Shared Function Texto(frm As Form, nombre As String) As String
@@ -113,50 +80,28 @@ Public Class AnalisisVentasTests
         Assert.Equal({Format(decAju, "#,##0.00"), Format(decPor, "##0.0"), Format(decImp - decAju, "#,##0.00")}, {Texto(frm, "lblAju"), Texto(frm, "lblPor"), Texto(frm, "lblTot")})
     End Sub
 
-    ' Abre la forma modal que muestra la acción y devuelve lo que leer sacó de ella antes de cerrarla.
-    Shared Function Dialogo(Of T As Form)(accion As Action, leer As Func(Of T, Object)) As Object
-        Dim res As Object = Nothing, intEspera = 0
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frm = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                 intEspera += 1
-                                 If frm Is Nothing AndAlso intEspera < 100 Then Return
-                                 tmr.Stop()
-                                 If frm Is Nothing Then Return
-                                 Try
-                                     res = leer(frm)
-                                 Catch ex As Exception
-                                     res = ex
-                                 End Try
-                                 frm.Close()
-                             End Sub
-        tmr.Start()
-        accion()
-        tmr.Stop()
-        If TypeOf res Is Exception Then Throw New Exception("Dialogo", CType(res, Exception))
-        Return res
-    End Function
-
     ' Oprime cada botón de impresión o gráfica: la ventana de reportes muestra el reporte esperado con los
     ' renglones de la lista. Devuelve las líneas de texto de todos.
     Shared Function Reportes(frm As Form, ParamArray clases() As String) As String()
         Dim botones = {"ImprimirToolStripButton", "BarrasToolStripButton", "PastelToolStripButton"}, lineas As New List(Of String)
         For i = 0 To clases.Length - 1
-            Dim r = CType(Dialogo(Of SyteRia.frmAvt_ImpReportes)(Sub() Boton(frm, botones(i)).PerformClick(),
-                Function(imp)
+            Dim intRen As Integer, strLin As String() = Nothing
+            MenuPrueba.Esperar(Of SyteRia.frmAvt_ImpReportes)(
+                Sub(imp)
                     Dim crv = imp.Controls.OfType(Of CrystalReportViewer).Single()
-                    Return Tuple.Create(crv.Controls.OfType(Of TextBox).Single().Lines, crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count)
-                End Function), Tuple(Of String(), Integer))
-            Assert.Equal(clases(i), r.Item1(0))
-            Assert.Equal(Vista(frm).Count, r.Item2)
-            lineas.AddRange(r.Item1)
+                    strLin = crv.Controls.OfType(Of TextBox).Single().Lines
+                    intRen = crv.Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single().Rows.Count
+                End Sub, Sub() Boton(frm, botones(i)).PerformClick())
+            Assert.Equal(clases(i), strLin(0))
+            Assert.Equal(Vista(frm).Count, intRen)
+            lineas.AddRange(strLin)
         Next
         Return lineas.ToArray()
     End Function
 
     <Fact>
     Public Sub Clasificacion_RepartoDeCortesiasPorLocalizacionEImpresion()
-        Abrir(Of SyteRia.frmAvt_ConsultarVtaClasif)(28,
+        Abrir(Of SyteRia.frmAvt_ConsultarVtaClasif)("VentasPorClasificaciónContableToolStripMenuItem",
             Sub(frm)
                 ' Cada supercategoría cae en la clasificación que AvtLoc_VecSup le da; la cortesía de 25 de la cuenta
                 ' 000011 se reparte entre sus renglones de 200 y 50.
@@ -171,7 +116,7 @@ Public Class AnalisisVentasTests
 
     <Fact>
     Public Sub Horario_VentasYCortesiasPorFranja()
-        Abrir(Of SyteRia.frmAvt_ConsultarVtasHorario)(30,
+        Abrir(Of SyteRia.frmAvt_ConsultarVtasHorario)("VentasPorHorarioToolStripMenuItem",
             Sub(frm)
                 Assert.Equal({"MADRUGADA 0 0 0 0", "MAÑANA 2 100 0 100", "COMIDA 3 250 25 225", "CENA 3 300 0 300", "NOCHE 0 0 0 0"}, Renglones(frm, "aDes aCan aImp aAju aTot"))
                 Totales(frm, 5, 8, 650, 25, 3.8D)
@@ -185,7 +130,7 @@ Public Class AnalisisVentasTests
 
     <Fact>
     Public Sub Tipo_CuentasCortesiasYComisionPorTipoDeVenta()
-        Abrir(Of SyteRia.frmAvt_ConsultarVtasTipo)(29,
+        Abrir(Of SyteRia.frmAvt_ConsultarVtasTipo)("VentasPorTipoToolStripMenuItem",
             Sub(frm)
                 ' Tipo 1: cuentas 000011 (250, cortesía 25) y 000012 (300); tipo 2: 000013. Comisión 5% y 10%.
                 Assert.Equal({"COMEDOR 2 6 550 25 525 26.25", "LLEVAR 1 2 100 0 100 10", "DOMICILIO 0 0 0 0 0 0", "EVENTOS 0 0 0 0 0 0", "OTROS 0 0 0 0 0 0"},
@@ -202,7 +147,7 @@ Public Class AnalisisVentasTests
 
     <Fact>
     Public Sub Rango_HorasYCuentas()
-        Abrir(Of SyteRia.frmAvt_ConsultarVtasRangoHrs)(51,
+        Abrir(Of SyteRia.frmAvt_ConsultarVtasRangoHrs)("PorRangoDeHorasCuentasToolStripMenuItem",
             Sub(frm)
                 Assert.Equal({"10101 2 200", "20101 3 150", "30101 3 300"}, Renglones(frm, "aPlu aCan aImp"))
                 Totales(frm, 3, 8, 650)
@@ -219,30 +164,30 @@ Public Class AnalisisVentasTests
                 Totales(frm, 1, 3, 250)
                 Assert.Contains("Rango: Horas: 1200 - 2359", Reportes(frm, "cyrVtasPlu2", "cyrGrafRango1", "cyrGrafRango2"))
                 ' Rango de cuentas: 000012 y 000013.
-                Dim ren = CType(Dialogo(Of SyteRia.frmAvt_ConsultarVtasRangoCtas)(Sub() Boton(frm, "RangoToolStripButton1").PerformClick(),
-                    Function(ctas)
+                MenuPrueba.Esperar(Of SyteRia.frmAvt_ConsultarVtasRangoCtas)(
+                    Sub(ctas)
                         ctas.Controls.Find("txtHorI", True)(0).Text = "000012"
                         ctas.Controls.Find("txtHorF", True)(0).Text = "000013"
                         Boton(ctas, "CalcularToolStripButton1").PerformClick()
-                        Return Renglones(ctas, "aPlu aCan aImp")
-                    End Function), String())
-                Assert.Equal({"20101 2 100", "30101 3 300"}, ren)
+                        Assert.Equal({"20101 2 100", "30101 3 300"}, Renglones(ctas, "aPlu aCan aImp"))
+                    End Sub, Sub() Boton(frm, "RangoToolStripButton1").PerformClick())
             End Sub)
     End Sub
 
     <Fact>
     Public Sub Concurso_PorEmpleadoQueAbreYQueOrdena()
-        Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)(54,
+        Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)("PorEmpleadoQueAbreToolStripMenuItem",
             Sub(frm)
                 Assert.Equal({"1 0002 ANA LOPEZ 5 400", "2 0001 JUAN PEREZ 3 250"}, Renglones(frm, "aPos aCve aNol aCan aImp"))
                 Totales(frm, 2, 8, 650)
                 ' El plu se escoge en la consulta de plus, buscándolo por nombre.
-                Dim intEnc = CInt(Dialogo(Of SyteRia.frmAvt_ConsultarPlus)(Sub() frm.Controls.Find("txtPlu", True)(0).ContextMenu.MenuItems(0).PerformClick(),
-                    Function(plus)
+                Dim intEnc As Integer
+                MenuPrueba.Esperar(Of SyteRia.frmAvt_ConsultarPlus)(
+                    Sub(plus)
                         plus.Controls.Find("txtNombre", True)(0).Text = "REFRES"
+                        intEnc = CType(CType(plus.Controls.Find("grdIns", True)(0), DataGrid).DataSource, DataView).Count
                         Boton(plus, "InsertarToolStripButton1").PerformClick()
-                        Return CType(CType(plus.Controls.Find("grdIns", True)(0), DataGrid).DataSource, DataView).Count
-                    End Function))
+                    End Sub, Sub() frm.Controls.Find("txtPlu", True)(0).ContextMenu.MenuItems(0).PerformClick())
                 Assert.Equal(1, intEnc)
                 Assert.Equal("20101", Texto(frm, "txtPlu"))
                 Assert.False(Boton(frm, "ImprimirToolStripButton").Enabled)
@@ -252,14 +197,14 @@ Public Class AnalisisVentasTests
                 Dim lineas = Reportes(frm, "cyrConcVta", "cyrGrafMea1", "cyrGrafMea2")
                 Assert.Contains("NomPlu: REFRESCO", lineas)
                 Assert.Contains("Empleado: EMPLEADO QUE ABRE", lineas)
-            End Sub, 1)
-        Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)(54,
+            End Sub)
+        Abrir(Of SyteRia.frmAvt_ConsultarConcursoDeVentas)("PorEmpleadoQueOrdenaToolStripMenuItem",
             Sub(frm)
                 Assert.Equal({"1 0002 5 350", "2 0001 3 300"}, Renglones(frm, "aPos aCve aCan aImp"))
                 frm.Controls.Find("txtLoc", True)(0).Text = "2"
                 Assert.Equal({"2 0001 3 300"}, Renglones(frm, "aPos aCve aCan aImp"))
                 Reportes(frm, "cyrConcVta", "cyrGrafMeo1", "cyrGrafMeo2")
-            End Sub, 2)
+            End Sub)
     End Sub
 
     <Fact>
@@ -273,8 +218,10 @@ Public Class AnalisisVentasTests
             {5, {"cyrVtasMesAbr", "0002 ANA LOPEZ 3 300 0 300", "0001 JUAN PEREZ 3 250 25 225", "0002 ANA LOPEZ 2 100 0 100"}},
             {6, {"cyrVtasMesOrd", "0001 JUAN PEREZ 3 300 0 300", "0002 ANA LOPEZ 5 350 25 325"}},
             {7, {"cyrVtasHor", "20 3 300 0 300", "09 2 100 0 100", "13 3 250 25 225"}}}
+        Dim opciones = {"", "VentasPorSupercategoríaToolStripMenuItem", "VentasPorCategoríaToolStripMenuItem", "VentasPorSUbcategoríaToolStripMenuItem",
+                        "VentasPorPluToolStripMenuItem1", "VentasPorEmpleadoQueAbreToolStripMenuItem", "VentasPorEmpleadoQueOrdenaToolStripMenuItem", "VentasPorHoraToolStripMenuItem"}
         For Each c In casos
-            Abrir(Of SyteRia.frmAvt_ConsultarVtas)(c.Key,
+            Abrir(Of SyteRia.frmAvt_ConsultarVtas)(opciones(c.Key),
                 Sub(frm)
                     Dim strCol = If(c.Key = 5 OrElse c.Key = 6, "aCve aNom aCan aImp aAju aTot", "aCve aCan aImp aAju aTot")
                     Assert.Equal(c.Value.Skip(1).OrderBy(Function(x) x), Renglones(frm, strCol).OrderBy(Function(x) x))
