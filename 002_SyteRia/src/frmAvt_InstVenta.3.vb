@@ -21,7 +21,7 @@ Partial Public Class frmAvt_InstVenta
         Crear_Catalogo_plus()
         Alta_Empleados()
 
-        strArch = "C:\SierraDocs\Varios\ResultadoAvt.csv"
+        strArch = Mid(CurDir(), 1, 2) & "\SierraDocs\Varios\ResultadoAvt.csv"
         Try
             ' The error for a missing file is ignored so the result file always starts empty.
             Kill(strArch)

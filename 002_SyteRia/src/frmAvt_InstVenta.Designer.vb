@@ -322,7 +322,7 @@ Partial Class frmAvt_InstVenta
     Private strNoc As String
     Private strNolPlu As String
     Private strNocPlu As String
-    Private strPathPos As String = "\Pos"
+    Private strPathPos As String = Mid(CurDir(), 1, 2) & "\POS"
     Private strCveAnv As String
     Private strNumPluX As String
     Private strComent As String

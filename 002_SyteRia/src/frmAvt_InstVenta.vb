@@ -465,8 +465,8 @@ Partial Public Class frmAvt_InstVenta
         ChDir(strPathPos)
 
         Try
-            ' Kill uses names relative to strPathPos. The copies use \POS on the same drive. Both
-            ' point at the same files only when strPathPos is that root \POS folder.
+            ' Kill uses names relative to strPathPos, the \POS folder on the current drive that the
+            ' copies use too.
             Kill("BakPOS-B")
         Catch ex As Exception
         End Try
