@@ -12,6 +12,8 @@ Partial Public Class frmAvt_InstVenta
 #Region " Reg_CtaAbi "
     Private Sub Reg_CtaAbi()
         Exhibe_Ctas()
+        ' Mono moves the current row only on a grid whose window exists; the hidden grid gets it here.
+        grdCta.Handle.ToString()
         intMax = davCta.Count
         Parametros_ProgressBar()
         If davCta.Count > 0 Then

@@ -1,0 +1,167 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+
+' Instalar venta (frmAvt_InstVenta, POS Argus): el respaldo del día que deja el POS (stand-in stubs/Pos) se
+' instala en BDAvt. La unidad C: de la máquina es /C: ahí quedan TrfAvt, POS, BDrive\ZBack y SierraDocs.
+<Collection("SqlServer")>
+Public Class InstVentaTests
+    ReadOnly fx As SqlServerFixture
+    Shared cs As String
+    Const Unidad As String = "/C"
+
+    Const Dia As String = "
+EMPRESA|TAQUERIA DEMO SA|AV. JUAREZ 100|CENTRO|MONTERREY NL
+EMPLEADO|0001|JUAN PEREZ LOPEZ|JUAN
+EMPLEADO|0002|ANA GARCIA RUIZ|ANA
+PLU|11101|TACOS AL PASTOR ORDEN|TACOS PASTOR|50.00|0001
+PLU|11102|GRINGA DE SIRLOIN|GRINGA|65.00|0001
+PLU|12101|AGUA DE HORCHATA|HORCHATA|25.00|0002
+PLU|91101|EFECTIVO|EFECTIVO|0|0009
+PLU|92101|TARJETA VISA|VISA|0|0009
+CUENTA|000011|1330|01|0001|2
+LINEA|11101|2|100.00
+LINEA|12101|2|50.00
+CANCELA|11102|1|65.00|0002
+PAGO|91101|200.00|15.00
+CUENTA|000012|1405|01|0002|1
+LINEA|11102|1|65.00
+PAGO|92101|65.00"
+
+    Sub New(f As SqlServerFixture)
+        fx = f
+        If cs Is Nothing Then
+            cs = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
+            Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(cs)
+            Sql("UPDATE AvtLoc SET AvtLoc_Url = NULL")
+        End If
+        ' La máquina como la deja la instalación: carpetas, utilerías del POS en TrfAvt y su SNC_Export.
+        For Each d In {"TrfAvt", "POS", "BDrive", "SierraDocs"}
+            If Directory.Exists(Path.Combine(Unidad, d)) Then Directory.Delete(Path.Combine(Unidad, d), True)
+        Next
+        For Each d In {"TrfAvt", "POS", "BDrive/ZBack", "SierraDocs/Varios"}
+            Directory.CreateDirectory(Path.Combine(Unidad, d))
+        Next
+        File.WriteAllText(Unidad & "/TrfAvt/Pos2Asc.exe", "") : File.WriteAllText(Unidad & "/TrfAvt/posb", "")
+        File.Copy(Stub("SNC_Export"), Unidad & "/TrfAvt/SNC_Export.exe")
+        ChDir(Unidad)
+        SyteRia.modstrcnnBDAvt = cs : SyteRia.modstrCnnBDSEG = cs : SyteRia.mUrlSku = "127.0.0.1," & fx.Port
+        SyteRia.mstrPathAvt = Unidad & "\TrfAvt" : SyteRia.modNumLoc = "1" : SyteRia.modNomLoc = "LOCAL 1"
+        SyteRia.modPathVentaStd = Unidad & "\BDrive\ZBack" : SyteRia.modPathVentaStd2 = "/BDrive/ZBack"
+        ' Bandera 8: el POS no deja SALES para validar (el PLUtoCSV.csv se hace después de validar).
+        SyteRia.modVecAvt = "0000000100000000000000000000000000000000"
+        SyteRia.modDatVenta = New Date(2026, 12, 1) : SyteRia.mFechaReporte = Nothing
+        ' Lo que el menú lee de AvtPrm al arrancar.
+        SyteRia.modDecIvaPc = 16D : SyteRia.modIvaPc = "1"
+    End Sub
+
+    Shared Function Stub(nombre As String) As String
+        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not Directory.Exists(Path.Combine(d.FullName, "stubs", nombre))
+            d = d.Parent
+        End While
+        Return Path.Combine(d.FullName, "stubs", nombre, "bin", "Debug", nombre & ".exe")
+    End Function
+
+    ' El POS de prueba escribe el respaldo BK<MMdd><yyyy>.zip del día en la carpeta de ventas.
+    Shared Sub Respaldo(fecha As Date)
+        Dim txt = Path.Combine(Unidad, "venta.txt")
+        File.WriteAllText(txt, "FECHA|" & fecha.ToString("yyyy-MM-dd") & Dia)
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & Stub("Pos") & """ " & txt & " " & Unidad & "/BDrive/ZBack") With {.UseShellExecute = False})
+            Assert.True(p.WaitForExit(60000))
+            Assert.Equal(0, p.ExitCode)
+        End Using
+    End Sub
+
+    Shared Sub Sql(strSql As String)
+        Using c As New SqlConnection(cs)
+            c.Open()
+            Call New SqlCommand(strSql, c).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Shared Function Valor(strSql As String) As Object
+        Using c As New SqlConnection(cs)
+            c.Open()
+            Return New SqlCommand(strSql, c).ExecuteScalar()
+        End Using
+    End Function
+
+    ' Abre la forma (mMet 0), escoge el día y oprime Iniciar; contesta y devuelve los mensajes que muestre.
+    Shared Function Instalar(fecha As Date) As List(Of String)
+        SyteRia.mMet = 0
+        Dim mensajes As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                     Dim campo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                     mensajes.Add(f.Text & ": " & CStr(campo.GetValue(f)))
+                                     f.Close()
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            Using frm As New SyteRia.frmAvt_InstVenta
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = fecha
+                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
+                Application.DoEvents()
+            End Using
+        Finally
+            tmr.Stop()
+        End Try
+        Return mensajes
+    End Function
+
+    <Fact>
+    Public Sub Iniciar_InstalaElDiaDelRespaldo()
+        Respaldo(New Date(2026, 12, 14))
+        Dim mensajes = Instalar(New Date(2026, 12, 14))
+        Assert.Equal({"Satus: Venta del dia " & New Date(2026, 12, 14).ToShortDateString & " instalada"}, mensajes)
+        ' Cuentas con su cargo (suma de lo no cancelado), renglones, pagos, cancelación, empleados y catálogo.
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
+        Assert.Equal(150D, CDec(Valor("SELECT AvtCta_Car FROM AvtCta WHERE AvtCta_Cta = '000011'")))
+        Assert.Equal(215D, CDec(Valor("SELECT SUM(AvtCta_Car) FROM AvtCta")))
+        Assert.Equal(2, CInt(Valor("SELECT AvtCta_Per FROM AvtCta WHERE AvtCta_Cta = '000011'")))
+        Assert.Equal("000001", CStr(Valor("SELECT AvtCta_Fol FROM AvtCta WHERE AvtCta_Cta = '000011'")).Trim)
+        Assert.Equal(5, CInt(Valor("SELECT COUNT(*) FROM AvtPlu")))
+        Assert.Equal(6, CInt(Valor("SELECT COUNT(*) FROM AvtPlus")))
+        Assert.Equal(265D, CDec(Valor("SELECT SUM(aImp) FROM vwPagos")))
+        Assert.Equal(15D, CDec(Valor("SELECT SUM(aPro) FROM vwPagos")))
+        Assert.Equal("11102", CStr(Valor("SELECT AvtVod_Plu FROM AvtVod")).Trim)
+        Assert.Equal("TACOS AL PASTOR ORDEN", CStr(Valor("SELECT AvtPlu_Nol FROM AvtPlu WHERE AvtPlu_Plu = '11101'")).Trim)
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtEmp")))
+        Assert.Equal(3, CInt(Valor("SELECT COUNT(*) FROM AvtCat")))
+        Assert.Equal(5, CInt(Valor("SELECT COUNT(*) FROM AvtCpc")))
+        Assert.Equal(65D, CDec(Valor("SELECT AvtCpc_Pr1 FROM AvtCpc WHERE AvtCpc_Plu = '11102'")))
+        Assert.Equal(8, CInt(Valor("SELECT COUNT(*) FROM AvtOr1")))
+        ' Parámetros y encabezado del POS-B.
+        Assert.Equal(New Date(2026, 12, 14), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+        Assert.Equal("TAQUERIA DEMO SA", SyteRia.modEmp1)
+        Assert.Equal(New Date(2026, 12, 14), SyteRia.modDatVenta)
+    End Sub
+
+    <Fact>
+    Public Sub SinRespaldo_AvisaYNoInstalaNada()
+        Sql("UPDATE AvtPrm SET AvtPrm_UltFec = '20261201'")
+        Dim ctas = CInt(Valor("SELECT COUNT(*) FROM AvtCta"))
+        Dim mensajes = Instalar(New Date(2026, 12, 10))
+        Assert.Single(mensajes)
+        Assert.StartsWith("Venta no instalada...: Error al instalar día " & New Date(2026, 12, 10).ToShortDateString, mensajes(0))
+        Assert.Equal(ctas, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
+        Assert.Equal(New Date(2026, 12, 1), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+    End Sub
+
+    <Fact>
+    Public Sub Desatendido_InstalaAyerYCierra()
+        Respaldo(Today.AddDays(-1))
+        SyteRia.mMet = 1
+        Using frm As New SyteRia.frmAvt_InstVenta
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(frm.IsDisposed)
+        End Using
+        Assert.Equal(Today.AddDays(-1), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
+    End Sub
+End Class
