@@ -35,7 +35,7 @@ PAGO|92101|65.00"
             Sql("UPDATE AvtLoc SET AvtLoc_Url = NULL")
         End If
         ' La máquina como la deja la instalación: carpetas, utilerías del POS en TrfAvt y su SNC_Export.
-        For Each d In {"TrfAvt", "POS", "BDrive", "SierraDocs"}
+        For Each d In {"TrfAvt", "POS", "BDrive", "SierraDocs", "Servidor", "Archivos"}
             If Directory.Exists(Path.Combine(Unidad, d)) Then Directory.Delete(Path.Combine(Unidad, d), True)
         Next
         For Each d In {"TrfAvt", "POS", "BDrive/ZBack", "SierraDocs/Varios"}
@@ -63,10 +63,10 @@ PAGO|92101|65.00"
     End Function
 
     ' El POS de prueba escribe el respaldo BK<MMdd><yyyy>.zip del día en la carpeta de ventas.
-    Shared Sub Respaldo(fecha As Date)
+    Shared Sub Respaldo(fecha As Date, Optional carpeta As String = "/BDrive/ZBack")
         Dim txt = Path.Combine(Unidad, "venta.txt")
         File.WriteAllText(txt, "FECHA|" & fecha.ToString("yyyy-MM-dd") & Dia)
-        Using p = Process.Start(New ProcessStartInfo("mono", """" & Stub("Pos") & """ " & txt & " " & Unidad & "/BDrive/ZBack") With {.UseShellExecute = False})
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & Stub("Pos") & """ " & txt & " " & Unidad & carpeta) With {.UseShellExecute = False})
             Assert.True(p.WaitForExit(60000))
             Assert.Equal(0, p.ExitCode)
         End Using
@@ -150,6 +150,45 @@ PAGO|92101|65.00"
         Assert.StartsWith("Venta no instalada...: Error al instalar día " & New Date(2026, 12, 10).ToShortDateString, mensajes(0))
         Assert.Equal(ctas, CInt(Valor("SELECT COUNT(*) FROM AvtCta")))
         Assert.Equal(New Date(2026, 12, 1), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+    End Sub
+
+    <Fact>
+    Public Sub SinRespaldoEnLaCarpeta_LoDescargaDeLaUrlDeLaLocalizacion()
+        ' Un servidor web en esta máquina sirve su carpeta de ventas; TrfHtp.exe queda donde lo instala la instalación.
+        Respaldo(New Date(2026, 12, 12), "/Servidor/BDrive/ZBack")
+        Dim utilerias = Unidad & "/Archivos/Utilerias SIERRA/Utilerias de Base de Datos SQL"
+        Directory.CreateDirectory(utilerias)
+        File.Copy(Stub("TrfHtp"), utilerias & "/TrfHtp.exe", True)
+        Environment.SetEnvironmentVariable("programfiles", Unidad & "/Archivos")
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start() : Dim puerto = CType(l.LocalEndpoint, Net.IPEndPoint).Port : l.Stop()
+        Dim web As New Net.HttpListener
+        web.Prefixes.Add("http://127.0.0.1:" & puerto & "/")
+        web.Start()
+        Dim t As New Threading.Thread(Sub()
+                                          Try
+                                              Dim ctx = web.GetContext()
+                                              Dim f = Unidad & "/Servidor" & ctx.Request.Url.AbsolutePath
+                                              If File.Exists(f) Then
+                                                  Dim b = File.ReadAllBytes(f)
+                                                  ctx.Response.OutputStream.Write(b, 0, b.Length)
+                                              Else
+                                                  ctx.Response.StatusCode = 404
+                                              End If
+                                              ctx.Response.Close()
+                                          Catch ex As Exception
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+        Sql("UPDATE AvtLoc SET AvtLoc_Url = 'http://127.0.0.1:" & puerto & "'")
+        Try
+            Assert.Equal({"Satus: Venta del dia " & New Date(2026, 12, 12).ToShortDateString & " instalada"}, Instalar(New Date(2026, 12, 12)))
+            Assert.Equal(New Date(2026, 12, 12), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
+            Assert.Equal(215D, CDec(Valor("SELECT SUM(AvtCta_Car) FROM AvtCta")))
+        Finally
+            Sql("UPDATE AvtLoc SET AvtLoc_Url = NULL")
+            web.Close()
+        End Try
     End Sub
 
     <Fact>
