@@ -423,7 +423,7 @@ Partial Class frmAvt_InstVenta
     Private bolExisteBDSku As Boolean
     Private strVacio As String = ""
     Private RegPosb As frmAvt_InstVenta.POSB
-    Private RegPosb2 As frmAvt_InstVenta.POSB2
+    Private RegPosb2 As POSB2
     Private strRegistro As String = New String(" "c, 256)
     Private bolErrFol As Boolean = False
     Private strBDSku As String
