@@ -23,6 +23,7 @@ LINEA|11101|2|100.00
 LINEA|12101|2|50.00
 CANCELA|11102|1|65.00|0002
 PAGO|91101|200.00|15.00
+ORDEN|0015|1|1335|1350|1352
 CUENTA|000012|1405|01|0002|1
 LINEA|11102|1|65.00
 PAGO|92101|65.00"
@@ -86,6 +87,16 @@ PAGO|92101|65.00"
         End Using
     End Function
 
+    Shared Function Fila(strSql As String) As String()
+        Using c As New SqlConnection(cs)
+            c.Open()
+            Using r = New SqlCommand(strSql, c).ExecuteReader()
+                r.Read()
+                Return Enumerable.Range(0, r.FieldCount).Select(Function(i) CStr(r(i)).Trim).ToArray
+            End Using
+        End Using
+    End Function
+
     ' Abre la forma (mMet 0), escoge el día y oprime Iniciar; contesta y devuelve los mensajes que muestre.
     Shared Function Instalar(fecha As Date) As List(Of String)
         SyteRia.mMet = 0
@@ -134,7 +145,8 @@ PAGO|92101|65.00"
         Assert.Equal(3, CInt(Valor("SELECT COUNT(*) FROM AvtCat")))
         Assert.Equal(5, CInt(Valor("SELECT COUNT(*) FROM AvtCpc")))
         Assert.Equal(65D, CDec(Valor("SELECT AvtCpc_Pr1 FROM AvtCpc WHERE AvtCpc_Plu = '11102'")))
-        Assert.Equal(8, CInt(Valor("SELECT COUNT(*) FROM AvtOr1")))
+        Assert.Equal(9, CInt(Valor("SELECT COUNT(*) FROM AvtOr1")))
+        Assert.Equal({"0015", "348", "1", "1335", "1350", "1352", "1"}, Fila("SELECT * FROM AvtEys"))
         ' Parámetros y encabezado del POS-B.
         Assert.Equal(New Date(2026, 12, 14), CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
         Assert.Equal("TAQUERIA DEMO SA", SyteRia.modEmp1)

@@ -15,6 +15,7 @@
 '   LINEA|11101|2|50.00                                      (PLU, quantity, amount) of the last account
 '   CANCELA|11101|1|25.00|0002                               (a voided line and the manager who voided it)
 '   PAGO|91101|60.00|5.00                                    (payment PLU, amount, tip)
+'   ORDEN|0015|1|1335|1350|1352                              (order number, pick-up point, in, out, delivered)
 Imports System.Globalization
 Imports System.IO.Compression
 Imports System.Text
@@ -45,7 +46,7 @@ Module Pos
                 Case "CUENTA"
                     cuentas.Add(New Cuenta With {.Cta = c(1).Trim, .Hor = c(2).Trim, .Pos = c(3).Trim, .Mea = c(4).Trim,
                                                  .Per = CInt(c(5)), .Folio = cuentas.Count + 1})
-                Case "LINEA", "CANCELA", "PAGO" : cuentas.Last.Lineas.Add(c)
+                Case "LINEA", "CANCELA", "PAGO", "ORDEN" : cuentas.Last.Lineas.Add(c)
                 Case Else : Throw New InvalidDataException("Registro desconocido: " & linea)
             End Select
         Next
@@ -73,8 +74,9 @@ Module Pos
         Return 0
     End Function
 
-    ' One line per account (type 0), then one per item, void or payment (type 1). Each line's key is the
-    ' series in column 16 and its number in columns 1-4; items point at their account's key in 117-121.
+    ' One line per account (type 0), then one per item, void or payment (type 1) and one per order's times
+    ' (type 2). Each line's key is the series in column 16 and its number in columns 1-4; items point at
+    ' their account's key in 117-121.
     Function Order1(fecha As Date, cuentas As List(Of Cuenta), plus As List(Of String())) As String
         Dim sb As New StringBuilder, num = 0
         Dim noc = plus.ToDictionary(Function(p) p(1).Trim, Function(p) p(3).Trim)
@@ -93,6 +95,16 @@ Module Pos
             sb.Append(New String(r)).Append(vbCrLf)
             For Each l In cta.Lineas
                 num += 1
+                If l(0) = "ORDEN" Then
+                    ' Order number 18-21, pick-up point 62, times in 76-79, out 81-84 and delivered 101-104,
+                    ' the in and out days (MMdd) in 86-89 and 91-94.
+                    r = Renglon(num, cta.Hor, "2", fecha, cta)
+                    Poner(r, 18, l(1).Trim.PadLeft(4, "0"c)) : Poner(r, 62, l(2).Trim)
+                    Poner(r, 76, l(3).Trim) : Poner(r, 81, l(4).Trim) : Poner(r, 101, l(5).Trim)
+                    Poner(r, 86, fecha.ToString("MMdd", Inv)) : Poner(r, 91, fecha.ToString("MMdd", Inv)) : Poner(r, 111, "1")
+                    sb.Append(New String(r)).Append(vbCrLf)
+                    Continue For
+                End If
                 r = Renglon(num, cta.Hor, "1", fecha, cta)
                 Dim can = If(l(0) = "PAGO", 1D, Dec(l(2)))
                 Dim importe = If(l(0) = "PAGO", Dec(l(2)), Dec(l(3)))
@@ -164,7 +176,7 @@ Module Pos
     ' The day's totals per PLU (items and payments, voids left out): 32-byte records PLU, quantity, amount.
     Function Sales(cuentas As List(Of Cuenta)) As List(Of String)
         Dim tot As New SortedDictionary(Of String, Decimal())
-        For Each l In cuentas.SelectMany(Function(c) c.Lineas).Where(Function(x) x(0) <> "CANCELA")
+        For Each l In cuentas.SelectMany(Function(c) c.Lineas).Where(Function(x) x(0) = "LINEA" OrElse x(0) = "PAGO")
             Dim plu = l(1).Trim
             If Not tot.ContainsKey(plu) Then tot(plu) = {0D, 0D}
             tot(plu)(0) += If(l(0) = "PAGO", 1D, Dec(l(2)))
