@@ -5,8 +5,9 @@ Imports System.Windows.Forms
 ' instala en BDAvt. La unidad C: de la máquina es /C: ahí quedan TrfAvt, POS, BDrive\ZBack y SierraDocs.
 <Collection("SqlServer")>
 Public Class InstVentaTests
-    ReadOnly fx As SqlServerFixture
-    Shared cs As String
+    Implements IDisposable
+    ReadOnly fx As SqlServerFixture, strDirAntes As String = CurDir()
+    Shared cs, csSeg As String
     Const Unidad As String = "/C"
 
     Const Dia As String = "
@@ -32,7 +33,11 @@ PAGO|92101|65.00"
         fx = f
         If cs Is Nothing Then
             cs = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
+            csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
             Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(cs)
+            ' Parámetros de un POS Argus (bandera 22 en 0). Bandera 8: no valida SALES, porque con ella en 0 la
+            ' instalación busca el PLUtoCSV.csv antes de que SNC_Export lo haga.
+            Sql("UPDATE AvtPrm SET AvtPrm_VecAvt = '0000000100000000000000000000000000000000', AvtPrm_Sku = '127.0.0.1," & fx.Port & "'")
             Sql("UPDATE AvtLoc SET AvtLoc_Url = NULL")
         End If
         ' La máquina como la deja la instalación: carpetas, utilerías del POS en TrfAvt y su SNC_Export.
@@ -44,15 +49,16 @@ PAGO|92101|65.00"
         Next
         File.WriteAllText(Unidad & "/TrfAvt/Pos2Asc.exe", "") : File.WriteAllText(Unidad & "/TrfAvt/posb", "")
         File.Copy(Stub("SNC_Export"), Unidad & "/TrfAvt/SNC_Export.exe")
+        ' El menú arranca en la unidad (lee AvtPrm y asigna las rutas de ventas); TrfAvt es la carpeta de trabajo.
         ChDir(Unidad)
-        SyteRia.modstrcnnBDAvt = cs : SyteRia.modstrCnnBDSEG = cs : SyteRia.mUrlSku = "127.0.0.1," & fx.Port
-        SyteRia.mstrPathAvt = Unidad & "\TrfAvt" : SyteRia.modNumLoc = "1" : SyteRia.modNomLoc = "LOCAL 1"
-        SyteRia.modPathVentaStd = Unidad & "\BDrive\ZBack" : SyteRia.modPathVentaStd2 = "/BDrive/ZBack"
-        ' Bandera 8: el POS no deja SALES para validar (el PLUtoCSV.csv se hace después de validar).
-        SyteRia.modVecAvt = "0000000100000000000000000000000000000000"
-        SyteRia.modDatVenta = New Date(2026, 12, 1) : SyteRia.mFechaReporte = Nothing
-        ' Lo que el menú lee de AvtPrm al arrancar.
-        SyteRia.modDecIvaPc = 16D : SyteRia.modIvaPc = "1"
+        Sql("UPDATE AvtPrm SET AvtPrm_UltFec = '20261201'")
+        MenuPrueba.Menu(cs, csSeg)
+        SyteRia.mstrPathAvt = Unidad & "\TrfAvt" : SyteRia.mFechaReporte = Nothing
+    End Sub
+
+    ' La forma cambia la carpeta actual; las demás pruebas siguen en la suya.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ChDir(strDirAntes)
     End Sub
 
     Shared Function Stub(nombre As String) As String
@@ -97,7 +103,8 @@ PAGO|92101|65.00"
         End Using
     End Function
 
-    ' Abre la forma (mMet 0), escoge el día y oprime Iniciar; contesta y devuelve los mensajes que muestre.
+    ' Abre la forma (mMet 0; la opción Instalar ventas del menú aún no la abre), escoge el día y oprime Iniciar;
+    ' contesta y devuelve los mensajes que muestre.
     Shared Function Instalar(fecha As Date) As List(Of String)
         SyteRia.mMet = 0
         Dim mensajes As New List(Of String)
@@ -155,7 +162,6 @@ PAGO|92101|65.00"
 
     <Fact>
     Public Sub SinRespaldo_AvisaYNoInstalaNada()
-        Sql("UPDATE AvtPrm SET AvtPrm_UltFec = '20261201'")
         Dim ctas = CInt(Valor("SELECT COUNT(*) FROM AvtCta"))
         Dim mensajes = Instalar(New Date(2026, 12, 10))
         Assert.Single(mensajes)
