@@ -71,11 +71,6 @@ Public Module Module1
         <VBFixedString(94)> Public Linea As String
     End Structure
 
-    ' Renglón del archivo POS-B del punto de venta (encabezado de la empresa: tipo 001600)
-    Public Structure POSB2
-        <VBFixedString(128)> Public Linea2 As String
-    End Structure
-
     ' Renglón del archivo de selección de carpeta
     Public Structure CARPETA
         <VBFixedString(100)> Public Linea As String
