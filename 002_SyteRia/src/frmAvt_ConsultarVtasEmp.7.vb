@@ -8,10 +8,8 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 
 #Region " Declaraciones a nivel de forma "
 
-    Private strFiltro, strClave, strClaveX, strLinea, strNombre, strPlu94, strPtr,
-            strCve, strNomMro, strNomHor, strPrm, strVecSup As String
-    Private decTotVta, decTot, decImpCta, decAjuCta, decTotAju, decAju, decTotCta, _
-            decPor, decTotVtaIva, decTotIva, decTotalVenta, decTotVtaAnt, decVentaTotal, decVtaCert As Decimal
+    Private strFiltro As String
+    Private decTotVta As Decimal
 
 #End Region
 

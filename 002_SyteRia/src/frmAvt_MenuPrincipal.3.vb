@@ -712,6 +712,14 @@ Partial Public Class frmAvt_MenuPrincipal
 
 
     Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Cursor.Current = Cursors.WaitCursor
+
+        modRep = 27
+        Dim frmVta As New frmAvt_ConsultarVtasEmp
+        frmVta.ShowDialog()
+
+        Cursor.Current = Cursors.Default
     End Sub
 
 
