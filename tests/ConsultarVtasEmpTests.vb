@@ -61,39 +61,122 @@ Public Class ConsultarVtasEmpTests
         Return frm
     End Function
 
+    Shared Function Texto(frm As Form, nombre As String) As String
+        Return frm.Controls.Find(nombre, True)(0).Text
+    End Function
+
+    Shared Function Vista(frm As Form, nombre As String) As DataView
+        Return CType(CType(frm.Controls.Find(nombre, True)(0), DataGrid).DataSource, DataView)
+    End Function
+
+    ' Etiquetas de la forma contra importes esperados (nombre, importe, nombre, importe...).
+    Shared Sub Etiquetas(frm As Form, ParamArray pares() As Object)
+        For k = 0 To pares.Length - 1 Step 2
+            Assert.Equal(pares(k) & " " & Format(CDec(pares(k + 1)), "#,##0.00"), pares(k) & " " & Texto(frm, CStr(pares(k))))
+        Next
+    End Sub
+
     <Fact>
-    Public Sub Diagnostico()
-        Dim msgs As New List(Of String)
+    Public Sub TodasLasLocalizaciones_VentasPagosPropinasYTotales()
+        Using frm = Abrir()
+            ' Supercategorías: la cortesía de 50 de P0001 se reparte 200/100 entre sus supercategorías 1 y 2.
+            Dim sup = Vista(frm, "grdPlu")
+            Assert.Equal({"1", "2"}, sup.Cast(Of DataRowView).Select(Function(r) CStr(r("aCve")).Trim()))
+            Assert.Equal({470D, 180D}, sup.Cast(Of DataRowView).Select(Function(r) CDec(r("aImp"))))
+            Assert.Equal({436.67D, 163.33D}, sup.Cast(Of DataRowView).Select(Function(r) Math.Round(CDec(r("aTot")), 2)))
+            Assert.Equal(5, Vista(frm, "grdPag").Count)
+            Etiquetas(frm, "lblImp", 650, "lblAju", 50, "lblTot", 600, "txtCla1", 436.67, "txtCla2", 163.33,
+                      "lblCob", 615, "lblProp", -45, "lblCobNet", 570, "lbl91", 355, "lbl92", 215, "lblDep", 570, "lbl94", 50,
+                      "lblDoc", 50, "lblCobNeto", 620, "lblEntEfe", 50, "lblSalEfe", -30, "lblTotEntSal", 20,
+                      "txtTip1", 450, "txtTip2", 150, "lblTotTipCon", 600, "lblVentaTotal", 600, "lblComprobado", 620, "lblAbierto", 30)
+            Assert.Equal("9", Texto(frm, "lblCli"))
+            Assert.Equal("3", Texto(frm, "lblCta"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnaLocalizacion_SoloSusVentasYPagos()
+        Using frm = Abrir()
+            frm.Controls.Find("txtLoc", True)(0).Text = "1"
+            Assert.Equal({350D, 100D}, Vista(frm, "grdPlu").Cast(Of DataRowView).Select(Function(r) CDec(r("aImp"))))
+            Assert.DoesNotContain(Vista(frm, "grdPag").Cast(Of DataRowView), Function(r) CStr(r("aNoc")).Trim() = "SalEfe")
+            Etiquetas(frm, "lblImp", 450, "lblAju", 50, "lblCob", 425, "lblProp", -25, "lblCobNet", 400, "lbl91", 185,
+                      "lbl92", 215, "lblDep", 400, "lblEntEfe", 50, "lblSalEfe", 0, "txtTip1", 250, "txtTip2", 150, "lblAbierto", 0)
+            Assert.Equal("5", Texto(frm, "lblCli"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LocalizacionSinVentas_TotalesEnCero()
+        Using frm = Abrir()
+            frm.Controls.Find("txtLoc", True)(0).Text = "3"
+            Assert.Equal(0, Vista(frm, "grdPlu").Count)
+            Assert.Equal(0, Vista(frm, "grdPag").Count)
+            Etiquetas(frm, "lblImp", 0, "lblAju", 0, "lblCob", 0, "lblProp", 0, "lbl91", 0, "lbl92", 0, "lblDep", 0, "lblEntEfe", 0,
+                      "txtCla1", 0, "txtTip1", 0, "lblVentaTotal", 0, "lblAbierto", 0)
+            Assert.Equal("0", Texto(frm, "lblCli"))
+        End Using
+    End Sub
+
+    ' Imprime y devuelve el texto de la ventana de reportes y los renglones de cada tabla.
+    Shared Function Imprimir(frm As Form, ByRef tablas As List(Of DataView)) As String()
+        Dim lineas As String() = Nothing, davs As List(Of DataView) = Nothing
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                     If f.GetType().Name.Contains("MessageBox") Then
-                                         msgs.Add(String.Join("/", f.Controls.Cast(Of Control).Select(Function(x) x.Text)))
-                                         f.Close()
-                                     End If
-                                 Next
+                                 Dim imp = Application.OpenForms.OfType(Of SyteRia.frmAvt_ImpReportes).FirstOrDefault()
+                                 If imp Is Nothing Then Return
+                                 tmr.Stop()
+                                 Dim crv = imp.Controls.OfType(Of CrystalReportViewer).Single()
+                                 lineas = crv.Controls.OfType(Of TextBox).Single().Lines
+                                 davs = crv.Controls.OfType(Of TabControl).Single().TabPages.Cast(Of TabPage).Select(Function(t) CType(t.Controls.OfType(Of DataGridView).Single().DataSource, DataView)).ToList()
+                                 imp.Close()
                              End Sub
         tmr.Start()
-        Using frm = Abrir()
-            For Each strL In {"", "1", "3"}
-                frm.Controls.Find("txtLoc", True)(0).Text = strL
-                Console.WriteLine("=== loc " & strL)
-                For Each n In {"lblImp", "lblIva", "lblTotVta", "lblAju", "lblPor", "lblTot", "lblImpAnt", "LblTotVenta", "lblCob", "lblCamb", "lblProp", "lblCobNet",
-                               "lbl91", "lbl92", "lblDep", "lbl93", "lbl94", "lbl96", "lbl97", "lbl98", "lbl99", "lblDoc", "lblCobNeto", "lblEntEfe", "lblSalEfe", "lblTotEntSal",
-                               "lblPropInc", "lblTotComp", "lblVentaNeta", "lblIvaTotal", "lblVentaTotal", "lblCli", "lblPrmCli", "lblCta", "lblPrmCta", "lblCanc", "lblDsc",
-                               "txtCla1", "txtCla2", "lblCor1", "lblCor2", "lblTotClaCon", "txtTip1", "txtTip2", "lblPor1", "lblTotTipCon", "lblVentas", "lblComprobado", "lblAbierto", "lblCobradoNeto"}
-                    Console.WriteLine(n & " = " & frm.Controls.Find(n, True)(0).Text)
-                Next
-                For Each g In {"grdPlu", "grdPag", "grdCdx2"}
-                    Dim dav = TryCast(CType(frm.Controls.Find(g, True)(0), DataGrid).DataSource, DataView)
-                    If dav Is Nothing Then Console.WriteLine(g & " nothing") : Continue For
-                    For Each r As DataRowView In dav
-                        Console.WriteLine(g & ": " & String.Join(" | ", r.Row.ItemArray))
-                    Next
-                Next
-            Next
-        End Using
+        CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("ImprimirToolStripButton").PerformClick()
         tmr.Stop()
-        Console.WriteLine("MSGS: " & String.Join(vbLf, msgs))
+        tablas = davs
+        Return lineas
+    End Function
+
+    <Fact>
+    Public Sub Imprimir_RenglonesYTotalesEnLaVentanaDeReportes()
+        Using frm = Abrir()
+            Dim tablas As List(Of DataView) = Nothing
+            Dim lineas = Imprimir(frm, tablas)
+            Assert.Equal("cyrVtasEmp", lineas(0))
+            Dim valor = Function(n As String) CDec(lineas.Single(Function(l) l.StartsWith(n & ": ")).Substring(n.Length + 2))
+            Assert.Equal({355D, 215D, 50D, 570D, 650D, 50D, 45D, 615D},
+                         {"p91", "p92", "p94", "Depositos", "TotVta", "TotAju", "Prop", "Cobrado"}.Select(valor))
+            ' Pagos, localizaciones (con su parte de la venta, clientes y cuentas) y supercategorías.
+            Assert.Equal({5, 2, 2}, tablas.Select(Function(v) v.Count))
+            Dim loc = tablas(1)(0)
+            Assert.Equal("1", CStr(loc("aLoc")).Trim())
+            Assert.Equal(69.23D, Math.Round(CDec(loc("aPorLoc")), 2))
+            Assert.Equal({5, 2}, {CInt(loc("aCli")), CInt(loc("aCta"))})
+            Assert.Equal(50D, CDec(loc("aAju")))
+
+            ' En inglés sale el reporte 87 con la fecha mes/día/año.
+            CType(frm.Controls.Find("chkIng", True)(0), CheckBox).Checked = True
+            lineas = Imprimir(frm, tablas)
+            Assert.Equal("cyrVtasEmp_E", lineas(0))
+            Assert.Contains("Fecha: 12/14/2026", lineas)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SinOperador_ExportaElReporteAPdf()
+        Dim dir = Path.Combine(Path.GetTempPath(), "vtasemp" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Abrir().Dispose()
+        SyteRia.mMet = 1 : SyteRia.mPathPdf = dir & "/" : SyteRia.mEng = 0
+        Using frm As New SyteRia.frmAvt_ConsultarVtasEmp
+            frm.ShowDialog()
+        End Using
+        SyteRia.mMet = 0
+        Dim texto = File.ReadAllText(Path.Combine(dir, "cyrVtasEmp_20261214.pdf"), Text.Encoding.GetEncoding(1252))
+        For Each s In {"\(cyrVtasEmp\)", "\(p91: 355\.00\)", "\(TotVta: 650(\.0+)?\)", "\(1 \| +\| 3\.0000 \| 470\.0000"}
+            Assert.Matches(s, texto)
+        Next
+        Directory.Delete(dir, True)
     End Sub
 End Class

@@ -24,10 +24,10 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Else
             strTot = "SELECT * " & _
                      "FROM vwPag " & _
-                     "WHERE  (NOT (aNoc = 'EntEfe')) OR " & _
+                     "WHERE  ((NOT (aNoc = 'EntEfe')) OR " & _
                               "(aNoc = 'Antici') OR " & _
                               "(aNoc = 'VtaCer') AND " & _
-                              "(NOT (SUBSTRING(aPlu, 1, 3) = '929'))  AND aLoc = " & _
+                              "(NOT (SUBSTRING(aPlu, 1, 3) = '929')))  AND aLoc = " & _
                                     PreparaStr(txtLoc.Text)
 
         End If

@@ -71,6 +71,8 @@ Partial Public Class frmAvt_ConsultarVtasEmp
                 davCdx2 = New DataView
                 davCdx2 = dasCdx2.Tables("tabCdx2").DefaultView
                 grdCdx2.DataSource = davCdx2
+                ' Imprimir_Reporte recorre este grid oculto con CurrentRowIndex, que Mono acepta sólo con su ventana creada.
+                grdCdx2.Handle.ToString()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
