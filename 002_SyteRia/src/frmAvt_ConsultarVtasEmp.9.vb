@@ -72,7 +72,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
                 davCdx2 = dasCdx2.Tables("tabCdx2").DefaultView
                 grdCdx2.DataSource = davCdx2
                 ' Imprimir_Reporte recorre este grid oculto con CurrentRowIndex, que Mono acepta sólo con su ventana creada.
-                grdCdx2.Handle.ToString()
+                Dim hGrd As IntPtr = grdCdx2.Handle
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
