@@ -370,32 +370,23 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 
     'Venta neta por tipo de venta del formato Pdv: el tipo de la cuenta
     Private Sub Exhibe_TotTipoPdv()
-        Exhibe_VtaTipos("aTip = @Val", False)
+        Exhibe_VtaTipos("aTip = @Val")
     End Sub
 
-    'Venta neta por tipo de venta: las cuentas que llevan el plu del tipo (vwVtaTve)
+    'Venta neta por tipo de venta: las cuentas que llevan el plu del tipo (AvtTve)
     Private Sub Exhibe_TotTipo()
-        Exhibe_VtaTipos("aPtr IN (SELECT aPtr FROM vwCtaTem WHERE aPlu = @Val)", True)
+        Exhibe_VtaTipos("aPtr IN (SELECT aPtr FROM vwCtaTem WHERE aPlu IN (SELECT aPlu FROM vwVtaTve WHERE aCve = @Val))")
     End Sub
 
-    'Cargo de las cuentas de cada tipo menos sus cortesías, en txtTip1-5, su porcentaje y el total
-    Private Sub Exhibe_VtaTipos(ByVal strCtaTip As String, ByVal bolPlu As Boolean)
+    'Cargo de las cuentas de cada tipo (1 a 5) menos sus cortesías, en txtTip1-5, su porcentaje y el total
+    Private Sub Exhibe_VtaTipos(ByVal strCtaTip As String)
         Dim decTip(5) As Decimal
-        Dim objTip As Object
         decTotTip = 0
         cnnBDSum.ConnectionString = modstrcnnBDAvt
         cnnBDSum.Open()
         For intK = 1 To 5
-            objTip = intK
-            If bolPlu Then
-                Try
-                    objTip = davTip(intK - 1)("aPlu").Trim
-                Catch ex As Exception
-                    objTip = ""
-                End Try
-            End If
-            decTip(intK) = Sumar("SELECT SUM(aCar) FROM vwAudCta WHERE " & strCtaTip, objTip) - _
-                Sumar("SELECT SUM(aImp) FROM vw94 WHERE aPtr IN (SELECT aPtr FROM vwAudCta WHERE " & strCtaTip & ")", objTip)
+            decTip(intK) = Sumar("SELECT SUM(aCar) FROM vwAudCta WHERE " & strCtaTip, CStr(intK)) - _
+                Sumar("SELECT SUM(aImp) FROM vw94 WHERE aPtr IN (SELECT aPtr FROM vwAudCta WHERE " & strCtaTip & ")", CStr(intK))
             decTotTip = decTotTip + decTip(intK)
         Next
         cnnBDSum.Close()
