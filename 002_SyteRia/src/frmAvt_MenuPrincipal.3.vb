@@ -712,6 +712,8 @@ Partial Public Class frmAvt_MenuPrincipal
 
 
     Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpresaToolStripMenuItem.Click
+        modRep = 27
+        Mostrar_Consulta(New frmAvt_ConsultarVtasEmp)
     End Sub
 
 
