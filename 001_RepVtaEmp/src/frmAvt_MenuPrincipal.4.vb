@@ -180,6 +180,19 @@ Partial Public Class frmAvt_MenuPrincipal
                     Close()
                     Exit Sub
                 Else
+                    Iniciar_Sesion()
+                    End If
+                End If
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Lo que sigue a la licencia: las opciones, la base de ventas, la instalación de ayer, los reportes y su
+    ''' envío por correo; al final cierra el programa.
+    ''' </summary>
+    Private Sub Iniciar_Sesion()
                     modAutorizaLicencia = True
 
                     sbaPrincipal.Panels(0).Text = modClaveLicencia
@@ -402,11 +415,6 @@ Partial Public Class frmAvt_MenuPrincipal
                         Cursor.Current = Cursors.Default
 
                         Close()
-                    End If
-                End If
-            End If
-        End If
-
     End Sub
 
     Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed

@@ -11,7 +11,7 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     ''' <summary>
-    ''' Modo sin operador (mMet 1), número de sistema, carpetas y servidor del archivo de configuración Avt.cfg.
+    ''' Modo sin operador (mMet 1), número de sistema, carpetas (del archivo de configuración Avt.cfg) y archivos.
     ''' </summary>
     Private Sub Leer_Opc()
         mMet = 1
@@ -24,6 +24,13 @@ Partial Public Class frmAvt_MenuPrincipal
         mSvr = Leer_Config("Svr")
         modPathImag = strPathDocs & "\Imag"
         modPathLics = Mid(CurDir(), 1, 2) & "\WinLic"
+        mstrPathAvt = Mid(CurDir(), 1, 2) & "\TrfAvt"
+        ' Los archivos del punto de venta y sus carpetas, como en frmAvt_InstVenta.
+        strPosb = "POS-B"
+        strSales = "SALES"
+        strOrder1 = "ORDER1.QUE"
+        strCarpReport = Mid(CurDir(), 1, 2) & "\Report"
+        strPathPos = Mid(CurDir(), 1, 2) & "\POS"
     End Sub
 
     ''' <summary>

@@ -425,6 +425,8 @@ Partial Public Class frmAvt_InstVenta
         Else
             bolErrTransf = True
         End If
+        ' RepVtaEmp muestra y envía los reportes sólo si la venta quedó instalada.
+        mbolExtisteVta = Not bolErrTransf
 
         If Not bolErrTransf Then
             Leer_Encabezados()

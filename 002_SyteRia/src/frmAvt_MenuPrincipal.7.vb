@@ -231,6 +231,7 @@ Partial Public Class frmAvt_MenuPrincipal
         mSvr = Leer_Config("Svr")
         modPathImag = strPathDocs & "\Imag"
         modPathLics = Mid(CurDir(), 1, 2) & "\WinLic"
+        mstrPathAvt = Mid(CurDir(), 1, 2) & "\TrfAvt"
     End Sub
 
     Private Sub Grabar_ErrLog()
