@@ -94,20 +94,20 @@ Partial Public Class frmAvt_ConsultarVtasEmp
     ''' at a time unless MARS is enabled, so readers that stay open together must stay on separate
     ''' connections.
     ''' </summary>
-    Private cnnBDAvt As SqlConnection
-    Private cnnBDSum As SqlConnection
-    Private cnnBDIva As SqlConnection
-    Private cnnBDPlu2 As SqlConnection
-    Private cnnBDLoc As SqlConnection
-    Private cnnBDTip As SqlConnection
-    Private cnnBDPag As SqlConnection
-    Private cnnBDTot As SqlConnection
-    Private cnnBDAvtCdx As SqlConnection
-    Private cnnBDAvtAju As SqlConnection
-    Private cnnBDAvtCta As SqlConnection
-    Private cnnBDAvtMro As SqlConnection
-    Private cnnBDAvtHor As SqlConnection
-    Private cnnBDAvtHrs As SqlConnection
+    Private cnnBDAvt As New SqlConnection
+    Private cnnBDSum As New SqlConnection
+    Private cnnBDIva As New SqlConnection
+    Private cnnBDPlu2 As New SqlConnection
+    Private cnnBDLoc As New SqlConnection
+    Private cnnBDTip As New SqlConnection
+    Private cnnBDPag As New SqlConnection
+    Private cnnBDTot As New SqlConnection
+    Private cnnBDAvtCdx As New SqlConnection
+    Private cnnBDAvtAju As New SqlConnection
+    Private cnnBDAvtCta As New SqlConnection
+    Private cnnBDAvtMro As New SqlConnection
+    Private cnnBDAvtHor As New SqlConnection
+    Private cnnBDAvtHrs As New SqlConnection
 
 
     ''' <summary>
@@ -115,8 +115,8 @@ Partial Public Class frmAvt_ConsultarVtasEmp
     ''' fields. Their contents last as long as the form, so a new run must clear or refill them, or
     ''' rows from the previous run stay.
     ''' </summary>
-    Private dapIns As SqlClient.SqlDataAdapter
-    Private dasIns As DataSet
+    Private dapIns As New SqlClient.SqlDataAdapter
+    Private dasIns As New DataSet
     Private cmdIns As SqlCommand
     ''' <summary>
     ''' A SqlDataReader keeps its connection busy until it is closed. Close it before running any
@@ -124,13 +124,13 @@ Partial Public Class frmAvt_ConsultarVtasEmp
     ''' </summary>
     Private darIns As SqlClient.SqlDataReader
     Private strIns As String
-    Private davIns As DataView
-    Private datIns As DataTable
+    Private davIns As New DataView
+    Private datIns As New DataTable
 
     Private cmdLoc As SqlCommand
-    Private dasLoc As DataSet
-    Private dapLoc As SqlClient.SqlDataAdapter
-    Private davLoc As DataView
+    Private dasLoc As New DataSet
+    Private dapLoc As New SqlClient.SqlDataAdapter
+    Private davLoc As New DataView
     Private DarLoc As SqlClient.SqlDataReader
     Private strLoc As String
 
@@ -139,106 +139,106 @@ Partial Public Class frmAvt_ConsultarVtasEmp
     Private strSum As String
 
 
-    Private dapPlu As SqlClient.SqlDataAdapter
-    Private dasPlu As DataSet
+    Private dapPlu As New SqlClient.SqlDataAdapter
+    Private dasPlu As New DataSet
     Private cmdPlu As SqlCommand
     Private strPlu As String
-    Private davPlu As DataView
-    Private datPlu As DataTable
+    Private davPlu As New DataView
+    Private datPlu As New DataTable
 
-    Private dapCdx2 As SqlClient.SqlDataAdapter
-    Private dasCdx2 As DataSet
+    Private dapCdx2 As New SqlClient.SqlDataAdapter
+    Private dasCdx2 As New DataSet
     Private cmdCdx2 As SqlCommand
     Private strCdx2 As String
-    Private davCdx2 As DataView
-    Private datCdx2 As DataTable
+    Private davCdx2 As New DataView
+    Private datCdx2 As New DataTable
     Private darCdx2 As SqlClient.SqlDataReader
 
-    Private dapPlu2 As SqlClient.SqlDataAdapter
-    Private dasPlu2 As DataSet
+    Private dapPlu2 As New SqlClient.SqlDataAdapter
+    Private dasPlu2 As New DataSet
     Private cmdPlu2 As SqlCommand
     Private strPlu2 As String
-    Private davPlu2 As DataView
-    Private datPlu2 As DataTable
+    Private davPlu2 As New DataView
+    Private datPlu2 As New DataTable
 
 
-    Private dapTip As SqlClient.SqlDataAdapter
-    Private dasTip As DataSet
+    Private dapTip As New SqlClient.SqlDataAdapter
+    Private dasTip As New DataSet
     Private cmdTip As SqlCommand
     Private strTip As String
-    Private davTip As DataView
-    Private datTip As DataTable
+    Private davTip As New DataView
+    Private datTip As New DataTable
 
 
-    Private dapPag As SqlClient.SqlDataAdapter
-    Private dasPag As DataSet
+    Private dapPag As New SqlClient.SqlDataAdapter
+    Private dasPag As New DataSet
     Private cmdPag As SqlCommand
     Private strPag As String
-    Private davPag As DataView
-    Private datPag As DataTable
+    Private davPag As New DataView
+    Private datPag As New DataTable
 
-    Private dapTot As SqlClient.SqlDataAdapter
-    Private dasTot As DataSet
+    Private dapTot As New SqlClient.SqlDataAdapter
+    Private dasTot As New DataSet
     Private cmdTot As SqlCommand
     Private strTot As String
-    Private davTot As DataView
-    Private datTot As DataTable
+    Private davTot As New DataView
+    Private datTot As New DataTable
 
     Private strIva As String
     Private cmdIva As SqlCommand
 
 
-    Private dapAvt As SqlClient.SqlDataAdapter
-    Private dasAvt As DataSet
+    Private dapAvt As New SqlClient.SqlDataAdapter
+    Private dasAvt As New DataSet
     Private darAvt As SqlClient.SqlDataReader
     Private cmdAvt As SqlCommand
-    Private davAvt As DataView
+    Private davAvt As New DataView
     Private strAvt As String
 
-    Private dapCdx As SqlClient.SqlDataAdapter
-    Private dasCdx As DataSet
+    Private dapCdx As New SqlClient.SqlDataAdapter
+    Private dasCdx As New DataSet
     Private cmdCdx As SqlCommand
     Private strCdx As String
-    Private davCdx As DataView
-    Private datCdx As DataTable
+    Private davCdx As New DataView
+    Private datCdx As New DataTable
 
-    Private dapAju As SqlClient.SqlDataAdapter
-    Private dasAju As DataSet
+    Private dapAju As New SqlClient.SqlDataAdapter
+    Private dasAju As New DataSet
     Private cmdAju As SqlCommand
     Private strAju As String
-    Private davAju As DataView
-    Private datAju As DataTable
+    Private davAju As New DataView
+    Private datAju As New DataTable
 
-    Private dapCta As SqlClient.SqlDataAdapter
-    Private dasCta As DataSet
+    Private dapCta As New SqlClient.SqlDataAdapter
+    Private dasCta As New DataSet
     Private cmdCta As SqlCommand
     Private strCta As String
-    Private davCta As DataView
-    Private datCta As DataTable
+    Private davCta As New DataView
+    Private datCta As New DataTable
 
-    Private dapMro As SqlClient.SqlDataAdapter
+    Private dapMro As New SqlClient.SqlDataAdapter
     Private darMro As SqlClient.SqlDataReader
-    Private dasMro As DataSet
+    Private dasMro As New DataSet
     Private cmdMro As SqlCommand
     Private strMro As String
-    Private davMro As DataView
-    Private datMro As DataTable
+    Private davMro As New DataView
+    Private datMro As New DataTable
 
-    Private dapHor As SqlClient.SqlDataAdapter
+    Private dapHor As New SqlClient.SqlDataAdapter
     Private darHor As SqlClient.SqlDataReader
-    Private dasHor As DataSet
+    Private dasHor As New DataSet
     Private cmdHor As SqlCommand
     Private strHor As String
-    Private davHor As DataView
-    Private datHor As DataTable
+    Private davHor As New DataView
+    Private datHor As New DataTable
 
-    Private dapHrs As SqlClient.SqlDataAdapter
+    Private dapHrs As New SqlClient.SqlDataAdapter
     Private darHrs As SqlClient.SqlDataReader
-    Private dasHrs As DataSet
+    Private dasHrs As New DataSet
     Private cmdHrs As SqlCommand
     Private strHrs As String
-    Private davHrs As DataView
-    Private datHrs As DataTable
+    Private davHrs As New DataView
+    Private datHrs As New DataTable
 
 
     ''' <summary>
