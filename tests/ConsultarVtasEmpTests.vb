@@ -6,7 +6,7 @@ Imports CrystalDecisions.Windows.Forms
 <Collection("SqlServer")>
 Public Class ConsultarVtasEmpTests
     ReadOnly fx As SqlServerFixture
-    Shared cs, csSeg As String
+    Friend Shared cs, csSeg As String
 
     Sub New(f As SqlServerFixture)
         fx = f
