@@ -1008,15 +1008,6 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         lblTotEntSal.Text = Format(decTotEntSalEfe, "#,##0.00")
     End Sub
 
-    'Propinas del formato Pdv: las de sus formas de pago, sin las 929
-    Private Sub Calcular_DecTotProp()
-        cnnBDSum.ConnectionString = modstrcnnBDAvt
-        cnnBDSum.Open()
-        decTotProp = Sumar("SELECT SUM(aPro) FROM vwPlus WHERE aSup = @Val AND NOT SUBSTRING(aPlu, 1, 3) = '929'", "9")
-        cnnBDSum.Close()
-        cnnBDSum.Dispose()
-    End Sub
-
     'Propina incluida: venta del plu de propina incluida de la localización (mPropInc)
     Private Sub Calcular_decPropInc()
         cnnBDSum.ConnectionString = modstrcnnBDAvt
