@@ -33,7 +33,7 @@ Public Class MenuPrincipalTests
 
     <Fact>
     Public Sub Arranque_LaLicenciaNoPasaYSeCierraSinEntrada()
-        SyteRia.modstrCnnBDSEG = csSeg
+        SyteRia.modstrCnnBDSEG = csSeg : SyteRia.modAccesoAutorizado = False
         Dim frm As New SyteRia.frmAvt_MenuPrincipal, dialogos As New List(Of String)
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
