@@ -181,7 +181,6 @@ Partial Public Class frmAvt_MenuPrincipal
                     Exit Sub
                 Else
                     Iniciar_Sesion()
-                    End If
                 End If
             End If
         End If
@@ -415,6 +414,7 @@ Partial Public Class frmAvt_MenuPrincipal
                         Cursor.Current = Cursors.Default
 
                         Close()
+                    End If
     End Sub
 
     Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
@@ -428,6 +428,8 @@ Partial Public Class frmAvt_MenuPrincipal
         End If
 
         Me.Visible = False
+        ' Mono pega el menú a la ventana al terminar Load y falla si Load ya la cerró.
+        Me.Menu = Nothing
         Beep()
 
     End Sub
