@@ -7,8 +7,8 @@ Imports System.Windows.Forms
 Public Class InstVentaTests
     Implements IDisposable
     ReadOnly fx As SqlServerFixture, strDirAntes As String = CurDir()
-    Shared cs, csSeg As String
-    Const Unidad As String = "/C"
+    Friend Shared cs, csSeg As String
+    Friend Const Unidad As String = "/C"
 
     Const Dia As String = "
 EMPRESA|TAQUERIA DEMO SA|AV. JUAREZ 100|CENTRO|MONTERREY NL

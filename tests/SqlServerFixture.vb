@@ -41,9 +41,10 @@ Public Class SqlServerFixture
         Return "Data Source=127.0.0.1," & Port & ";User ID=sa;Password=x;Initial Catalog=" & catalog & ";POOLING=FALSE"
     End Function
 
-    ''' <summary>Loads T-SQL (batches split by GO lines) into a new catalog and returns its name.</summary>
-    Public Function NewCatalog(script As String) As String
-        Dim cat = "T" & Threading.Interlocked.Increment(count), f = Path.Combine(DataDir, cat & ".sql")
+    ''' <summary>Loads T-SQL (batches split by GO lines) into a new catalog (named cat, or T1, T2...) and returns its name.</summary>
+    Public Function NewCatalog(script As String, Optional cat As String = Nothing) As String
+        If cat Is Nothing Then cat = "T" & Threading.Interlocked.Increment(count)
+        Dim f = Path.Combine(DataDir, cat & ".sql")
         File.WriteAllText(f, script)
         Dim p = Start("--load " & cat & "=""" & f & """ --exit")
         p.WaitForExit()

@@ -254,7 +254,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 #Region "Declaracion de Variables"
 
     Private strClavePrm As String
-    Private strPluToCsv As String
+    Private strPluToCsv As String = "PLUtoCSV.csv"
     Private strOrder1 As String
     ''' <summary>
     ''' These DataRow fields are Nothing until assigned. Reading a column through one before then

@@ -255,6 +255,7 @@ Partial Public Class frmAvt_MenuPrincipal
                         End If
 
                         Leer_Parametros()
+                        Asignar_Path()
 
                         Nombre_Mes()
                         Calcular_UltDia()
@@ -303,9 +304,9 @@ Partial Public Class frmAvt_MenuPrincipal
                             Case 0, 2
                                 ' The first two characters of CurDir are the drive, for example
                                 ' "C:".
-                                mPathPdf = Mid(CurDir, 1, 2) & "\NorvaliaDocs\Ventas\" & modAno & "\"
+                                mPathPdf = Mid(CurDir, 1, 2) & "\SierraDocs\Ventas\" & modAno & "\"
                             Case 1
-                                mPathPdf = "\\" & modNomSvrSql & "\c\NorvaliaDocs\Ventas\" & modAno & "\"
+                                mPathPdf = "\\" & modNomSvrSql & "\c\SierraDocs\Ventas\" & modAno & "\"
                         End Select
 
 

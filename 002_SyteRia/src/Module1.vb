@@ -104,6 +104,35 @@ Public Module Module1
         If IO.File.Exists(strArch) Then mPswUsr = New EncDecMD5().DecryptPassword(IO.File.ReadAllText(strArch).Trim).ToString
     End Sub
 
+    ''' <summary>
+    ''' Character 22 of modVecAvt (1-based) selects the backup folder layout. If the string is
+    ''' shorter than 22, Mid returns "" and the BDrive layout is used. Each folder is stored twice:
+    ''' rooted at the current drive, and as a slash path without a drive.
+    ''' </summary>
+    Public Sub Asignar_Path()
+        '***************** ASIGNAR PATH VENTAS ************
+        If Mid(modVecAvt, 22, 1) = "1" Then
+            ' The main and Std paths are identical in both branches. Only the Res path differs.
+            modPathVenta = Mid(CurDir(), 1, 2) & "\SierraBDBak\Pdv"
+            modPathVenta2 = "/SierraBDBak/Pdv"
+
+            modPathVentaStd = Mid(CurDir(), 1, 2) & "\SierraBDBak\Pdv"
+            modPathVentaStd2 = "/SierraBDBak/Pdv"
+
+            modPathVentaRes = Mid(CurDir(), 1, 2) & "\ManSft\BDBak"
+            modPathVentaRes2 = "/ManSft/BDBak"
+        Else
+            modPathVenta = Mid(CurDir(), 1, 2) & "\BDrive\ZBack"
+            modPathVenta2 = "/BDrive/ZBack"
+
+            modPathVentaStd = Mid(CurDir(), 1, 2) & "\BDrive\ZBack"
+            modPathVentaStd2 = "/BDrive/ZBack"
+
+            modPathVentaRes = Mid(CurDir(), 1, 2) & "\BDrive\ZBack2\ZBack"
+            modPathVentaRes2 = "/BDrive/ZBack2/ZBack"
+        End If
+    End Sub
+
     ' Anota en la bitácora de BDSeg la entrada (E), salida (S) o actividad (R, A, M, B) del usuario.
     Public Sub Registra_seguridad()
         Dim datAhora As Date = Now

@@ -164,35 +164,6 @@ Partial Public Class frmAvt_MenuPrincipal
 
 
     ''' <summary>
-    ''' Character 22 of modVecAvt (1-based) selects the backup folder layout. If the string is
-    ''' shorter than 22, Mid returns "" and the BDrive layout is used. Each folder is stored twice:
-    ''' rooted at the current drive, and as a slash path without a drive.
-    ''' </summary>
-    Private Sub Asignar_Path()
-        '***************** ASIGNAR PATH VENTAS ************
-        If Mid(modVecAvt, 22, 1) = "1" Then
-            ' The main and Std paths are identical in both branches. Only the Res path differs.
-            modPathVenta = Mid(CurDir(), 1, 2) & "\SierraBDBak\Pdv"
-            modPathVenta2 = "/SierraBDBak/Pdv"
-
-            modPathVentaStd = Mid(CurDir(), 1, 2) & "\SierraBDBak\Pdv"
-            modPathVentaStd2 = "/SierraBDBak/Pdv"
-
-            modPathVentaRes = Mid(CurDir(), 1, 2) & "\ManSft\BDBak"
-            modPathVentaRes2 = "/ManSft/BDBak"
-        Else
-            modPathVenta = Mid(CurDir(), 1, 2) & "\BDrive\ZBack"
-            modPathVenta2 = "/BDrive/ZBack"
-
-            modPathVentaStd = Mid(CurDir(), 1, 2) & "\BDrive\ZBack"
-            modPathVentaStd2 = "/BDrive/ZBack"
-
-            modPathVentaRes = Mid(CurDir(), 1, 2) & "\BDrive\ZBack2\ZBack"
-            modPathVentaRes2 = "/BDrive/ZBack2/ZBack"
-        End If
-    End Sub
-
-    ''' <summary>
     ''' The install option is enabled only when the first character of modOpciones is "1". An empty
     ''' string disables it.
     ''' </summary>
