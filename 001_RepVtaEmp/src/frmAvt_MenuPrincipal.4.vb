@@ -181,7 +181,6 @@ Partial Public Class frmAvt_MenuPrincipal
                     Exit Sub
                 Else
                     Iniciar_Sesion()
-                    End If
                 End If
             End If
         End If
@@ -256,6 +255,7 @@ Partial Public Class frmAvt_MenuPrincipal
                         End If
 
                         Leer_Parametros()
+                        Asignar_Path()
 
                         Nombre_Mes()
                         Calcular_UltDia()
@@ -304,9 +304,9 @@ Partial Public Class frmAvt_MenuPrincipal
                             Case 0, 2
                                 ' The first two characters of CurDir are the drive, for example
                                 ' "C:".
-                                mPathPdf = Mid(CurDir, 1, 2) & "\NorvaliaDocs\Ventas\" & modAno & "\"
+                                mPathPdf = Mid(CurDir, 1, 2) & "\SierraDocs\Ventas\" & modAno & "\"
                             Case 1
-                                mPathPdf = "\\" & modNomSvrSql & "\c\NorvaliaDocs\Ventas\" & modAno & "\"
+                                mPathPdf = "\\" & modNomSvrSql & "\c\SierraDocs\Ventas\" & modAno & "\"
                         End Select
 
 
@@ -415,6 +415,7 @@ Partial Public Class frmAvt_MenuPrincipal
                         Cursor.Current = Cursors.Default
 
                         Close()
+                    End If
     End Sub
 
     Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
@@ -428,6 +429,8 @@ Partial Public Class frmAvt_MenuPrincipal
         End If
 
         Me.Visible = False
+        ' Mono pega el menú a la ventana al terminar Load y falla si Load ya la cerró.
+        Me.Menu = Nothing
         Beep()
 
     End Sub
