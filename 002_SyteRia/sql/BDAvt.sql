@@ -379,3 +379,13 @@ INSERT INTO AvtPrm VALUES ('0001', 'EMPRESA', '-', '-', '-', 'XAXX010101000', 1.
 GO
 INSERT INTO AvtLoc VALUES ('1', 'LOCAL 1', '-', 'EMPRESA', '-', '-', '-', 'XAXX010101000', 16.0000, '1', '00000000000000000000')
 GO
+INSERT INTO AvtTip VALUES ('0000', '000', '0', 'Alimentos')
+GO
+INSERT INTO AvtTip VALUES ('0001', '000', '1', 'Bebidas')
+GO
+INSERT INTO AvtTip VALUES ('0002', '000', '2', 'Cover')
+GO
+INSERT INTO AvtTip VALUES ('0003', '000', '3', 'Tienda')
+GO
+INSERT INTO AvtTip VALUES ('0004', '000', '4', 'Otros')
+GO

@@ -64,15 +64,17 @@ Partial Public Class frmAvt_AltaLoc
             Else
 
                 Try
-                    ' Column order in AvtTve is taken as key, location, ordinal, description, PLU.
-                    ' The ordinal is intI (0 to 4) while the key suffix is intI + 1. For example,
-                    ' the first type of location "L01" gets key "L011" and ordinal "0".
+                    ' Column order in AvtTve is key, location, ordinal, description, PLU and
+                    ' commission percent, which starts at 0. The ordinal is intI (0 to 4) while the
+                    ' key suffix is intI + 1. For example, the first type of location "L01" gets
+                    ' key "L011" and ordinal "0".
                     strLoc = "INSERT INTO AvtTve VALUES (" & _
                             PreparaStr(strCve) & _
                             "," & PreparaStr(txtClave.Text) & _
                             "," & PreparaStr(intI.ToString) & _
                             "," & PreparaStr(strDesc.Trim) & _
                             "," & PreparaStr(strPlu.Trim) & _
+                            "," & PreparaStr("0") & _
                             ")"
                     dapLoc.InsertCommand = New SqlCommand(strLoc, cnnBDAvt)
                     strDatos = strLoc

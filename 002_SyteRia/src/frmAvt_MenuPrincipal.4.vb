@@ -98,16 +98,28 @@ Partial Public Class frmAvt_MenuPrincipal
     Private Sub mnuRepCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub mnuManPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim frm As New frmAvt_ManParametros
+        frm.ShowDialog()
     End Sub
 #End Region
 
 #Region " SEGURIDAD "
     Private Sub mnuConSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim frm As New frmAvt_ConsultarSeguridad
+        frm.ShowDialog()
     End Sub
 #End Region 'Fin de seguridad 
 
 #Region "BORRAR"
     Private Sub mnuBorSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The log is emptied only after the user confirms; the erasure itself is then its first entry.
+        If MessageBox.Show("Desea borrar la bitácora de seguridad?", "Aviso!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            strDatos = "DELETE FROM SegBitacora"
+            Actualiza_datos()
+            strTipo = "B"
+            strActividad = "Baja: Bitácora de seguridad."
+            Registra_seguridad()
+        End If
     End Sub
 #End Region
 
