@@ -42,6 +42,44 @@ Public Class MantenimientoTests
         Return frm
     End Function
 
+    ' Mientras corre disparo, atiende la primera ventana modal que cumpla el criterio con la acción y la cierra.
+    Shared Sub Dialogo(criterio As Func(Of Form, Boolean), accion As Action(Of Form), disparo As Action)
+        Dim bolAtendido As Boolean, exc As Exception = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso criterio(f))
+                                 If dlg Is Nothing Then Return
+                                 tmr.Stop() : bolAtendido = True
+                                 Try
+                                     accion(dlg)
+                                 Catch ex As Exception
+                                     exc = ex
+                                 Finally
+                                     If dlg.Visible Then dlg.Close()
+                                 End Try
+                             End Sub
+        tmr.Start()
+        Try
+            disparo()
+        Finally
+            tmr.Stop()
+        End Try
+        If exc IsNot Nothing Then Throw exc
+        Assert.True(bolAtendido, "No se abrió la ventana esperada")
+    End Sub
+
+    Shared Sub Consulta(Of T As Form)(strClave As String, disparo As Action)
+        Dialogo(Function(f) TypeOf f Is T, Sub(f)
+                                               Dim grd = Control(Of DataGrid)(f, "grdGpo")
+                                               grd.CurrentRowIndex = CType(grd.DataSource, DataView).Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("aCve")).Trim() = strClave)
+                                               Boton(f, "InsertarToolStripButton")
+                                           End Sub, disparo)
+    End Sub
+
+    Shared Sub Responder(resp As DialogResult, disparo As Action)
+        Dialogo(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) f.DialogResult = resp, disparo)
+    End Sub
+
     <Fact>
     Public Sub AltaLoc_GrabaLaLocalizacionConSusTipos()
         Using frm = Abrir(Of SyteRia.frmAvt_AltaLoc)()
@@ -61,5 +99,55 @@ Public Class MantenimientoTests
         End Using
         Assert.Equal("005", SyteRia.modClave)
         Assert.Equal("SUCURSAL CINCO", SyteRia.modNomLoc)
+    End Sub
+
+    <Fact>
+    Public Sub Terminal_ConSuLocalizacionPos_LaEncuentranLasConsultas()
+        Using frm = Abrir(Of SyteRia.frmAvt_AltLoc)()
+            Control(Of TextBox)(frm, "txtCve").Text = "7"
+            Control(Of TextBox)(frm, "txtDesc").Text = "BAR"
+            Boton(frm, "GuardarToolStripButton")
+        End Using
+        Using frm = Abrir(Of SyteRia.frmAvt_AltPos)()
+            Control(Of TextBox)(frm, "txtCve").Text = "01"
+            Control(Of TextBox)(frm, "txtDesc").Text = "CAJA 1"
+            Consulta(Of SyteRia.frmAvt_ConsultarLocs)("7", Sub() Control(Of TextBox)(frm, "txtLoc").ContextMenuStrip.Items(0).PerformClick())
+            Assert.Equal("BAR", Control(Of Label)(frm, "lblLoc").Text)
+            Boton(frm, "GuardarToolStripButton")
+            Assert.Equal("", Control(Of TextBox)(frm, "txtDesc").Text)
+            Consulta(Of SyteRia.frmAvt_ConTerPos)("01", Sub() Control(Of TextBox)(frm, "txtCve").ContextMenu.MenuItems(0).PerformClick())
+            Assert.Equal("CAJA 1", Control(Of TextBox)(frm, "txtDesc").Text)
+            Assert.Equal("7", Control(Of TextBox)(frm, "txtLoc").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Seguridad_ListaLaBitacora()
+        For Each strAct In {"Entrada", "Modificación: Parámetros"}
+            SyteRia.strTipo = Left(strAct, 1) : SyteRia.strActividad = strAct
+            SyteRia.Registra_seguridad()
+        Next
+        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarSeguridad)()
+            Dim dav = CType(Control(Of DataGrid)(frm, "grdSeg").DataSource, DataView)
+            Assert.Equal({"Entrada", "Modificación: Parámetros"}, dav.Cast(Of DataRowView).Select(Function(r) CStr(r("aAct")).Trim()))
+            Assert.Equal("9999", CStr(dav(0)("aUsu")).Trim())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Smtp_GuardaYQuedaEnUso()
+        SyteRia.mSvrSmtp = "smtp.live.com" : SyteRia.mPtoSmtp = "587"
+        Using frm = Abrir(Of SyteRia.frmAvt_AltaSmtp)()
+            Assert.Equal("smtp.live.com", Control(Of TextBox)(frm, "txtSvr").Text)
+            Control(Of TextBox)(frm, "txtSvr").Text = "127.0.0.1"
+            Control(Of TextBox)(frm, "txtPto").Text = "2525"
+            Control(Of TextBox)(frm, "txtSeg").Text = "1"
+            Control(Of TextBox)(frm, "txtDe").Text = "ventas@empresa.mx"
+            Control(Of TextBox)(frm, "txtMsg").Text = "Reporte adjunto"
+            Boton(frm, "GuardarToolStripButton")
+        End Using
+        Assert.Equal("127.0.0.1", SyteRia.mSvrSmtp)
+        Assert.Equal("2525", SyteRia.mPtoSmtp)
+        Assert.Equal("Reporte adjunto", CStr(Valor(csAvt, "SELECT AvtPrm_MsgEmi FROM AvtPrm")).Trim())
     End Sub
 End Class
