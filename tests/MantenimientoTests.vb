@@ -4,8 +4,12 @@ Imports System.Windows.Forms
 ' Mantenimiento: parámetros, localizaciones y terminales, bitácora de seguridad, servidor smtp y motivos.
 <Collection("SqlServer")>
 Public Class MantenimientoTests
+    Implements IDisposable
     ReadOnly fx As SqlServerFixture
     Shared csAvt, csSeg As String
+    ' Un mensaje que ninguna prueba espera se cierra y hace fallar la prueba en lugar de dejarla detenida.
+    Shared bolEsperando As Boolean
+    ReadOnly mensajes As New List(Of String), vigia As New Timer With {.Interval = 200}
 
     Sub New(f As SqlServerFixture)
         fx = f
@@ -17,6 +21,19 @@ Public Class MantenimientoTests
         SyteRia.modstrcnnBDAvt = csAvt : SyteRia.modstrCnnBDSEG = csSeg
         SyteRia.modClaveUsuarioAcceso = "9999" : SyteRia.modOpciones = New String("1"c, 100)
         SyteRia.mSistemaAutorizado = True : SyteRia.mMet = 0
+        AddHandler vigia.Tick, Sub()
+                                   If bolEsperando Then Return
+                                   For Each dlg In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                       mensajes.Add(String.Join(" ", dlg.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       dlg.Close()
+                                   Next
+                               End Sub
+        vigia.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        vigia.Dispose()
+        Assert.Empty(mensajes)
     End Sub
 
     Shared Function Valor(cs As String, sql As String) As Object
@@ -58,11 +75,11 @@ Public Class MantenimientoTests
                                      If dlg.Visible Then dlg.Close()
                                  End Try
                              End Sub
-        tmr.Start()
+        tmr.Start() : bolEsperando = True
         Try
             disparo()
         Finally
-            tmr.Stop()
+            tmr.Stop() : bolEsperando = False
         End Try
         If exc IsNot Nothing Then Throw exc
         Assert.True(bolAtendido, "No se abrió la ventana esperada")
@@ -89,7 +106,11 @@ Public Class MantenimientoTests
             Boton(frm, "GuardarToolStripButton")
         End Using
         Assert.Equal(5, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtTve WHERE AvtTve_Loc = '005'")))
-        Assert.Equal("Salón", CStr(Valor(csAvt, "SELECT AvtTve_Des FROM AvtTve WHERE AvtTve_Cve = '0051'")).Trim())
+        Assert.Equal(0D, CDec(Valor(csAvt, "SELECT AvtTve_Cms FROM AvtTve WHERE AvtTve_Cve = '0051'")))
+        Using frm = Abrir(Of SyteRia.frmAvt_AltaLoc)()
+            Control(Of TextBox)(frm, "txtClave").Text = "005"
+            Assert.Equal("Salón", Control(Of TextBox)(frm, "txtTip1").Text)
+        End Using
         ' La consulta de localizaciones la encuentra y la devuelve a quien la llamó.
         Using frm = Abrir(Of SyteRia.frmAvt_ConsultaLoc)()
             Dim grd = Control(Of DataGrid)(frm, "grdGpo")
