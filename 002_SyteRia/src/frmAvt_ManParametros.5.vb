@@ -263,8 +263,15 @@ Partial Public Class frmAvt_ManParametros
     End Sub
 
     Private Sub TransferirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransferirToolStripButton.Click
-        Dim frm As New frmAvt_TraerVtaPorFecha
-        frm.ShowDialog()
+        ' The sale of a date is brought by the install form that "Instalar ventas" opens; flag 22 picks
+        ' the one for the SiePdv point of sale.
+        If Mid(modVecAvt, 22, 1) = "1" Then
+            Dim frm As New frmAvt_InstVenta2
+            frm.ShowDialog()
+        Else
+            Dim frm As New frmAvt_InstVenta
+            frm.ShowDialog()
+        End If
     End Sub
 
     Private Sub ExhibirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExhibirToolStripButton.Click
