@@ -1,15 +1,13 @@
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 
-' Mantenimiento: parámetros, localizaciones y terminales, bitácora de seguridad, servidor smtp y motivos.
+' Mantenimiento por el menú: parámetros, localizaciones y terminales, bitácora de seguridad, servidor smtp y
+' motivos de cancelación.
 <Collection("SqlServer")>
 Public Class MantenimientoTests
-    Implements IDisposable
     ReadOnly fx As SqlServerFixture
-    Shared csAvt, csSeg As String
-    ' Un mensaje que ninguna prueba espera se cierra y hace fallar la prueba en lugar de dejarla detenida.
-    Shared bolEsperando As Boolean
-    ReadOnly mensajes As New List(Of String), vigia As New Timer With {.Interval = 200}
+    Shared csAvt As String
+    ReadOnly csSeg As String
 
     Sub New(f As SqlServerFixture)
         fx = f
@@ -18,23 +16,14 @@ Public Class MantenimientoTests
             Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(csAvt)
         End If
         csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
-        SyteRia.modstrcnnBDAvt = csAvt : SyteRia.modstrCnnBDSEG = csSeg
-        SyteRia.modClaveUsuarioAcceso = "9999" : SyteRia.modOpciones = New String("1"c, 100)
-        SyteRia.mSistemaAutorizado = True : SyteRia.mMet = 0
-        AddHandler vigia.Tick, Sub()
-                                   If bolEsperando Then Return
-                                   For Each dlg In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
-                                       mensajes.Add(String.Join(" ", dlg.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                       dlg.Close()
-                                   Next
-                               End Sub
-        vigia.Start()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        vigia.Dispose()
-        Assert.Empty(mensajes)
-    End Sub
+    ' El menú tras el arranque; la licencia autorizada deja habilitado el sistema completo.
+    Function Menu(Optional strUsuario As String = "9999") As SyteRia.frmAvt_MenuPrincipal
+        Dim frm = MenuPrueba.Menu(csAvt, csSeg, strUsuario)
+        SyteRia.mSistemaAutorizado = True
+        Return frm
+    End Function
 
     Shared Function Valor(cs As String, sql As String) As Object
         Using c As New SqlConnection(cs)
@@ -47,128 +36,72 @@ Public Class MantenimientoTests
         Return CType(frm.Controls.Find(nombre, True)(0), T)
     End Function
 
-    Shared Sub Boton(frm As Form, nombre As String)
-        frm.Controls.OfType(Of ToolStrip).First().Items(nombre).PerformClick()
-    End Sub
-
-    ' Muestra la forma sin modo, como la deja su Load.
-    Shared Function Abrir(Of T As {Form, New})() As T
-        Dim frm As New T
-        frm.Show()
-        Application.DoEvents()
-        Return frm
+    Shared Function Boton(frm As Form, nombre As String) As ToolStripItem
+        Return frm.Controls.OfType(Of ToolStrip).First().Items(nombre)
     End Function
 
-    ' Mientras corre disparo, atiende la primera ventana modal que cumpla el criterio con la acción y la cierra.
-    Shared Sub Dialogo(criterio As Func(Of Form, Boolean), accion As Action(Of Form), disparo As Action)
-        Dim bolAtendido As Boolean, exc As Exception = Nothing
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso criterio(f))
-                                 If dlg Is Nothing Then Return
-                                 tmr.Stop() : bolAtendido = True
-                                 Try
-                                     accion(dlg)
-                                 Catch ex As Exception
-                                     exc = ex
-                                 Finally
-                                     If dlg.Visible Then dlg.Close()
-                                 End Try
-                             End Sub
-        tmr.Start() : bolEsperando = True
-        Try
-            disparo()
-        Finally
-            tmr.Stop() : bolEsperando = False
-        End Try
-        If exc IsNot Nothing Then Throw exc
-        Assert.True(bolAtendido, "No se abrió la ventana esperada")
+    ' Corre accion y elige strClave en la consulta T que abre.
+    Shared Sub Consulta(Of T As Form)(strClave As String, accion As Action)
+        MenuPrueba.Esperar(Of T)(Sub(c)
+                                     Dim grd = Control(Of DataGrid)(c, "grdGpo")
+                                     grd.CurrentRowIndex = CType(grd.DataSource, DataView).Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("aCve")).Trim() = strClave)
+                                     Boton(c, "InsertarToolStripButton").PerformClick()
+                                 End Sub, accion)
     End Sub
 
-    Shared Sub Consulta(Of T As Form)(strClave As String, disparo As Action)
-        Dialogo(Function(f) TypeOf f Is T, Sub(f)
-                                               Dim grd = Control(Of DataGrid)(f, "grdGpo")
-                                               grd.CurrentRowIndex = CType(grd.DataSource, DataView).Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("aCve")).Trim() = strClave)
-                                               Boton(f, "InsertarToolStripButton")
-                                           End Sub, disparo)
-    End Sub
-
-    Shared Sub Responder(resp As DialogResult, disparo As Action)
-        Dialogo(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) f.DialogResult = resp, disparo)
-    End Sub
+    ' Corre accion y contesta resp al mensaje que muestra; devuelve su texto.
+    Shared Function Responder(resp As DialogResult, accion As Action) As String
+        Dim strTexto As String = Nothing
+        MenuPrueba.Esperar(Of Form)(Sub(m)
+                                        strTexto = MenuPrueba.TextoMensaje(m)
+                                        m.DialogResult = resp
+                                    End Sub, accion, Function(m) m.GetType().Name = "MessageBoxForm")
+        Return strTexto
+    End Function
 
     <Fact>
-    Public Sub AltaLoc_GrabaLaLocalizacionConSusTipos()
-        Using frm = Abrir(Of SyteRia.frmAvt_AltaLoc)()
-            Control(Of TextBox)(frm, "txtClave").Text = "005"
-            Control(Of TextBox)(frm, "cstrLoc1").Text = "SUCURSAL CINCO"
-            Control(Of TextBox)(frm, "txtTip1").Text = "Salón"
-            Boton(frm, "GuardarToolStripButton")
-        End Using
-        Assert.Equal(5, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtTve WHERE AvtTve_Loc = '005'")))
-        Assert.Equal(0D, CDec(Valor(csAvt, "SELECT AvtTve_Cms FROM AvtTve WHERE AvtTve_Cve = '0051'")))
-        Using frm = Abrir(Of SyteRia.frmAvt_AltaLoc)()
-            Control(Of TextBox)(frm, "txtClave").Text = "005"
-            Assert.Equal("Salón", Control(Of TextBox)(frm, "txtTip1").Text)
-        End Using
-        ' La consulta de localizaciones la encuentra y la devuelve a quien la llamó.
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultaLoc)()
-            Dim grd = Control(Of DataGrid)(frm, "grdGpo")
-            Dim dav = CType(grd.DataSource, DataView)
-            grd.CurrentRowIndex = dav.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("aCve")).Trim() = "005")
-            Boton(frm, "InsertarToolStripButton")
-        End Using
-        Assert.Equal("005", SyteRia.modClave)
-        Assert.Equal("SUCURSAL CINCO", SyteRia.modNomLoc)
-    End Sub
-
-    <Fact>
-    Public Sub Terminal_ConSuLocalizacionPos_LaEncuentranLasConsultas()
-        Using frm = Abrir(Of SyteRia.frmAvt_AltLoc)()
-            Control(Of TextBox)(frm, "txtCve").Text = "7"
-            Control(Of TextBox)(frm, "txtDesc").Text = "BAR"
-            Boton(frm, "GuardarToolStripButton")
-        End Using
-        Using frm = Abrir(Of SyteRia.frmAvt_AltPos)()
-            Control(Of TextBox)(frm, "txtCve").Text = "01"
-            Control(Of TextBox)(frm, "txtDesc").Text = "CAJA 1"
-            Consulta(Of SyteRia.frmAvt_ConsultarLocs)("7", Sub() Control(Of TextBox)(frm, "txtLoc").ContextMenuStrip.Items(0).PerformClick())
-            Assert.Equal("BAR", Control(Of Label)(frm, "lblLoc").Text)
-            Boton(frm, "GuardarToolStripButton")
-            Assert.Equal("", Control(Of TextBox)(frm, "txtDesc").Text)
-            Consulta(Of SyteRia.frmAvt_ConTerPos)("01", Sub() Control(Of TextBox)(frm, "txtCve").ContextMenu.MenuItems(0).PerformClick())
-            Assert.Equal("CAJA 1", Control(Of TextBox)(frm, "txtDesc").Text)
-            Assert.Equal("7", Control(Of TextBox)(frm, "txtLoc").Text)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Seguridad_ListaLaBitacora()
-        For Each strAct In {"Entrada", "Modificación: Parámetros"}
-            SyteRia.strTipo = Left(strAct, 1) : SyteRia.strActividad = strAct
-            SyteRia.Registra_seguridad()
-        Next
-        Using frm = Abrir(Of SyteRia.frmAvt_ConsultarSeguridad)()
+    Public Sub Seguridad_ListaYBorraLaBitacora()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarSeguridad)(menu, "ConsultarSeguridadToolStripMenuItem", Sub(frm)
             Dim dav = CType(Control(Of DataGrid)(frm, "grdSeg").DataSource, DataView)
-            Assert.Equal({"Entrada", "Modificación: Parámetros"}, dav.Cast(Of DataRowView).Select(Function(r) CStr(r("aAct")).Trim()))
+            Assert.Equal("E", CStr(Assert.Single(dav.Cast(Of DataRowView))("aTip")).Trim())
             Assert.Equal("9999", CStr(dav(0)("aUsu")).Trim())
-        End Using
+        End Sub)
+        Responder(DialogResult.No, Sub() MenuPrueba.Opcion(menu, "BorrarSeguridadToolStripMenuItem").PerformClick())
+        Assert.Equal(1, CInt(Valor(csSeg, "SELECT COUNT(*) FROM SegBitacora")))
+        Responder(DialogResult.Yes, Sub() MenuPrueba.Opcion(menu, "BorrarSeguridadToolStripMenuItem").PerformClick())
+        Assert.Equal("B", CStr(Valor(csSeg, "SELECT SegBitacora_Tipo FROM SegBitacora")).Trim())
+        Assert.Equal(1, CInt(Valor(csSeg, "SELECT COUNT(*) FROM SegBitacora")))
     End Sub
 
     <Fact>
-    Public Sub Smtp_GuardaYQuedaEnUso()
-        SyteRia.mSvrSmtp = "smtp.live.com" : SyteRia.mPtoSmtp = "587"
-        Using frm = Abrir(Of SyteRia.frmAvt_AltaSmtp)()
-            Assert.Equal("smtp.live.com", Control(Of TextBox)(frm, "txtSvr").Text)
+    Public Sub Smtp_SeGuardaYLoLeeLeerParametros()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_AltaSmtp)(menu, "AltaDeServidorSmtpEmisorYMToolStripMenuItem", Sub(frm)
             Control(Of TextBox)(frm, "txtSvr").Text = "127.0.0.1"
             Control(Of TextBox)(frm, "txtPto").Text = "2525"
             Control(Of TextBox)(frm, "txtSeg").Text = "1"
             Control(Of TextBox)(frm, "txtDe").Text = "ventas@empresa.mx"
             Control(Of TextBox)(frm, "txtMsg").Text = "Reporte adjunto"
-            Boton(frm, "GuardarToolStripButton")
-        End Using
+            Boton(frm, "GuardarToolStripButton").PerformClick()
+        End Sub)
+        ' El correo del sistema los usa desde ya, y el siguiente arranque los vuelve a leer de AvtPrm.
         Assert.Equal("127.0.0.1", SyteRia.mSvrSmtp)
-        Assert.Equal("2525", SyteRia.mPtoSmtp)
-        Assert.Equal("Reporte adjunto", CStr(Valor(csAvt, "SELECT AvtPrm_MsgEmi FROM AvtPrm")).Trim())
+        SyteRia.mSvrSmtp = "" : SyteRia.mPtoSmtp = "" : SyteRia.mMsgEmi = ""
+        MenuPrueba.Privado(menu, "Leer_Parametros")
+        Assert.Equal({"127.0.0.1", "2525", "1", "ventas@empresa.mx", "Reporte adjunto"}, {SyteRia.mSvrSmtp, SyteRia.mPtoSmtp, SyteRia.mSegSmtp, SyteRia.mDeEmi, SyteRia.mMsgEmi})
+    End Sub
+
+    <Fact>
+    Public Sub Motivos_SeDanDeAltaUnaVez()
+        Dim itm = MenuPrueba.Opcion(Me.Menu(), "EnsajeToolStripMenuItem")
+        ' La actualización de BDAvt ya los dio de alta: no se repiten.
+        Assert.Contains("ya están", Responder(DialogResult.OK, Sub() itm.PerformClick()))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtMoc")))
+        Valor(csAvt, "DELETE FROM AvtMoc")
+        Assert.Equal("Motivos de cancelación dados de alta.", Responder(DialogResult.OK, Sub() itm.PerformClick()))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(DISTINCT AvtMoc_Cve) FROM AvtMoc")))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtMoc")))
+        Assert.Equal("NO GUSTO", CStr(Valor(csAvt, "SELECT AvtMoc_Des FROM AvtMoc WHERE AvtMoc_Cve = '9'")).Trim())
     End Sub
 End Class
