@@ -425,6 +425,8 @@ Partial Public Class frmAvt_InstVenta
         Else
             bolErrTransf = True
         End If
+        ' RepVtaEmp muestra y envía los reportes sólo si la venta quedó instalada.
+        mbolExtisteVta = Not bolErrTransf
 
         If Not bolErrTransf Then
             Leer_Encabezados()
@@ -465,8 +467,8 @@ Partial Public Class frmAvt_InstVenta
         ChDir(strPathPos)
 
         Try
-            ' Kill uses names relative to strPathPos. The copies use \POS on the same drive. Both
-            ' point at the same files only when strPathPos is that root \POS folder.
+            ' Kill uses names relative to strPathPos, the \POS folder on the current drive that the
+            ' copies use too.
             Kill("BakPOS-B")
         Catch ex As Exception
         End Try

@@ -712,29 +712,45 @@ Partial Public Class frmAvt_MenuPrincipal
 
 
     Private Sub mnuVtaEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpresaToolStripMenuItem.Click
+        modRep = 27
+        Mostrar_Consulta(New frmAvt_ConsultarVtasEmp)
     End Sub
 
 
     Private Sub mnuVtaSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSupercategoríaToolStripMenuItem.Click
+        modRep = 1
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
     Private Sub mnuVtaCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorCategoríaToolStripMenuItem.Click
+        modRep = 2
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
     Private Sub mnuVtaSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorSUbcategoríaToolStripMenuItem.Click
+        modRep = 3
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
     Private Sub mnuVtaPlu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorPluToolStripMenuItem1.Click
+        modRep = 4
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
 
     Private Sub mnuRepRanHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorRangoDeHorasCuentasToolStripMenuItem.Click
+        modRep = 51
+        Mostrar_Consulta(New frmAvt_ConsultarVtasRangoHrs)
     End Sub
 
     Private Sub mnuRepConcVta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueAbreToolStripMenuItem.Click
+        modRep = 54 : modConc = 1
+        Mostrar_Consulta(New frmAvt_ConsultarConcursoDeVentas)
     End Sub
 
     Private Sub mnuRepConcVta2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PorEmpleadoQueOrdenaToolStripMenuItem.Click
+        modRep = 54 : modConc = 2
+        Mostrar_Consulta(New frmAvt_ConsultarConcursoDeVentas)
     End Sub
 
     Private Sub mnuVtaMesAbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorEmpleadoQueAbreToolStripMenuItem.Click
@@ -762,16 +778,24 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     Private Sub mnuVtaHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHoraToolStripMenuItem.Click
+        modRep = 7
+        Mostrar_Consulta(New frmAvt_ConsultarVtas)
     End Sub
 
     Private Sub mnuRepClasifContab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorClasificaciónContableToolStripMenuItem.Click
+        modRep = 28
+        Mostrar_Consulta(New frmAvt_ConsultarVtaClasif)
     End Sub
 
 
     Private Sub mnuVtaHorario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorHorarioToolStripMenuItem.Click
+        modRep = 30
+        Mostrar_Consulta(New frmAvt_ConsultarVtasHorario)
     End Sub
 
     Private Sub mnuVtaTipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VentasPorTipoToolStripMenuItem.Click
+        modRep = 29
+        Mostrar_Consulta(New frmAvt_ConsultarVtasTipo)
     End Sub
 
     Private Sub mnuAudCta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AUditoríaDeCuentasToolStripMenuItem.Click
