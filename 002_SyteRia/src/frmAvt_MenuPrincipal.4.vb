@@ -134,11 +134,20 @@ Partial Public Class frmAvt_MenuPrincipal
 
 #Region " SEGURIDAD "
     Private Sub mnuConSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultarSeguridadToolStripMenuItem.Click
+        Mostrar_Consulta(New frmAvt_ConsultarSeguridad)
     End Sub
 #End Region 'Fin de seguridad 
 
 #Region "BORRAR"
     Private Sub mnuBorSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorrarSeguridadToolStripMenuItem.Click
+        ' The log is emptied only after the user confirms; the erasure itself is then its first entry.
+        If MessageBox.Show("Desea borrar la bitácora de seguridad?", "Aviso!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            strDatos = "DELETE FROM SegBitacora"
+            Actualiza_datos()
+            strTipo = "B"
+            strActividad = "Baja: Bitácora de seguridad."
+            Registra_seguridad()
+        End If
     End Sub
 #End Region
 

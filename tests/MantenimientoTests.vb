@@ -1,0 +1,107 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+
+' Mantenimiento por el menú: parámetros, localizaciones y terminales, bitácora de seguridad, servidor smtp y
+' motivos de cancelación.
+<Collection("SqlServer")>
+Public Class MantenimientoTests
+    ReadOnly fx As SqlServerFixture
+    Shared csAvt As String
+    ReadOnly csSeg As String
+
+    Sub New(f As SqlServerFixture)
+        fx = f
+        If csAvt Is Nothing Then
+            csAvt = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
+            Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(csAvt)
+        End If
+        csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
+    End Sub
+
+    ' El menú tras el arranque; la licencia autorizada deja habilitado el sistema completo.
+    Function Menu(Optional strUsuario As String = "9999") As SyteRia.frmAvt_MenuPrincipal
+        Dim frm = MenuPrueba.Menu(csAvt, csSeg, strUsuario)
+        SyteRia.mSistemaAutorizado = True
+        Return frm
+    End Function
+
+    Shared Function Valor(cs As String, sql As String) As Object
+        Using c As New SqlConnection(cs)
+            c.Open()
+            Return New SqlCommand(sql, c).ExecuteScalar()
+        End Using
+    End Function
+
+    Shared Function Control(Of T As Control)(frm As Form, nombre As String) As T
+        Return CType(frm.Controls.Find(nombre, True)(0), T)
+    End Function
+
+    Shared Function Boton(frm As Form, nombre As String) As ToolStripItem
+        Return frm.Controls.OfType(Of ToolStrip).First().Items(nombre)
+    End Function
+
+    ' Corre accion y elige strClave en la consulta T que abre.
+    Shared Sub Consulta(Of T As Form)(strClave As String, accion As Action)
+        MenuPrueba.Esperar(Of T)(Sub(c)
+                                     Dim grd = Control(Of DataGrid)(c, "grdGpo")
+                                     grd.CurrentRowIndex = CType(grd.DataSource, DataView).Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("aCve")).Trim() = strClave)
+                                     Boton(c, "InsertarToolStripButton").PerformClick()
+                                 End Sub, accion)
+    End Sub
+
+    ' Corre accion y contesta resp al mensaje que muestra; devuelve su texto.
+    Shared Function Responder(resp As DialogResult, accion As Action) As String
+        Dim strTexto As String = Nothing
+        MenuPrueba.Esperar(Of Form)(Sub(m)
+                                        strTexto = MenuPrueba.TextoMensaje(m)
+                                        m.DialogResult = resp
+                                    End Sub, accion, Function(m) m.GetType().Name = "MessageBoxForm")
+        Return strTexto
+    End Function
+
+    <Fact>
+    Public Sub Seguridad_ListaYBorraLaBitacora()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarSeguridad)(menu, "ConsultarSeguridadToolStripMenuItem", Sub(frm)
+            Dim dav = CType(Control(Of DataGrid)(frm, "grdSeg").DataSource, DataView)
+            Assert.Equal("E", CStr(Assert.Single(dav.Cast(Of DataRowView))("aTip")).Trim())
+            Assert.Equal("9999", CStr(dav(0)("aUsu")).Trim())
+        End Sub)
+        Responder(DialogResult.No, Sub() MenuPrueba.Opcion(menu, "BorrarSeguridadToolStripMenuItem").PerformClick())
+        Assert.Equal(1, CInt(Valor(csSeg, "SELECT COUNT(*) FROM SegBitacora")))
+        Responder(DialogResult.Yes, Sub() MenuPrueba.Opcion(menu, "BorrarSeguridadToolStripMenuItem").PerformClick())
+        Assert.Equal("B", CStr(Valor(csSeg, "SELECT SegBitacora_Tipo FROM SegBitacora")).Trim())
+        Assert.Equal(1, CInt(Valor(csSeg, "SELECT COUNT(*) FROM SegBitacora")))
+    End Sub
+
+    <Fact>
+    Public Sub Smtp_SeGuardaYLoLeeLeerParametros()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_AltaSmtp)(menu, "AltaDeServidorSmtpEmisorYMToolStripMenuItem", Sub(frm)
+            Control(Of TextBox)(frm, "txtSvr").Text = "127.0.0.1"
+            Control(Of TextBox)(frm, "txtPto").Text = "2525"
+            Control(Of TextBox)(frm, "txtSeg").Text = "1"
+            Control(Of TextBox)(frm, "txtDe").Text = "ventas@empresa.mx"
+            Control(Of TextBox)(frm, "txtMsg").Text = "Reporte adjunto"
+            Boton(frm, "GuardarToolStripButton").PerformClick()
+        End Sub)
+        ' El correo del sistema los usa desde ya, y el siguiente arranque los vuelve a leer de AvtPrm.
+        Assert.Equal("127.0.0.1", SyteRia.mSvrSmtp)
+        SyteRia.mSvrSmtp = "" : SyteRia.mPtoSmtp = "" : SyteRia.mMsgEmi = ""
+        MenuPrueba.Privado(menu, "Leer_Parametros")
+        Assert.Equal({"127.0.0.1", "2525", "1", "ventas@empresa.mx", "Reporte adjunto"}, {SyteRia.mSvrSmtp, SyteRia.mPtoSmtp, SyteRia.mSegSmtp, SyteRia.mDeEmi, SyteRia.mMsgEmi})
+    End Sub
+
+    <Fact>
+    Public Sub Motivos_SeDanDeAltaUnaVez()
+        Dim itm = MenuPrueba.Opcion(Me.Menu(), "EnsajeToolStripMenuItem")
+        ' La actualización de BDAvt ya los dio de alta: no se repiten.
+        Assert.Contains("ya están", Responder(DialogResult.OK, Sub() itm.PerformClick()))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtMoc")))
+        Valor(csAvt, "DELETE FROM AvtMoc")
+        Assert.Equal("Motivos de cancelación dados de alta.", Responder(DialogResult.OK, Sub() itm.PerformClick()))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(DISTINCT AvtMoc_Cve) FROM AvtMoc")))
+        Assert.Equal(9, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtMoc")))
+        Assert.Equal("NO GUSTO", CStr(Valor(csAvt, "SELECT AvtMoc_Des FROM AvtMoc WHERE AvtMoc_Cve = '9'")).Trim())
+    End Sub
+End Class
