@@ -79,6 +79,8 @@ Public Class MenuPrincipalTests
                 Assert.Equal(16, SyteRia.modRep)
                 Assert.Equal("1", frm.Controls.Find("lblReg", True)(0).Text)
             End Sub)
+        ' Instalar ventas abre la instalación del punto de venta que dice la bandera 22 (1: SiePdv, frmAvt_InstVenta2).
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_InstVenta2)(menu, "InstalarVentaToolStripMenuItem1", Sub(frm) Assert.Equal("1", Mid(SyteRia.modVecAvt, 22, 1)))
         For Each opc In {({"PlusCanceladosToolStripMenuItem", "frmAvt_ConsultarPluCanc", "14"}),
                          ({"PropinasDetalleToolStripMenuItem", "frmAvt_ConsultarPropDet", "59"}),
                          ({"PlusTransferidosToolStripMenuItem", "frmAvt_ConsultarPlusTransf", "64"}),

@@ -174,6 +174,15 @@ Partial Public Class frmAvt_MenuPrincipal
         lblNomLoc.Text = modNomLoc.Trim
     End Sub
 
+    Private Sub InstalarVentasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstalarVentasToolStripMenuItem.Click, InstalarVentaToolStripMenuItem1.Click
+        ' Bandera 22: punto de venta SiePdv (respaldo de su base de datos); si no, los archivos del POS.
+        If Mid(modVecAvt, 22, 1) = "1" Then
+            Mostrar_Consulta(New frmAvt_InstVenta2)
+        Else
+            Mostrar_Consulta(New frmAvt_InstVenta)
+        End If
+    End Sub
+
     Private Sub ExportarPagosEnDólaresToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportarPagosEnDólaresToolStripMenuItem.Click
         ' mTipRep 1: sólo los cobros en dólares (plu 91102), que se imprimen como reporte 88.
         mTipRep = 1
