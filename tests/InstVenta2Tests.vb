@@ -8,7 +8,7 @@ Public Class InstVenta2Tests
     ReadOnly fx As SqlServerFixture
     Shared cs, csSeg As String
     ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "instv2" & Guid.NewGuid.ToString("N"))
-    ReadOnly dia As Date = Today.AddDays(-1)
+    ReadOnly dia As Date = Today.AddDays(-1), menu As SyteRia.frmAvt_MenuPrincipal
 
     ' Lo que deja el arranque del menú (conexiones, usuario, AvtPrm), con el servidor de prueba y la carpeta de trabajo.
     Sub New(f As SqlServerFixture)
@@ -19,12 +19,13 @@ Public Class InstVenta2Tests
             csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
         End If
         SyteRia.mMet = 0
-        MenuPrueba.Menu(cs, csSeg).Dispose()
+        menu = MenuPrueba.Menu(cs, csSeg)
         SyteRia.modSvrSql = "127.0.0.1," & fx.Port : SyteRia.mSvrOpe = SyteRia.modSvrSql : SyteRia.modPswSql = "x"
         SyteRia.mstrPathAvt = dir
     End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
+        menu.Dispose()
         Directory.Delete(dir, True)
     End Sub
 
@@ -35,24 +36,24 @@ Public Class InstVenta2Tests
         End Using
     End Function
 
-    ' Abre la forma, elige el día y oprime Iniciar; devuelve los mensajes que mostró (título y texto), ya contestados.
+    ' Abre la forma desde Altas › Instalar ventas, elige el día y oprime Iniciar; devuelve los mensajes que mostró
+    ' (título y texto), ya contestados.
     Function Instalar() As List(Of String)
         Dim msgs As New List(Of String), cwd = Environment.CurrentDirectory
-        Dim frm As New SyteRia.frmAvt_InstVenta2
-        frm.Show()
-        Application.DoEvents()
-        CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = dia
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                     msgs.Add(box.Text & ": " & CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-                                     box.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
-        tmr.Stop()
-        frm.Dispose()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_InstVenta2)(menu, "InstalarVentasToolStripMenuItem",
+            Sub(frm)
+                CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = dia
+                Dim tmr As New Timer With {.Interval = 200}
+                AddHandler tmr.Tick, Sub()
+                                         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                             msgs.Add(box.Text & ": " & MenuPrueba.TextoMensaje(box))
+                                             box.Close()
+                                         Next
+                                     End Sub
+                tmr.Start()
+                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
+                tmr.Dispose()
+            End Sub)
         Environment.CurrentDirectory = cwd
         Return msgs
     End Function
@@ -97,11 +98,12 @@ Public Class InstVenta2Tests
         Assert.Equal(20D, CDec(Valor("SELECT SUM(aPro) FROM vwPagos")))
         Assert.Equal(500D, CDec(Valor("SELECT SUM(aImp) FROM vwPagos WHERE SUBSTRING(aPlu,1,2) = '94'")))
         ' Catálogo, empleados, clientes, transferencias, entradas y salidas del personal y tipos de venta.
-        For Each t In {"AvtCat 2", "AvtCpc 2", "AvtEmp 2", "AvtCli 1", "AvtTrf 1", "AvtPlt 1", "AvtEys 1", "AvtTip 1"}
+        For Each t In {"AvtCat 2", "AvtCpc 2", "AvtEmp 2", "AvtCli 1", "AvtTrf 1", "AvtPlt 1", "AvtEys 1"}
             Assert.Equal(t, t.Split(" "c)(0) & " " & CInt(Valor("SELECT COUNT(*) FROM " & t.Split(" "c)(0))))
         Next
         Assert.Equal(120D, CDec(Valor("SELECT AvtTrf_Imp FROM AvtTrf WHERE AvtTrf_Ct2 = '000013'")))
         Assert.Equal("0830", CStr(Valor("SELECT AvtEys_Htr FROM AvtEys")).Trim)
+        Assert.Equal("COMEDOR", CStr(Valor("SELECT AvtTip_Des FROM AvtTip WHERE AvtTip_Loc = '1'")).Trim)
         ' BDPdv quedó separada y la carpeta limpia.
         Assert.Throws(Of SqlException)(Function() Valor("SELECT COUNT(*) FROM vwCta", "BDPdv" & Format(dia, "yyyyMMdd") & ";ConnectRetryCount=0"))
         Assert.Empty(Directory.GetFileSystemEntries(dir))
