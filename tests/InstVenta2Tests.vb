@@ -18,7 +18,6 @@ Public Class InstVenta2Tests
             cs = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
             csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
         End If
-        SyteRia.mMet = 0
         menu = MenuPrueba.Menu(cs, csSeg)
         SyteRia.modSvrSql = "127.0.0.1," & fx.Port : SyteRia.mSvrOpe = SyteRia.modSvrSql : SyteRia.modPswSql = "x"
         SyteRia.mstrPathAvt = dir
