@@ -60,6 +60,86 @@ Public Class MantenimientoTests
     End Function
 
     <Fact>
+    Public Sub Parametros_GuardaYReabre()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm)
+            Consulta(Of SyteRia.frmAvt_ConsultaLoc)("1", Sub() Control(Of Button)(frm, "btnLoc").PerformClick())
+            Assert.Equal("LOCAL 1", Control(Of Label)(frm, "lblNombreLoc").Text)
+            Control(Of CheckBox)(frm, "chkHp").Checked = True
+            Control(Of TextBox)(frm, "txt91").Text = "CONTADO"
+            Boton(frm, "GuardarToolStripButton").PerformClick()
+            Assert.False(frm.Visible)
+        End Sub)
+        Assert.Equal("1", Mid(CStr(Valor(csAvt, "SELECT AvtPrm_VecAvt FROM AvtPrm")), 7, 1))
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm)
+            Assert.True(Control(Of CheckBox)(frm, "chkHp").Checked)
+            Assert.Equal("CONTADO", Control(Of TextBox)(frm, "txt91").Text)
+            Assert.Equal("1", Control(Of Label)(frm, "lblNumLoc").Text.Trim())
+        End Sub)
+        Assert.Equal(1, CInt(Valor(csSeg, "SELECT COUNT(*) FROM SegBitacora WHERE SegBitacora_Actividad = 'Modificación: Parámetros'")))
+    End Sub
+
+    <Fact>
+    Public Sub Parametros_BotonesSegunOpcionesYAutorizacion()
+        Using c As New SqlConnection(csSeg)
+            c.Open()
+            Call New SqlCommand("INSERT INTO SegOpciones VALUES ('77771', 'SIN SUCURSAL', '" & New String("1"c, 80) & "01')", c).ExecuteNonQuery()
+        End Using
+        Dim menu = Me.Menu("7777")
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm)
+            Assert.False(Boton(frm, "AltaLocToolStripButton1").Enabled)
+            Assert.True(Boton(frm, "TransferirToolStripButton").Enabled)
+        End Sub)
+        SyteRia.mSistemaAutorizado = False
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm) Assert.False(Boton(frm, "TransferirToolStripButton").Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub Sucursal_SeGrabaConSusTiposYLaEncuentraLaConsulta()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(par)
+            MenuPrueba.Esperar(Of SyteRia.frmAvt_AltaLoc)(Sub(frm)
+                Control(Of TextBox)(frm, "txtClave").Text = "005"
+                Control(Of TextBox)(frm, "cstrLoc1").Text = "SUCURSAL CINCO"
+                Control(Of TextBox)(frm, "txtTip1").Text = "Salón"
+                Boton(frm, "GuardarToolStripButton").PerformClick()
+                Control(Of TextBox)(frm, "txtClave").Text = "005"
+                Assert.Equal("Salón", Control(Of TextBox)(frm, "txtTip1").Text)
+            End Sub, Sub() Boton(par, "AltaLocToolStripButton1").PerformClick())
+        End Sub)
+        Assert.Equal(5, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtTve WHERE AvtTve_Loc = '005'")))
+        Assert.Equal(0D, CDec(Valor(csAvt, "SELECT AvtTve_Cms FROM AvtTve WHERE AvtTve_Cve = '0051'")))
+        Consulta(Of SyteRia.frmAvt_ConsultaLoc)("005", Sub() MenuPrueba.Opcion(menu, "ConsultarLocalizacionesToolStripMenuItem").PerformClick())
+        Assert.Equal("005", SyteRia.modClave)
+        Assert.Equal("SUCURSAL CINCO", SyteRia.modNomLoc)
+    End Sub
+
+    <Fact>
+    Public Sub Terminal_ConSuLocalizacionPos_LaEncuentranLasConsultas()
+        Dim menu = Me.Menu()
+        MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(par)
+            ' Las terminales y sus localizaciones se habilitan con la localización de la tabla pos.
+            Responder(DialogResult.OK, Sub() Control(Of CheckBox)(par, "chkLocPos").Checked = True)
+            MenuPrueba.Esperar(Of SyteRia.frmAvt_AltLoc)(Sub(frm)
+                Control(Of TextBox)(frm, "txtCve").Text = "7"
+                Control(Of TextBox)(frm, "txtDesc").Text = "BAR"
+                Boton(frm, "GuardarToolStripButton").PerformClick()
+            End Sub, Sub() Boton(par, "AltaLocPosToolStripButton").PerformClick())
+            MenuPrueba.Esperar(Of SyteRia.frmAvt_AltPos)(Sub(frm)
+                Control(Of TextBox)(frm, "txtCve").Text = "01"
+                Control(Of TextBox)(frm, "txtDesc").Text = "CAJA 1"
+                Consulta(Of SyteRia.frmAvt_ConsultarLocs)("7", Sub() Control(Of TextBox)(frm, "txtLoc").ContextMenuStrip.Items(0).PerformClick())
+                Assert.Equal("BAR", Control(Of Label)(frm, "lblLoc").Text)
+                Boton(frm, "GuardarToolStripButton").PerformClick()
+                Assert.Equal("", Control(Of TextBox)(frm, "txtDesc").Text)
+                Consulta(Of SyteRia.frmAvt_ConTerPos)("01", Sub() Control(Of TextBox)(frm, "txtCve").ContextMenu.MenuItems(0).PerformClick())
+                Assert.Equal("CAJA 1", Control(Of TextBox)(frm, "txtDesc").Text)
+                Assert.Equal("7", Control(Of TextBox)(frm, "txtLoc").Text)
+            End Sub, Sub() Boton(par, "AltaTerminalToolStripButton").PerformClick())
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Seguridad_ListaYBorraLaBitacora()
         Dim menu = Me.Menu()
         MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarSeguridad)(menu, "ConsultarSeguridadToolStripMenuItem", Sub(frm)

@@ -129,6 +129,7 @@ Partial Public Class frmAvt_MenuPrincipal
         Mostrar_Consulta(New frmAvt_ConsultarClientes)
     End Sub
     Private Sub mnuManPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ParámetrosToolStripMenuItem.Click
+        Mostrar_Consulta(New frmAvt_ManParametros)
     End Sub
 #End Region
 
