@@ -88,7 +88,8 @@ Public Class MantenimientoTests
         Dim menu = Me.Menu("7777")
         MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm)
             Assert.False(Boton(frm, "AltaLocToolStripButton1").Enabled)
-            Assert.True(Boton(frm, "TransferirToolStripButton").Enabled)
+            ' Transferir trae la venta de una fecha con la forma de instalar que elige la bandera 22 (SiePdv).
+            MenuPrueba.Esperar(Of SyteRia.frmAvt_InstVenta2)(Sub(inst) Return, Sub() Boton(frm, "TransferirToolStripButton").PerformClick())
         End Sub)
         SyteRia.mSistemaAutorizado = False
         MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm) Assert.False(Boton(frm, "TransferirToolStripButton").Enabled))
