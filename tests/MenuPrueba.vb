@@ -10,7 +10,7 @@ Public Module MenuPrueba
     ' opciones, BDAvt, AvtPrm).
     Public Function Menu(csAvt As String, csSeg As String, Optional strUsuario As String = "9999") As SyteRia.frmAvt_MenuPrincipal
         SyteRia.modstrcnnBDAvt = csAvt : SyteRia.modstrCnnBDSEG = csSeg
-        SyteRia.modClaveLicencia = "000001" : SyteRia.modNombreEmpresa = "EMPRESA DE PRUEBA"
+        SyteRia.modClaveLicencia = "000001" : SyteRia.modNombreEmpresa = "EMPRESA DE PRUEBA" : SyteRia.mSistemaAutorizado = True
         Dim frm As New SyteRia.frmAvt_MenuPrincipal
         Privado(frm, "Leer_Opc")
         Esperar(Of SyteRia.frmAvt_Acceso)(Sub(a)

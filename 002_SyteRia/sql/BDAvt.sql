@@ -23,7 +23,7 @@ CREATE TABLE AvtPrm (
   AvtPrm_In2 char(1))
 GO
 CREATE TABLE AvtLoc (
-  AvtLoc_Cve char(1),
+  AvtLoc_Cve char(3),
   AvtLoc_Des char(80),
   AvtLoc_Url char(80),
   AvtLoc_Emp char(80),
@@ -189,13 +189,13 @@ CREATE TABLE AvtCli (
 GO
 CREATE TABLE AvtTip (
   AvtTip_Cve char(4),
-  AvtTip_Loc char(1),
+  AvtTip_Loc char(3),
   AvtTip_Cla char(1),
   AvtTip_Des char(40))
 GO
 CREATE TABLE AvtHro (
   AvtHro_Cve char(4),
-  AvtHro_Loc char(1),
+  AvtHro_Loc char(3),
   AvtHro_Cla char(1),
   AvtHro_Des char(30),
   AvtHro_Hr1 char(4),
@@ -203,7 +203,7 @@ CREATE TABLE AvtHro (
 GO
 CREATE TABLE AvtTve (
   AvtTve_Cve char(4),
-  AvtTve_Loc char(1),
+  AvtTve_Loc char(3),
   AvtTve_Cla char(1),
   AvtTve_Des char(40),
   AvtTve_Plu char(5),

@@ -111,6 +111,7 @@ Partial Public Class frmAvt_MenuPrincipal
             Exit Sub
         End If
         modAutorizaLicencia = True
+        mSistemaAutorizado = True
         sbaPrincipal.Panels(0).Text = modClaveLicencia
         sbaPrincipal.Panels(1).Text = modNombreEmpresa
 
