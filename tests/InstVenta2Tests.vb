@@ -38,20 +38,11 @@ Public Class InstVenta2Tests
     ' Abre la forma desde Altas › Instalar ventas, elige el día y oprime Iniciar; devuelve los mensajes que mostró
     ' (título y texto), ya contestados.
     Function Instalar() As List(Of String)
-        Dim msgs As New List(Of String), cwd = Environment.CurrentDirectory
+        Dim msgs As List(Of String) = Nothing, cwd = Environment.CurrentDirectory
         MenuPrueba.Abrir(Of SyteRia.frmAvt_InstVenta2)(menu, "InstalarVentasToolStripMenuItem",
             Sub(frm)
                 CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = dia
-                Dim tmr As New Timer With {.Interval = 200}
-                AddHandler tmr.Tick, Sub()
-                                         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                             msgs.Add(box.Text & ": " & MenuPrueba.TextoMensaje(box))
-                                             box.Close()
-                                         Next
-                                     End Sub
-                tmr.Start()
-                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
-                tmr.Dispose()
+                msgs = MenuPrueba.Mensajes(Sub() CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick())
             End Sub)
         Environment.CurrentDirectory = cwd
         Return msgs

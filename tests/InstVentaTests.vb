@@ -107,28 +107,15 @@ PAGO|92101|65.00"
     ' contesta y devuelve los mensajes que muestre.
     Shared Function Instalar(fecha As Date) As List(Of String)
         SyteRia.mMet = 0
-        Dim mensajes As New List(Of String)
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                     Dim campo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                     mensajes.Add(f.Text & ": " & CStr(campo.GetValue(f)))
-                                     f.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            Using frm As New SyteRia.frmAvt_InstVenta
-                frm.Show()
-                Application.DoEvents()
-                CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = fecha
-                CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
-                Application.DoEvents()
-            End Using
-        Finally
-            tmr.Stop()
-        End Try
-        Return mensajes
+        Return MenuPrueba.Mensajes(Sub()
+                                       Using frm As New SyteRia.frmAvt_InstVenta
+                                           frm.Show()
+                                           Application.DoEvents()
+                                           CType(frm.Controls.Find("dtpFecha", True)(0), DateTimePicker).Value = fecha
+                                           CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("IniciarToolStripButton").PerformClick()
+                                           Application.DoEvents()
+                                       End Using
+                                   End Sub)
     End Function
 
     <Fact>

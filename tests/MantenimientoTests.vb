@@ -18,11 +18,9 @@ Public Class MantenimientoTests
         csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
     End Sub
 
-    ' El menú tras el arranque; la licencia autorizada deja habilitado el sistema completo.
+    ' El menú tras el arranque, con sus catálogos.
     Function Menu(Optional strUsuario As String = "9999") As SyteRia.frmAvt_MenuPrincipal
-        Dim frm = MenuPrueba.Menu(csAvt, csSeg, strUsuario)
-        SyteRia.mSistemaAutorizado = True
-        Return frm
+        Return MenuPrueba.Menu(csAvt, csSeg, strUsuario)
     End Function
 
     Shared Function Valor(cs As String, sql As String) As Object

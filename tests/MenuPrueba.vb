@@ -87,6 +87,22 @@ Public Module MenuPrueba
         Return lineas
     End Function
 
+    ' Corre accion contestando los mensajes (MessageBox) que muestre; devuelve el título y el texto de cada uno.
+    Public Function Mensajes(accion As Action) As List(Of String)
+        Dim lista As New List(Of String)
+        Using tmr As New Timer With {.Interval = 200}
+            AddHandler tmr.Tick, Sub()
+                                     For Each msg In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
+                                         lista.Add(msg.Text & ": " & TextoMensaje(msg))
+                                         msg.Close()
+                                     Next
+                                 End Sub
+            tmr.Start()
+            accion()
+        End Using
+        Return lista
+    End Function
+
     ' El texto de un MessageBox abierto (en Mono, el campo msgbox_text de su forma) o de una forma.
     Public Function TextoMensaje(frm As Form) As String
         Dim fld = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -95,23 +95,13 @@ Public Class RepVtaEmpCorridaTests
             Valor("UPDATE AvtPrm SET AvtPrm_SvrSmtp = '127.0.0.1', AvtPrm_SegSmtp = '1', AvtPrm_PtoSmtp = @p0, AvtPrm_DeEmi = 'ventas@local.test', AvtPrm_PswEmi = 'x'", sink.Puerto.ToString)
             SyteRia.modSvrSql = "127.0.0.1," & fx.Port : SyteRia.modPswSql = "x" : SyteRia.modstrCnnBDSEG = InstVentaTests.csSeg
             SyteRia.modAccesoAutorizado = False : SyteRia.mFechaReporte = Nothing
-            Dim frm As New RepVtaEmp.frmAvt_MenuPrincipal, mensajes As New List(Of String)
+            Dim frm As New RepVtaEmp.frmAvt_MenuPrincipal
             MenuPrueba.Privado(frm, "Leer_Opc")
             ' Lo que el arranque fija antes de las validaciones: Archivos de programa y la clave del vector de años.
             For Each campo In {({"strPF", strPF}), ({"strClaveAnos", "0001"})}
                 frm.GetType().GetField(campo(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, campo(1))
             Next
-            Dim tmr As New Timer With {.Interval = 200}
-            AddHandler tmr.Tick, Sub()
-                                     For Each msg In Application.OpenForms.Cast(Of Form).Where(Function(m) m.Visible AndAlso m.GetType().Name = "MessageBoxForm").ToList()
-                                         mensajes.Add(MenuPrueba.TextoMensaje(msg))
-                                         msg.Close()
-                                     Next
-                                 End Sub
-            tmr.Start()
-            MenuPrueba.Privado(frm, "Iniciar_Sesion")
-            tmr.Dispose()
-            Assert.Empty(mensajes)
+            Assert.Empty(MenuPrueba.Mensajes(Sub() MenuPrueba.Privado(frm, "Iniciar_Sesion")))
             Assert.True(frm.IsDisposed OrElse Not frm.Visible)
             Threading.Thread.Sleep(300)
             SyncLock sink.Mensajes
