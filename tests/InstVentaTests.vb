@@ -5,8 +5,7 @@ Imports System.Windows.Forms
 ' instala en BDAvt. La unidad C: de la máquina es /C: ahí quedan TrfAvt, POS, BDrive\ZBack y SierraDocs.
 <Collection("SqlServer")>
 Public Class InstVentaTests
-    Implements IDisposable
-    ReadOnly fx As SqlServerFixture, strDirAntes As String = CurDir()
+    ReadOnly fx As SqlServerFixture
     Friend Shared cs, csSeg As String
     Friend Const Unidad As String = "/C"
 
@@ -40,6 +39,8 @@ PAGO|92101|65.00"
             Sql("UPDATE AvtPrm SET AvtPrm_VecAvt = '0000000100000000000000000000000000000000', AvtPrm_Sku = '127.0.0.1," & fx.Port & "'")
             Sql("UPDATE AvtLoc SET AvtLoc_Url = NULL")
         End If
+        ' La forma deja la carpeta actual en TrfAvt; se vuelve a la unidad antes de rehacer sus carpetas.
+        ChDir(Unidad)
         ' La máquina como la deja la instalación: carpetas, utilerías del POS en TrfAvt y su SNC_Export.
         For Each d In {"TrfAvt", "POS", "BDrive", "SierraDocs", "Servidor", "Archivos"}
             If Directory.Exists(Path.Combine(Unidad, d)) Then Directory.Delete(Path.Combine(Unidad, d), True)
@@ -50,15 +51,9 @@ PAGO|92101|65.00"
         File.WriteAllText(Unidad & "/TrfAvt/Pos2Asc.exe", "") : File.WriteAllText(Unidad & "/TrfAvt/posb", "")
         File.Copy(Stub("SNC_Export"), Unidad & "/TrfAvt/SNC_Export.exe")
         ' El menú arranca en la unidad (lee AvtPrm y asigna las rutas de ventas); TrfAvt es la carpeta de trabajo.
-        ChDir(Unidad)
         Sql("UPDATE AvtPrm SET AvtPrm_UltFec = '20261201'")
         MenuPrueba.Menu(cs, csSeg)
         SyteRia.mstrPathAvt = Unidad & "\TrfAvt" : SyteRia.mFechaReporte = Nothing
-    End Sub
-
-    ' La forma cambia la carpeta actual; las demás pruebas siguen en la suya.
-    Public Sub Dispose() Implements IDisposable.Dispose
-        ChDir(strDirAntes)
     End Sub
 
     Shared Function Stub(nombre As String) As String

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' que instala ConsultarVtasEmpTests, imprime a la ventana de reportes, que exporta el PDF, y se cierra.
 <Collection("SqlServer")>
 Public Class RepVtaEmpTests
-    ReadOnly fx As SqlServerFixture
+    ReadOnly fx As SqlServerFixture, inst As InstVentaTests
 
     Sub New(f As SqlServerFixture)
         fx = f
@@ -54,7 +54,6 @@ End Class
 ' ayer del respaldo del POS, exporta ventas por empresa y entradas y salidas a PDF, los envía y se cierra.
 <Collection("SqlServer")>
 Public Class RepVtaEmpCorridaTests
-    Implements IDisposable
     ReadOnly fx As SqlServerFixture, inst As InstVentaTests
     Shared csAvt As String
 
@@ -65,10 +64,6 @@ Public Class RepVtaEmpCorridaTests
             csAvt = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql"), "BDAvt"))
             Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(csAvt)
         End If
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        inst.Dispose()
     End Sub
 
     Shared Function Valor(strSql As String, ParamArray valores() As Object) As Object

@@ -12,6 +12,9 @@ Public Class SqlServerFixture
     Shared count As Integer
 
     Public Sub New()
+        ' The programs take their drive from the current folder (Mid(CurDir, 1, 2)): the tests run on /C, the
+        ' machine's C:, wherever the checkout is.
+        Directory.CreateDirectory(InstVentaTests.Unidad) : ChDir(InstVentaTests.Unidad)
         Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While Not Directory.Exists(Path.Combine(d.FullName, "stubs", "SqlServer"))
             d = d.Parent
