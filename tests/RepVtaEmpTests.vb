@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' que instala ConsultarVtasEmpTests, imprime a la ventana de reportes, que exporta el PDF, y se cierra.
 <Collection("SqlServer")>
 Public Class RepVtaEmpTests
-    ReadOnly fx As SqlServerFixture, inst As InstVentaTests
+    ReadOnly fx As SqlServerFixture
 
     Sub New(f As SqlServerFixture)
         fx = f
