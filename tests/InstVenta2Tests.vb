@@ -62,7 +62,7 @@ Public Class InstVenta2Tests
             "EMP|0001|JUAN PEREZ|JUAN", "EMP|0002|ANA LOPEZ|ANA", "CLI|00000001|CLIENTE UNO|CALLE 1|CENTRO|MONTERREY",
             "CTA|1|000011|1300|01|1|2|0001|0002|1|00000001|F00001|1", "CTA|2|000012|1400|01|1|3|0002|0002|1||F00002|1",
             "LIN|1|10101|2|1305", "LIN|1|20201|1|1306", "LIN|1|20201|1|1310|V|0002", "PAG|1|91101|EFECTIVO|120|10|1350",
-            "LIN|2|10101|3|1405", "PAG|2|92101|VISA|130|10|1450", "EFE|94101|FONDO CAJA|500|0900|0002|01|1",
+            "LIN|2|10101|3|1405", "PAG|2|92101|VISA|130|10|1450", "EFE|91101|EntEfe|500|0900|0002|01|1",
             "TRF|2|000013|1420|0002", "TRF|1|000012|1320|0001|20201|1", "EYS|0001|0001|0800|1630|1"})
         Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("dotnet", """" & Path.Combine(d.FullName, "stubs", "PosBD", "bin", "Debug", "PosBD.dll") & """ """ & txt & """ """ & dir & """") With {.UseShellExecute = False})
         Assert.True(p.WaitForExit(60000) AndAlso p.ExitCode = 0)
@@ -78,15 +78,18 @@ Public Class InstVenta2Tests
         Assert.Equal({"Satus: Venta del dia " & dia.ToShortDateString & " instalada"}, msgs)
         Assert.Equal(dia, CDate(Valor("SELECT AvtPrm_UltFec FROM AvtPrm")))
         Assert.Equal(17.25D, CDec(Valor("SELECT AvtPrm_Tc FROM AvtPrm")))
-        ' Cuentas con su cargo y cambio; partidas (la cancelada sólo en AvtPlus), pagos y el fondo de caja en AvtPlu.
+        ' Cuentas con su cargo y cambio; partidas (la cancelada no va a AvtPlu), pagos y la entrada de efectivo.
         Assert.Equal(220D, CDec(Valor("SELECT SUM(AvtCta_Car) FROM AvtCta")))
         Assert.Equal(10D, CDec(Valor("SELECT SUM(AvtCta_Cam) FROM AvtCta")))
         Assert.Equal("000011", CStr(Valor("SELECT AvtCta_Cta FROM AvtCta WHERE AvtCta_Ptr = '00001'")).Trim)
         Assert.Equal(7, CInt(Valor("SELECT COUNT(*) FROM AvtPlus")))
         Assert.Equal(220D, CDec(Valor("SELECT SUM(aImp) FROM vwCtaTem")))
-        Assert.Equal(250D, CDec(Valor("SELECT SUM(aImp) FROM vwPagos WHERE NOT SUBSTRING(aPlu,1,2) = '94'")))
+        Assert.Equal(250D, CDec(Valor("SELECT SUM(aImp) FROM vwPagos WHERE NOT aNoc = 'EntEfe'")))
         Assert.Equal(20D, CDec(Valor("SELECT SUM(aPro) FROM vwPagos")))
-        Assert.Equal(500D, CDec(Valor("SELECT SUM(aImp) FROM vwPagos WHERE SUBSTRING(aPlu,1,2) = '94'")))
+        Assert.Equal(500D, CDec(Valor("SELECT SUM(aImp) FROM vwPlus WHERE aNoc = 'EntEfe'")))
+        ' El refresco cancelado, con su mesero, gerente e importe, en AvtVod para los reportes de cancelaciones.
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM AvtVod")))
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM AvtVod WHERE AvtVod_Plu = '20201' AND AvtVod_Mea = '0001' AND AvtVod_Ger = '0002' AND AvtVod_Imp = 20")))
         ' Catálogo, empleados, clientes, transferencias, entradas y salidas del personal y tipos de venta.
         For Each t In {"AvtCat 2", "AvtCpc 2", "AvtEmp 2", "AvtCli 1", "AvtTrf 1", "AvtPlt 1", "AvtEys 1"}
             Assert.Equal(t, t.Split(" "c)(0) & " " & CInt(Valor("SELECT COUNT(*) FROM " & t.Split(" "c)(0))))

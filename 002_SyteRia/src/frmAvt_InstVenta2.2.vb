@@ -231,7 +231,7 @@ Partial Public Class frmAvt_InstVenta2
     End Sub
 
     ''' <summary>
-    ''' Graba en AvtPlus cada renglón de davPlu y en AvtPlu los que no están cancelados.
+    ''' Graba en AvtPlus cada renglón de davPlu, en AvtPlu los que no están cancelados y en AvtVod los cancelados.
     ''' </summary>
     Private Sub Grabar_Lineas()
         Abrir_Conexiones()
@@ -266,6 +266,8 @@ Partial Public Class frmAvt_InstVenta2
             Grabar_Plus()
             If strVod <> "V" Then
                 Grabar_Plu()
+            Else
+                Grabar_Vod()
             End If
         Next intI
         Cerrar_Conexiones()

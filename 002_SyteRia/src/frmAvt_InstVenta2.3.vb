@@ -381,6 +381,14 @@ Partial Public Class frmAvt_InstVenta2
 		End Try
 	End Sub
 
+	Private Sub Grabar_Vod()
+		' Cancelación: el renglón con los valores que lleva a AvtPlus; el respaldo no trae Spl ni Moc, que quedan vacíos
+		strDatos = "INSERT INTO AvtVod VALUES (@Plu, @Hor, @Fec, @Pos, @Cta, @Not, @Qty, @Vod, @Noc, @Can, @Imp, @Des, @Mea, @Meo, @Loc, @Ger, @Pro, @Rcd, @Ptr, @Nol, @Spl, @Moc)"
+		Actualiza_datos2("@Plu", strPlux, "@Hor", strHor, "@Fec", strFecG, "@Pos", strTPos, "@Cta", strCta, "@Not", strNot, "@Qty", strQty, "@Vod", strVod, "@Noc", strNoc, _
+			"@Can", decCan, "@Imp", decImp, "@Des", decDes, "@Mea", strMea, "@Meo", strMeo, "@Loc", strLocal, "@Ger", strGer, "@Pro", decPro, "@Rcd", strRcd, "@Ptr", strPtr, _
+			"@Nol", strNolPlu, "@Spl", strVacio, "@Moc", strVacio)
+	End Sub
+
 	Private Sub Grabar_Plu()
 
 		Try

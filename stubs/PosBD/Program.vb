@@ -8,7 +8,7 @@
 '   CLI|key|name|street|district|city
 '   CTA|no.|account|hhmm|terminal|sale type|persons|waiter|cashier|class|customer|folio|location
 '   LIN|account no.|plu|quantity|hhmm[|V void][|manager]         PAG|account no.|plu 9xxxx|name|amount|tip|hhmm
-'   EFE|plu 94xxx|description|amount|hhmm|cashier|terminal|location    (cash in or out)
+'   EFE|cash plu 91xxx|EntEfe (in) or SalEfe (out)|amount, negative out|hhmm|cashier|terminal|location
 '   TRF|account no.|to account|hhmm|by employee[|plu|quantity]    (a whole account, or one plu's quantity)
 '   EYS|employee|post|in hhmm|out hhmm|location
 ' Line amounts are quantity x price 1; accounts get their charge, VAT (16%), paid, change and tips from them.
