@@ -19,9 +19,10 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 
         cnnBDTot.ConnectionString = modstrcnnBDAvt
 
-        ' The connection stays open through every query below and is closed only at the end of
-        ' this method.
+        ' The connection stays open through every query below and is closed at the end of
+        ' this method, also when an error occurs.
         cnnBDTot.Open()
+        Try
 
         '*******************************************************************************
 
@@ -602,9 +603,8 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 
 
                         Catch ex As Exception
-                            ' If aAju cannot be read, the amount already read from aTot is also
-                            ' zeroed, so that row adds nothing to any class.
-                            decImpCat = 0
+                            ' If aAju cannot be read, only the correction is zeroed; the amount
+                            ' already read from aTot still counts in its class.
                             decCort = 0
 
                         End Try
@@ -715,8 +715,10 @@ Partial Public Class frmAvt_ConsultarVtasEmp
 
         ' Exhibe_TotTipo runs after the connection is closed, so it cannot rely on cnnBDTot being
         ' open.
-        cnnBDTot.Close()
-        cnnBDTot.Dispose()
+        Finally
+            cnnBDTot.Close()
+            cnnBDTot.Dispose()
+        End Try
 
         Exhibe_TotTipo()
 
