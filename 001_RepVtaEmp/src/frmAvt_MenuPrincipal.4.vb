@@ -329,10 +329,13 @@ Partial Public Class frmAvt_MenuPrincipal
 
                         frmInst.ShowDialog()
 
-                        ' Calling Close inside Load does not leave this method, so the steps below
-                        ' still run in the same call.
+                        ' Calling Close inside Load does not leave this method, so Exit Sub
+                        ' follows it.
                         If mBolErrorZip Then
+                            frmMsgConecSql.Close()
+                            Cursor.Current = Cursors.Default
                             Close()
+                            Exit Sub
                         End If
 
                         ' Flag 16 of modVecAvt chooses only the label text.
