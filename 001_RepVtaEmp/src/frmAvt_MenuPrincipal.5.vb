@@ -230,7 +230,11 @@ Partial Public Class frmAvt_MenuPrincipal
         ' change.
         ReDim Preserve ptsImage(2)
         gr.DrawImage(bmOriginal, ptsImage)
+        gr.Dispose()
+        bmOriginal.Dispose()
+        Dim imgAnterior As Image = PicLogo.Image
         PicLogo.Image = bmTransformado
+        If imgAnterior IsNot Nothing AndAlso imgAnterior IsNot PicLogoF.Image Then imgAnterior.Dispose()
 
         ' Stops after a full turn and rewinds to 1. Only Timer2 switches the spin back on.
         If intIr > 360 Then
@@ -433,7 +437,8 @@ Partial Public Class frmAvt_MenuPrincipal
     End Sub
 
     ''' <summary>
-    ''' Exceptions are caught and dropped, so callers get no result either way.
+    ''' Exceptions are caught and shown, and modPswSqlNew is set back to the current password, so
+    ''' the password kept locally matches the server's.
     ''' </summary>
     Private Sub ModificaPasswordSql()
         Try
@@ -444,7 +449,7 @@ Partial Public Class frmAvt_MenuPrincipal
             ' sp_password is the SQL Server system procedure that takes the old password, the new
             ' password and the login, in that order.
             strParametros = "EXEC sp_password @Old, @New, @Login"
-            cmdParametros = New SqlCommand(strParametros, cnnBDSEG)
+            cmdParametros = New SqlCommand(strParametros, cnnBDOpe)
             cmdParametros.Parameters.AddWithValue("@Old", If(CObj(modPswSql), DBNull.Value))
             cmdParametros.Parameters.AddWithValue("@New", If(CObj(modPswSqlNew), DBNull.Value))
             cmdParametros.Parameters.AddWithValue("@Login", If(CObj(modSa), DBNull.Value))
@@ -452,6 +457,8 @@ Partial Public Class frmAvt_MenuPrincipal
             cmdParametros.ExecuteNonQuery()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error...", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            modPswSqlNew = modPswSql
         Finally
             dapParametros.Dispose()
             cmdParametros.Dispose()
