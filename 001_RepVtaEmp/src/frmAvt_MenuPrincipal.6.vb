@@ -391,7 +391,8 @@ Partial Public Class frmAvt_MenuPrincipal
             FileClose(1)
 
         Catch ex As Exception
-
+            FileClose(1)
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
