@@ -25,11 +25,13 @@ Inherits System.Windows.Forms.Form
         If Not System.IO.File.Exists(strFue) Then
             MessageBox.Show("No exite la utileria SNC_Export.exe" & Chr(13) & "Reinstale el software.", "Proceso cancelado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
         strFue = strPF & strDirSie & "\Auditoria de Ventas\POSB_CSV"
         If Not System.IO.File.Exists(strFue) Then
             MessageBox.Show("No exite el archivo POSB_CSV" & Chr(13) & "Reinstale el software.", "Proceso cancelado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
         ' Mid$(CurDir, 1, 2) keeps only the drive of the current folder: "C:\Apps\Avt" gives "C:".
         ' MkDir throws when the folder already exists, and that error is ignored so reruns go on.
@@ -289,9 +291,9 @@ Inherits System.Windows.Forms.Form
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdLoc.Dispose()
+            If cmdLoc IsNot Nothing Then cmdLoc.Dispose()
             dapLoc.Dispose()
-            darLoc.Close()
+            If darLoc IsNot Nothing Then darLoc.Close()
             cnnBDAvtLoc.Close()
             cnnBDAvtLoc.Dispose()
         End Try
