@@ -431,9 +431,9 @@ Partial Public Class frmAvt_MenuPrincipal
             End Select
         Finally
             ' The reader is closed before the connection it reads from.
-            cmdAvt.Dispose()
-            dapAvt.Dispose()
-            darAvt.Close()
+            If cmdAvt IsNot Nothing Then cmdAvt.Dispose()
+            If dapAvt IsNot Nothing Then dapAvt.Dispose()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
@@ -512,7 +512,11 @@ Partial Public Class frmAvt_MenuPrincipal
         ' lower-left of the target) and infers the fourth, so bottom-right is dropped.
         ReDim Preserve corners(2)
         g.DrawImage(bmp, corners)
+        g.Dispose()
+        bmp.Dispose()
+        Dim oldImg As Image = PicLogo.Image
         PicLogo.Image = NewBmp
+        If oldImg IsNot Nothing AndAlso oldImg IsNot PicLogoF.Image Then oldImg.Dispose()
         ' Once the 360° frame is drawn, the spin stops and the angle goes back to 1, so the
         ' next run starts one degree past upright.
         If intIr > 360 Then
