@@ -64,7 +64,7 @@ Public Class frmAVt_ConsultarEmpleados
         ' Single quotes are doubled so a name with an apostrophe keeps the filter valid, and the
         ' asterisks on both sides make it a contains match. For example, O'Brien gives (aNol LIKE
         ' '*O''Brien*').
-        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFiltro = ""
         ' Empty text leaves the filter blank, so every row shows again.
         If txtNombre.Text <> "" Then
@@ -176,11 +176,12 @@ Public Class frmAVt_ConsultarEmpleados
             frmRep.Dispose()
 
             ' The print is logged only after the report dialog closes. An exception before this
-            ' point skips the log without any message.
+            ' point skips the log and shows the error.
             strTipo = "R"
             strActividad = "Reporte: Empleados."
             Call Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

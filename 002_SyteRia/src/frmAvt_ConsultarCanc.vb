@@ -284,24 +284,6 @@ Public Class frmAvt_ConsultarCanc
         davPlu.RowFilter = strFiltro
         modStrFiltro = strFiltro
     End Sub
-    ''' <summary>
-    ''' Prepares text for a DataView LIKE pattern. Quotes are doubled for the string literal, and *,
-    ''' %, [ and ] are bracketed so they match literally. Example: 50%'s becomes 50[%]''s.
-    ''' </summary>
-    Private Function EscapaLike(ByVal strValor As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In strValor
-            Select Case c
-                Case "'"c
-                    sb.Append("''")
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(c).Append("]")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
     Private Sub Inactivar_campos()
         grdPlu.Enabled = False
     End Sub
