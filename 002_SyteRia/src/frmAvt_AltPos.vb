@@ -206,7 +206,7 @@ Public Class frmAvt_AltPos
         Finally
             cmdPos.Dispose()
             dapPos.Dispose()
-            darPos.Close()
+            If darPos IsNot Nothing Then darPos.Close()
             cnnBDAvtPos.Close()
             cnnBDAvtPos.Dispose()
         End Try
@@ -315,11 +315,12 @@ Public Class frmAvt_AltPos
             End If
 
         Catch exc As Exception
+            bolExisteIar = True
             MessageBox.Show(exc.Message.ToString)
         Finally
             cmdIar.Dispose()
             dapIar.Dispose()
-            darIar.Close()
+            If darIar IsNot Nothing Then darIar.Close()
             cnnBDAvtIar.Close()
             cnnBDAvtIar.Dispose()
         End Try
@@ -333,7 +334,7 @@ Public Class frmAvt_AltPos
             cmdDatos = New SqlCommand(strDatos, cnnBDAvt)
             cmdDatos.ExecuteNonQuery()
         Catch Exc As Exception
-            MessageBox.Show(Exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDAvt.Close()
