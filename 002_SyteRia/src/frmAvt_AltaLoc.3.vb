@@ -387,6 +387,7 @@ Partial Public Class frmAvt_AltaLoc
                 Registra_seguridad()
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             Finally
                 dapLoc.Dispose() : Beep()
             End Try
@@ -435,6 +436,7 @@ Partial Public Class frmAvt_AltaLoc
                 Registra_seguridad()
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             Finally
                 dapLoc.Dispose() : Beep()
             End Try

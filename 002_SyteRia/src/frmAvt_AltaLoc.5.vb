@@ -269,9 +269,8 @@ Partial Public Class frmAvt_AltaLoc
             cmdDatos = New SqlCommand(strDatos, cnnBDAvt)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            ' The message reads the Err object, which Visual Basic fills when the exception is
-            ' caught.
-            MessageBox.Show("Error al actualizar datos:" + CStr(Err.Number) + " " + Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Every caller shows the error in its own Catch, and a failed location save stops there.
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDAvt.Close()
