@@ -514,9 +514,9 @@ Partial Public Class frmAvt_AltaLoc
             MessageBox.Show(ex.Message.ToString)
 
         Finally
-            cmdLoc.Dispose()
+            If cmdLoc IsNot Nothing Then cmdLoc.Dispose()
             dapLoc.Dispose()
-            DarLoc.Close()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
 
