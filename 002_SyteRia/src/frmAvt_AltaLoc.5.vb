@@ -100,35 +100,35 @@ Partial Public Class frmAvt_AltaLoc
                 Select Case intI
                     Case Is = 0
                         Try
-                            txtHor1.Text = dr1("aDes").Trim
+                            txtHor1.Text = dr1("aDes").ToString.Trim
                             txtHi1.Text = dr1("aHr1").Trim
                             txtHf1.Text = dr1("aHr2").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 1
                         Try
-                            txtHor2.Text = dr1("aDes").Trim
+                            txtHor2.Text = dr1("aDes").ToString.Trim
                             txtHi2.Text = dr1("aHr1").Trim
                             txtHf2.Text = dr1("aHr2").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 2
                         Try
-                            txtHor3.Text = dr1("aDes").Trim
+                            txtHor3.Text = dr1("aDes").ToString.Trim
                             txtHi3.Text = dr1("aHr1").Trim
                             txtHf3.Text = dr1("aHr2").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 3
                         Try
-                            txtHor4.Text = dr1("aDes").Trim
+                            txtHor4.Text = dr1("aDes").ToString.Trim
                             txtHi4.Text = dr1("aHr1").Trim
                             txtHf4.Text = dr1("aHr2").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 4
                         Try
-                            txtHor5.Text = dr1("aDes").Trim
+                            txtHor5.Text = dr1("aDes").ToString.Trim
                             txtHi5.Text = dr1("aHr1").Trim
                             txtHf5.Text = dr1("aHr2").Trim
                         Catch ex As Exception
@@ -180,31 +180,31 @@ Partial Public Class frmAvt_AltaLoc
                 Select Case intI
                     Case Is = 0
                         Try
-                            txtTip1.Text = dr1("aDes").Trim
+                            txtTip1.Text = dr1("aDes").ToString.Trim
                             txtPlu1.Text = dr1("aPlu").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 1
                         Try
-                            txtTip2.Text = dr1("aDes").Trim
+                            txtTip2.Text = dr1("aDes").ToString.Trim
                             txtPlu2.Text = dr1("aPlu").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 2
                         Try
-                            txtTip3.Text = dr1("aDes").Trim
+                            txtTip3.Text = dr1("aDes").ToString.Trim
                             txtPlu3.Text = dr1("aPlu").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 3
                         Try
-                            txtTip4.Text = dr1("aDes").Trim
+                            txtTip4.Text = dr1("aDes").ToString.Trim
                             txtPlu4.Text = dr1("aPlu").Trim
                         Catch ex As Exception
                         End Try
                     Case Is = 4
                         Try
-                            txtTip5.Text = dr1("aDes").Trim
+                            txtTip5.Text = dr1("aDes").ToString.Trim
                             txtPlu5.Text = dr1("aPlu").Trim
                         Catch ex As Exception
                         End Try
