@@ -129,14 +129,14 @@ Partial Public Class frmAvt_AltaLoc
 #Region "Proceso Grabar"
     '++++++++++++++++++++++Rutina que valida los campos+++++++++++++++++++++++++++++++++++++++++++++++++++
     Private Function ValidaCampos() As Boolean
-        If cstrLoc1.Text = "" Then
+        If cstrLoc1.Text.Trim = "" Then
             Beep()
             ErrorProv.SetError(cstrLoc1, MsgErr(0))
             Return False
         Else
             ErrorProv.SetError(cstrLoc1, "")
-            ' The check above compares the text without trimming, so a value of only spaces passes
-            ' and leaves strTemporal empty.
+            ' The check above compares the trimmed text, so a value of only spaces is rejected
+            ' and strTemporal is never empty here.
             strTemporal = cstrLoc1.Text.Trim
         End If
         Return True
@@ -392,9 +392,9 @@ Partial Public Class frmAvt_AltaLoc
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdTip2.Dispose()
+            If Not cmdTip2 Is Nothing Then cmdTip2.Dispose()
             dapTip2.Dispose()
-            darTip2.Close()
+            If Not darTip2 Is Nothing Then darTip2.Close()
             cnnBDAvtTip2.Close()
             cnnBDAvtTip2.Dispose()
         End Try
