@@ -222,7 +222,7 @@ Public Class frmAvt_ConSpl
         ' The filter runs on the DataView, not in SQL. Single quotes are doubled and * is the LIKE
         ' wildcard. Example: name O'Hara, Loc 2, split checked gives (aNoc LIKE '*O''Hara*') AND
         ' (aLoc = '2') AND (aSpl = 's').
-        strFilNombre = "(aNoc LIKE '*" & Replace(Me.txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNoc LIKE '*" & EscapaLike(Me.txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(Me.txtLoc.Text) & ")"
         strFilSpl = "(aSpl = " & PreparaStr("s") & ")"
         strFiltro = ""
@@ -674,12 +674,12 @@ Public Class frmAvt_ConSpl
             frmRptGral.ShowDialog()
             frmRptGral.Dispose()
             ' The security record is written only after the report dialog closes. Any exception in
-            ' this block skips it without a message.
+            ' this block skips it and shows the error.
             strTipo = "R"
             strActividad = "Reporte: Auditoría de cuentas divididas " & modDatVenta.ToShortDateString & "   " & modLoca
             Call Registra_seguridad()
         Catch er As Exception
-
+            MessageBox.Show(er.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
