@@ -289,7 +289,7 @@ Public Class frmAvt_ConsultarAnticipos
 
     Private Sub Ejecuta_Proceso()
         'Arma los campos para el filtro
-        strFilNombre = "(aNoc LIKE '*" + Replace(txtNombre.Text, "'", "''") + "*')"
+        strFilNombre = "(aNoc LIKE '*" + EscapaLike(txtNombre.Text) + "*')"
         strFilLoc = ("(aLoc = " + PreparaStr(Me.txtLoc.Text) + ")")
         strFilZro = "(aPro <> " + PreparaStr(0) + ")"
 
