@@ -208,9 +208,10 @@ Public Class frmAvt_ConsultarCanc
                     End Select
             End Select
             ' The log entry is written only after the report dialog closes. It is skipped if any
-            ' earlier step throws, because the Catch is empty.
+            ' earlier step throws, and the error is shown instead.
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs outside the Try so the detail grid comes back even when printing failed.
         If chkCons.Checked = True Then
@@ -362,11 +363,11 @@ Public Class frmAvt_ConsultarCanc
     End Sub
     ''' <summary>
     ''' Fills aNomMro and aNomGte with the waiter and manager names, running one Leer_Emp query per
-    ''' key. With an empty view nothing runs, so the totals labels keep their previous values.
+    ''' key. With an empty view no names are read; the totals are recalculated either way.
     ''' </summary>
     Private Sub Cargar_Grid()
+        Calcular_Totales()
         If davPlu.Count > 0 Then
-            Calcular_Totales()
             cnnBDAvtMro.ConnectionString = modstrcnnBDAvt
             cnnBDAvtMro.Open()
             cnnBDAvtHor.ConnectionString = modstrcnnBDAvt
@@ -693,6 +694,7 @@ Public Class frmAvt_ConsultarCanc
                 End Select
         End Select
         Cargar_Grid()
+        Procesa_grid()
     End Sub
 
     Private Sub Exhibe_gridVcr()
@@ -702,7 +704,7 @@ Public Class frmAvt_ConsultarCanc
             Select Case modRep
                 Case 12
                     strPlu = "SELECT * FROM vwVcr ORDER BY aMea, aGer, aHor"
-                Case 13
+                Case 13, 80
                     strPlu = "SELECT * FROM vwVcr ORDER BY aGer, aMea, aHor"
             End Select
             dapPlu.SelectCommand = New SqlCommand(strPlu, cnnBDAvt)
