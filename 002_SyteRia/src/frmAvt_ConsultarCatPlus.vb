@@ -125,10 +125,10 @@ Public Class frmAvt_ConsultarCatPlus
     Private Sub Procesa_grid()
         Ejecuta_Proceso()
         grdIns.DataSource = davIns
-        ' With zero visible rows there is no current row, so the totals and the selection are not
-        ' refreshed and the labels keep their previous counts.
+        ' With zero visible rows there is no current row, so only the selection is skipped; the
+        ' totals are always recalculated.
+        Calcular_totales()
         If grdIns.CurrentRowIndex <> -1 Then
-            Calcular_totales()
             grdIns.Select(0)
         End If
     End Sub
@@ -139,7 +139,7 @@ Public Class frmAvt_ConsultarCatPlus
     Private Sub Ejecuta_Proceso()
         ' Single quotes are doubled so a name like O'Hara stays inside the string literal; the
         ' asterisks make the text match anywhere in aNol.
-        strFilNombre = "(aNol LIKE '*" + txtNombre.Text.Replace("'", "''") + "*')"
+        strFilNombre = "(aNol LIKE '*" + EscapaLike(txtNombre.Text) + "*')"
         ' The range part is always applied. With the defaults it becomes (aPlu >= '1' AND aPlu <=
         ' '99999').
         strFilPlu = "(aPlu >= " + PreparaStr(ctxtPluIni.Text) + " AND aPlu <= " + PreparaStr(ctxtPluFin.Text) + ")"
