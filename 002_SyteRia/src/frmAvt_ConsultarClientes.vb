@@ -203,7 +203,7 @@ Public Class frmAvt_ConsultarClientes
             strActividad = "Reporte: Clientes."
             Registra_seguridad()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
