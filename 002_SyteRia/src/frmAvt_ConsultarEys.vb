@@ -228,12 +228,11 @@ Public Class frmAvt_ConsultarEys
             End If
 
             Try
-                ' The total is split into whole hours and minutes, e.g. 7.75 gives "07:45". With
-                ' three or more hour digits the pad count goes negative and StrDup raises, which
-                ' the Catch turns into an empty modHrs.
-                decHor = Fix(decTotHrs)
-                strHor = StrDup(2 - Len(decHor.ToString.Trim), "0") + decHor.ToString.Trim
-                decMin = Fix((decTotHrs - decHor) * 60)
+                ' The total is split into whole hours and minutes, e.g. 7.75 gives "07:45". Hours
+                ' are padded to at least two digits, and longer totals keep all their digits.
+                decHor = Fix(Round(decTotHrs * 60) / 60)
+                strHor = decHor.ToString.Trim.PadLeft(2, "0"c)
+                decMin = Round(decTotHrs * 60) - decHor * 60
                 strMin = StrDup(2 - Len(decMin.ToString.Trim), "0") + decMin.ToString.Trim
                 modHrs = strHor + ":" + strMin
             Catch ex As Exception
