@@ -288,9 +288,9 @@ Public Class frmAvt_ConsultarNota2
                 Else
                     decHrsTra = decHor2 - decHor1
                 End If
-                decHtr = Int(decHrsTra)
-                ' Int truncates, so partial minutes are dropped rather than rounded.
-                decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
+                decHtr = Int(Math.Round(decHrsTra * 60) / 60)
+                ' The times hold whole minutes, so the stay is rounded to whole minutes.
+                decMtr = Math.Round(decHrsTra * 60) Mod 60
                 ' Pads to two digits, e.g. 5 becomes "05".
                 strHtr = StrDup(2 - Len(decHtr.ToString), "0") & decHtr.ToString
                 strMtr = StrDup(2 - Len(decMtr.ToString), "0") & decMtr.ToString
