@@ -264,6 +264,7 @@ Public Class frmAvt_ConsultarPagos
             ' order carry into the printout.
             modDataView = davPlu
             modFecha = modDatVenta.ToShortDateString
+            Dim intRepAnt As Integer = modRep
             ' With mTipRep 1, the report dialog runs under number 88 instead of this screen's
             ' number.
             If mTipRep = 1 Then
@@ -279,7 +280,7 @@ Public Class frmAvt_ConsultarPagos
             End Select
             frmImp.ShowDialog()
             frmImp.Dispose()
-            modRep = 16
+            modRep = intRepAnt
             strTipo = "R"
             Select Case modRep
                 Case 15
@@ -351,7 +352,7 @@ Public Class frmAvt_ConsultarPagos
     Private Sub Ejecuta_Proceso()
         ' Single quotes are doubled for the RowFilter expression, and the asterisks make this a
         ' contains-match on the PLU name.
-        strFilNombre = "(aNpl LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNpl LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
 
         strFiltro = ""
