@@ -688,11 +688,11 @@ Public Class frmAvt_ConsultarPluCanc
                 Case 14
                     strActividad = "Reporte: Auditoría de Plus cancelados " & modDatVenta.ToShortDateString & "   " & modLoca
             End Select
-            ' Logging follows the report dialog. An exception anywhere above skips it silently,
+            ' Logging follows the report dialog. An exception anywhere above skips it and is shown,
             ' and the cursor is still reset below.
             Registra_seguridad()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
