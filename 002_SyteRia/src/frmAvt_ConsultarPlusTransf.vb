@@ -253,7 +253,7 @@ Public Class frmAvt_ConsultarPlusTransf
     Private Sub Ejecuta_Proceso()
         ' This is RowFilter syntax, not SQL: '*' is the wildcard and single quotes are doubled.
         ' Example: "O'Ro" gives (aNol LIKE '*O''Ro*').
-        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         ' Example: "9" gives (aLoc = '9').
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         strFilZro = "(aPro <> " & PreparaStr(0) & ")"
