@@ -358,6 +358,8 @@ Public Class frmAvt_ConsultarPropDet
             strFol = ""
             intPer = 1
             intNot = 1
+            decSub = 0
+            decIva = 0
             bolExisteCta = False
             cnnBDCta.ConnectionString = modstrcnnBDAvt
             cnnBDCta.Open()
@@ -425,10 +427,11 @@ Public Class frmAvt_ConsultarPropDet
 
     End Sub
     ''' <summary>
-    ''' Position 1 is the long name, 2 the short name. Only strNoc is reset before the query.
+    ''' Position 1 is the long name, 2 the short name. Both are reset before the query.
     ''' </summary>
     Private Sub Leer_Emp()
         Try
+            strNol = ""
             strNoc = ""
             bolExisteEmp = False
             cnnBDEmp.ConnectionString = modstrcnnBDAvt
@@ -569,6 +572,8 @@ Public Class frmAvt_ConsultarPropDet
     ''' </summary>
     Private Sub Leer_Plu()
         Try
+            strNol = ""
+            strNoc = ""
             strPlu2 = "SELECT * FROM AvtCpc WHERE AvtCpc_Plu = @Plu"
             cmdPlu2 = New SqlCommand(strPlu2, cnnBDPlu2)
             cmdPlu2.Parameters.AddWithValue("@Plu", PreparaPrm(strCve))
@@ -802,7 +807,7 @@ Public Class frmAvt_ConsultarPropDet
     Handles ImprimirToolStripButton.Click
 
         Cursor.Current = Cursors.WaitCursor
-        ' Any exception ends the handler silently, skipping every later step including the log
+        ' Any exception is shown and ends the handler, skipping every later step including the log
         ' entry.
         Try
             ' Es necesario Asignar_Encabezado porque el Click no pasa por activate
@@ -834,6 +839,7 @@ Public Class frmAvt_ConsultarPropDet
             Registra_seguridad()
 
         Catch eCargaGrid As Exception
+            MessageBox.Show(eCargaGrid.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
