@@ -369,6 +369,7 @@ Public Class frmAvt_ConsultarPropEmp
     Private Sub Leer_Emp()
         Try
             strNoc = ""
+            strNol = ""
             bolExisteEmp = False
             cnnBDEmp.ConnectionString = modstrcnnBDAvt
             cnnBDEmp.Open()
@@ -401,7 +402,7 @@ Public Class frmAvt_ConsultarPropEmp
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
             cnnBDEmp.Close()
             cnnBDEmp.Dispose()
         End Try
