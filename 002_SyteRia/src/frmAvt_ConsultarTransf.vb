@@ -630,10 +630,10 @@ Partial Public Class frmAvt_ConsultarTransf
 
             'Manejo de excepciones porque en los vacíos marca error
             Try
-                decTotVta = decProp + CDec(davPlu(grdPlu.CurrentRowIndex).Item("aTot"))
+                decProp = decProp + CDec(davPlu(grdPlu.CurrentRowIndex).Item("aTot"))
             Catch ex As Exception
-                decTotVta = 0
             End Try
+            decTotVta = decProp
         Next
 
         lblReg.Text = (davPlu.Count).ToString
