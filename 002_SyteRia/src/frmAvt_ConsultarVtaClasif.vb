@@ -620,7 +620,7 @@ Public Class frmAvt_ConsultarVtaClasif
         Finally
             cmdLoc.Dispose()
             dapLoc.Dispose()
-            DarLoc.Close()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDLoc.Close()
             cnnBDLoc.Dispose()
         End Try
@@ -1076,7 +1076,7 @@ Public Class frmAvt_ConsultarVtaClasif
             ' Logged only after the dialog closes, and only if nothing before it raised.
             Registra_seguridad()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
