@@ -9,7 +9,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
     ''' <summary>
     ''' Copies the day's totals into module fields, computes per-location shares and averages, adds
     ''' card charges and cancellations when enabled, opens the report form and logs the action.
-    ''' Errors are swallowed so the cursor is always restored.
+    ''' Errors are shown to the user, and the cursor is always restored.
     ''' </summary>
     Private Sub Imprimir_Reporte()
 
@@ -448,9 +448,11 @@ Partial Public Class frmAvt_ConsultarVtasEmp
                     strActividad = "Reporte: Ventas por Empresa del " & modDatVenta.ToShortDateString
             End Select
             ' The security log entry is written only when every step before it succeeds. Any
-            ' exception jumps to the empty Catch, and no activity is recorded.
+            ' exception jumps to the Catch, which shows the error, and no activity is recorded.
             Registra_seguridad()
         Catch ex As Exception
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
