@@ -219,9 +219,9 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Catch ex As Exception
             decTot = 0
         End Try
-        ' Tax is queried only when modDecIvaLoc is not "1". Otherwise decTotIva keeps its earlier
+        ' Tax is queried only when modDecIva is not "1". Otherwise decTotIva keeps its earlier
         ' value, which Inicializar_filtros resets to 0.
-        If modDecIvaLoc <> "1" Then
+        If modDecIva <> "1" Then
             strIva = "SELECT SUM(AvtCta_Iva) FROM AvtCta "
             cnnBDIva.ConnectionString = modstrcnnBDAvt
             cnnBDIva.Open()
@@ -318,7 +318,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
 
@@ -346,7 +346,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
 
@@ -376,7 +376,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdPlu.Dispose()
             dapPlu.Dispose()
-            darPlu.Close()
+            If darPlu IsNot Nothing Then darPlu.Close()
         End Try
     End Sub
 
@@ -472,9 +472,9 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdAvt.Dispose()
+            If cmdAvt IsNot Nothing Then cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
