@@ -50,12 +50,19 @@ Partial Public Class frmAvt_ConsultarVtasEmp
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         Finally
             dapTip.Dispose()
             dasTip.Dispose()
             cnnBDTip.Close()
             cnnBDTip.Dispose()
         End Try
+
+        modStrCla1 = ""
+        modStrCla2 = ""
+        modStrCla3 = ""
+        modStrCla4 = ""
+        modStrCla5 = ""
 
         ' Only the first five rows fill labels: row 0 goes to lblCla1, row 4 to lblCla5, and any
         ' further rows are ignored. This loop runs after the Try block, so it reads the rows Fill
