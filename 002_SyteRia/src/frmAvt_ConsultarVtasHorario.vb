@@ -270,7 +270,7 @@ Partial Public Class frmAvt_ConsultarVtasHorario
 
         ' The * on both sides lets the text match anywhere in aDes. Single quotes are doubled so
         ' the filter expression still parses.
-        strFilNombre = "(aDes LIKE '*" + Replace(txtNombre.Text, "'", "''") + "*')"
+        strFilNombre = "(aDes LIKE '*" + EscapaLike(txtNombre.Text) + "*')"
 
         strFiltro = ""
 
@@ -1096,8 +1096,8 @@ Partial Public Class frmAvt_ConsultarVtasHorario
             decTotAju = 0
         End Try
 
-        ' decPor is 0 when there are no courtesies.
-        If decTotAju = 0 Then
+        ' decPor is 0 when there are no courtesies or no sales.
+        If decTotAju = 0 Or decTotVta = 0 Then
             decPor = 0
         Else
             decPor = decTotAju / decTotVta * 100
