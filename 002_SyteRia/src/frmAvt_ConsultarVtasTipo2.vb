@@ -276,7 +276,7 @@ Public Class frmAvt_ConsultarVtasTipo2
     End Sub
     Private Sub Ejecuta_Proceso()
         'Cuando se selecciono por clave o nombre   
-        strFilNombre = "(aDes LIKE '*" & txtNombre.Text & "*')"
+        strFilNombre = "(aDes LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFiltro = ""
         If txtNombre.Text <> "" Then
             If strFiltro = "" Then
@@ -424,7 +424,7 @@ Public Class frmAvt_ConsultarVtasTipo2
     Private Sub Cargar_TipoVta()
 
         'Inicializa los acumulados por tipo de venta
-        For intI = 1 To 5
+        For intI = 0 To 5
             decVt(intI) = 0
             decTo(intI) = 0
             decAj(intI) = 0
@@ -706,6 +706,7 @@ Public Class frmAvt_ConsultarVtasTipo2
 
         'Inicializacion de variables
         bolExisteRegistro = False
+        intPlu = 1
 
         'Que tipo 1-5 esta asignado al plu
         For intJ = 1 To 5
