@@ -278,7 +278,7 @@ Partial Public Class frmAvt_InstVenta
         End Try
     End Sub
     ''' <summary>
-    ''' The connection is opened, used, closed and disposed on every call. Any error is caught here,
+    ''' The connection is opened, used, closed and disposed on every call. Any error is shown here,
     ''' so callers go on to the next statement either way.
     ''' </summary>
     Private Sub Actualiza_datos()
@@ -288,6 +288,7 @@ Partial Public Class frmAvt_InstVenta
             cmdDatos = New SqlCommand(strDatos, cnnBDAvt)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            MessageBox.Show(exc.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
             cnnBDAvt.Close()
