@@ -362,7 +362,7 @@ Partial Public Class frmAvt_InstVenta
                                             End If
 
                                             'Cuando Plu 88702 viene una lineas info en siguente rengon(Plu p Descripcion, Memo, No Cab....)
-                                            If strPlu = "88702" Or Mid(strLinea, 37, 14) = "Memo" Or Mid(strLinea, 45, 1) = "p" Then
+                                            If strPlu = "88702" Or Mid(strLinea, 37, 4) = "Memo" Or Mid(strLinea, 45, 1) = "p" Then
                                                 strDes = Mid(strLinea, 46, 24)
                                                 Grabar_Ant1()
                                             End If
