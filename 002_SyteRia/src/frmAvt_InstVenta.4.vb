@@ -88,15 +88,17 @@ Partial Public Class frmAvt_InstVenta
         Try
             Dim Obj As Object
             Obj = cmdSum.ExecuteScalar()
-            ' No matching items gives NULL, which counts as a zero charge, and so does a failed
-            ' query.
+            ' No matching items gives NULL, which counts as a zero charge. A failed query leaves
+            ' the account row as it is.
             If IsDBNull(Obj) Then
                 decCarX = 0
             Else
                 decCarX = Obj
             End If
         Catch exc As Exception
-            decCarX = 0
+            cnnBDSum.Close()
+            cnnBDSum.Dispose()
+            Exit Sub
         End Try
         cnnBDSum.Close()
         cnnBDSum.Dispose()
@@ -244,7 +246,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             cmdImp.Dispose()
             dapImp.Dispose()
-            DarImp.Close()
+            If Not DarImp Is Nothing Then DarImp.Close()
         End Try
     End Sub
 #End Region
@@ -265,11 +267,13 @@ Partial Public Class frmAvt_InstVenta
             End If
         Catch excX As Exception
             MessageBox.Show(excX.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            davImp = Nothing
         Finally
             dapImp.Dispose()
             dasImp.Dispose()
         End Try
         decImp = 0
+        If davImp Is Nothing Then Exit Sub
         ' Rows are taken from the table by the view's index, and the two match while the default
         ' view has no filter or sort. A row whose aImp cannot be added is reported and left out.
         ' Example: 100.00, 50.25 and 10.00 give decImp = 160.25.
@@ -312,9 +316,9 @@ Partial Public Class frmAvt_InstVenta
         cnnBDAvt.Open()
         cnnBDImp.ConnectionString = modstrcnnBDAvt
         cnnBDImp.Open()
-        ChDir(strPathTrfAvt)
-        FileOpen(5, strPathTrfAvt & "\" & strOrder1, OpenMode.Input)
         Try
+            ChDir(strPathTrfAvt)
+            FileOpen(5, strPathTrfAvt & "\" & strOrder1, OpenMode.Input)
             intI = 0
             While Not (EOF(5))
                 PBar1.PerformStep()
