@@ -20,7 +20,11 @@ Partial Public Class frmAvt_InstVenta
         End Try
         intMax = intReg
         Try
-            datFecVta = DateSerial(Val(Mid$(strFecVta, 5, 2)), Val(Mid$(strFecVta, 1, 2)), Val(Mid$(strFecVta, 3, 2)))
+            If Len(strFecVta) < 6 Then
+                datFecVta = DateAndTime.Today
+            Else
+                datFecVta = DateSerial(Val(Mid$(strFecVta, 5, 2)), Val(Mid$(strFecVta, 1, 2)), Val(Mid$(strFecVta, 3, 2)))
+            End If
         Catch ex As Exception
             datFecVta = DateAndTime.Today
         End Try
@@ -154,6 +158,7 @@ Partial Public Class frmAvt_InstVenta
     End Sub
     Private Sub Actualizar_Empleados()
         ChDir(mstrPathAvt)
+        Try
         FileOpen(1, strPosb, OpenMode.Binary)
         intK = 1
 
@@ -192,6 +197,7 @@ Partial Public Class frmAvt_InstVenta
             End If
         End While
 
+        Finally
         cnnBDEmp.Close()
         cnnBDEmp.Dispose()
 
@@ -199,9 +205,11 @@ Partial Public Class frmAvt_InstVenta
         cnnBDAvt.Dispose()
 
         FileClose(1)
+        End Try
     End Sub
     Private Sub Alta_Empleados()
         ChDir(mstrPathAvt)
+        Try
         FileOpen(1, strPosb, OpenMode.Binary)
         intK = 1
 
@@ -240,6 +248,7 @@ Partial Public Class frmAvt_InstVenta
             End If
         End While
 
+        Finally
         cnnBDEmp.Close()
         cnnBDEmp.Dispose()
 
@@ -247,6 +256,7 @@ Partial Public Class frmAvt_InstVenta
         cnnBDAvt.Dispose()
 
         FileClose(1)
+        End Try
     End Sub
     Private Sub Actualizar_Clientes()
         Cargar_Clientes()
@@ -429,7 +439,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
     End Sub
     Private Sub Leer_Cli()
