@@ -245,6 +245,7 @@ Partial Public Class frmAvt_InstVenta
             IniciarToolStripButton.Enabled = False
             MessageBox.Show("Debe asignar una localización", "Proceso no autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
         Validar_CarpetaBdrive()
         'Iniciar Los strings del sku
