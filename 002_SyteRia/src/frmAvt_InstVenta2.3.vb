@@ -199,6 +199,13 @@ Partial Public Class frmAvt_InstVenta2
 				intReg += 1
 			Loop
 		Catch ex As Exception
+			Select Case mMet
+				Case 0
+					MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+				Case 1, 2
+					strMsgLog = "Calcular_registrosOrder1 - " & ex.ToString
+					Grabar_ErrLog()
+			End Select
 		Finally
 			FileClose(1)
 		End Try
