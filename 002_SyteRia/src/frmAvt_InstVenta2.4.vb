@@ -86,6 +86,7 @@ Partial Public Class frmAvt_InstVenta2
         ' Cargar_Clientes opens and disposes its own connection. On a load failure the error is
         ' reported and davCli keeps whatever it held before.
         Cargar_Clientes()
+        If davCli Is Nothing Then Exit Sub
 
         '--- Establece la conexion con SQL Server ----------------------------
         cnnBDAvt.ConnectionString = Module1.modstrcnnBDAvt
@@ -198,7 +199,7 @@ Partial Public Class frmAvt_InstVenta2
             End Select
         Finally
             dapCli.Dispose()
-            dasCli.Dispose()
+            If dasCli IsNot Nothing Then dasCli.Dispose()
             cnnBDPdv.Close()
             cnnBDPdv.Dispose()
         End Try
@@ -400,7 +401,7 @@ Partial Public Class frmAvt_InstVenta2
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
 
         End Try
     End Sub
@@ -436,7 +437,7 @@ Partial Public Class frmAvt_InstVenta2
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
     End Sub
 
@@ -456,6 +457,7 @@ Partial Public Class frmAvt_InstVenta2
         ' Cargar_Plus uses strPlu both as its query and in its error text, so it is set first.
         strPlu = "SELECT * FROM vwPlu "
         Cargar_Plus()
+        If davPlu Is Nothing Then Exit Sub
 
         '--- Establece la conexion con SQL Server ----------------------------
         cnnBDAvt.ConnectionString = Module1.modstrcnnBDAvt
@@ -591,7 +593,7 @@ Partial Public Class frmAvt_InstVenta2
             End Select
         Finally
             dapPlu.Dispose()
-            dasPlu.Dispose()
+            If dasPlu IsNot Nothing Then dasPlu.Dispose()
             cnnBDPdv.Close()
             cnnBDPdv.Dispose()
         End Try
@@ -674,15 +676,15 @@ Partial Public Class frmAvt_InstVenta2
     Private Sub Alta_AvtPlu()
 
         Try    '--- Graba Layout
-            ' Positional insert, so the eight values must stay in AvtCat's column order. CStr
-            ' formats prices with the current culture, so 12.5 can be written as "12,5".
+            ' Positional insert, so the eight values must stay in AvtCat's column order. Prices
+            ' are formatted with the invariant culture, so 12.5 is always written as "12.5".
             strAvt = "INSERT INTO AvtCat VALUES (" & _
                       PreparaStr(strNumPlu) & "," & _
                       PreparaStr(strNomPlu) & "," & _
                       PreparaStr(strNcoPlu) & "," & _
-                      PreparaStr(CStr(decPr1Plu)) & "," & _
-                      PreparaStr(CStr(decPr2Plu)) & "," & _
-                      PreparaStr(CStr(decPr3Plu)) & "," & _
+                      PreparaStr(decPr1Plu.ToString(System.Globalization.CultureInfo.InvariantCulture)) & "," & _
+                      PreparaStr(decPr2Plu.ToString(System.Globalization.CultureInfo.InvariantCulture)) & "," & _
+                      PreparaStr(decPr3Plu.ToString(System.Globalization.CultureInfo.InvariantCulture)) & "," & _
                       PreparaStr(strVacio) & "," & _
                       PreparaStr(strDepto) & ")"
 
