@@ -154,9 +154,9 @@ Partial Public Class frmAvt_InstVenta2
             End Select
 
         Finally
-            cmdLoc.Dispose()
-            dapLoc.Dispose()
-            DarLoc.Close()
+            If cmdLoc IsNot Nothing Then cmdLoc.Dispose()
+            If dapLoc IsNot Nothing Then dapLoc.Dispose()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
 
@@ -353,10 +353,11 @@ Partial Public Class frmAvt_InstVenta2
 
         ' Opened in append mode. The Bitacoras folder must already exist on the current drive, and
         ' nothing here catches a failure.
-        Dim sw As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir(), 1, 2) & "\SierraDocs\Bitacoras\Bitacora_Avt.log", True)
-        ' Each entry starts with an uppercased day-month-year and 24-hour time stamp.
-        sw.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog, False)
-        sw.Close()
+        Using sw As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir(), 1, 2) & "\SierraDocs\Bitacoras\Bitacora_Avt.log", True)
+            ' Each entry starts with an uppercased day-month-year and 24-hour time stamp.
+            sw.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog)
+            sw.Close()
+        End Using
 
     End Sub
 
