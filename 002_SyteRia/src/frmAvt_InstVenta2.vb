@@ -384,6 +384,7 @@ Partial Public Class frmAvt_InstVenta2
                     Grabar_ErrLog()
             End Select
             Me.Close()
+            Exit Sub
         End If
         Validar_CarpetaBdrive()
         strBDSku = "Sku"
