@@ -217,9 +217,9 @@ Partial Public Class frmAvt_ManParametros
             MessageBox.Show(ex.Message.ToString)
 
         Finally
-            cmdLoc.Dispose()
+            If cmdLoc IsNot Nothing Then cmdLoc.Dispose()
             dapLoc.Dispose()
-            darLoc.Close()
+            If darLoc IsNot Nothing Then darLoc.Close()
             cnnBDAvtLoc.Close()
             cnnBDAvtLoc.Dispose()
         End Try
