@@ -342,10 +342,9 @@ Partial Public Class frmAvt_ManParametros
             Actualiza_datos()
 
             modEmp0 = modEmp2.Trim : modDom0 = modDom2.Trim : modCol0 = modCol2.Trim
-            ' modCiu0 ends as city, three spaces and RFC, and modRfc0 is emptied; e.g. "Centro"
-            ' and "X1" give "Centro   X1". A later Grabar_parametros then writes that combined
-            ' text to AvtPrm_Ciu and NULL to AvtPrm_Rfc.
-            modCiu0 = modCiu2.Trim : modRfc0 = modRfc2.Trim : modCiu0 = modCiu0.Trim & "   " & modRfc0.Trim : modRfc0 = ""
+            ' modCiu0 and modRfc0 take the trimmed city and RFC, so a later Grabar_parametros
+            ' writes them back to AvtPrm_Ciu and AvtPrm_Rfc as they were saved here.
+            modCiu0 = modCiu2.Trim : modRfc0 = modRfc2.Trim
             Beep()
 
         Catch ex As Exception
