@@ -46,6 +46,7 @@ Partial Public Class frmAvt_ManParametros
         Cargar_Clientes()
 
         ' Lookups run on cnnBDCli and writes on cnnBDAvt; both point to the same database.
+        Try
         cnnBDCli.ConnectionString = modstrcnnBDAvt
         cnnBDCli.Open()
 
@@ -110,10 +111,12 @@ Partial Public Class frmAvt_ManParametros
 
         End If
 
+        Finally
         cnnBDCli.Close()
         cnnBDCli.Dispose()
         cnnBDAvt.Close()
         cnnBDAvt.Dispose()
+        End Try
     End Sub
 
     Private Sub Leer_Cli()
