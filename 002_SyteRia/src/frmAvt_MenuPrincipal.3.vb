@@ -102,11 +102,13 @@ Partial Public Class frmAvt_MenuPrincipal
                     Try
                         objSmtp.Send(objEmail)
                         bolInter = True
-                        ' Disposing the attachments releases the open handle on Dolares.pdf, so
-                        ' the file can be rewritten afterwards. This runs only after a successful
-                        ' send.
-                        objEmail.Attachments.Dispose()
                     Catch ex As Exception
+                    Finally
+                        ' Disposing the attachments releases the open handle on Dolares.pdf, so
+                        ' the file can be rewritten afterwards. This runs whether or not the send
+                        ' succeeds.
+                        objEmail.Attachments.Dispose()
+                        objEmail.Dispose()
                     End Try
                 End If
             Catch ex As Exception
