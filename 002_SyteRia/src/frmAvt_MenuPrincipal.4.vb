@@ -74,13 +74,20 @@ Partial Public Class frmAvt_MenuPrincipal
             frmAvt_ImpReportes.Dispose()
 
             ' The security log entry is written only after the report closes. Any exception
-            ' earlier in the block skips the log entry and is swallowed, and the cursor is still
+            ' earlier in the block skips the log entry and is reported, and the cursor is still
             ' restored.
             strTipo = "R"
             strActividad = "Reporte: Auditoría de descuentos por plu " & modDatVenta.ToShortDateString & "   " & modLoca
             Registra_seguridad()
         Catch eOpc As Exception
-
+            'Informativo
+            Select Case mMet
+                Case 0
+                    MessageBox.Show(eOpc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Case 1
+                    strMsgLog = "" & eOpc.Message.ToString
+                    Grabar_ErrLog()
+            End Select
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
@@ -320,6 +327,8 @@ Partial Public Class frmAvt_MenuPrincipal
     ''' options in intOpc.
     ''' </summary>
     Private Sub Leer_Opciones()
+        strNombre = ""
+        strVectorOpciones = ""
         Try
             cnnBDSEG.ConnectionString = modstrCnnBDSEG
             cnnBDSEG.Open()
