@@ -495,9 +495,9 @@ Public Class claActBDAvt
             Actualiza_BDAvt()
             strVersion = "DROP VIEW vwVtaMeoLoc"
             Actualiza_BDAvt()
-            ' TOP (100) without PERCENT caps this view at 100 grouped rows. aCta is the number of
+            ' TOP (100) PERCENT keeps every grouped row while allowing the ORDER BY. aCta is the number of
             ' distinct aPlu values, and aPlu is the number of rows with a non-null aCta.
-            strVersion = "CREATE VIEW vwVtaMeoLoc AS SELECT TOP (100) aMeo AS aCve, '""' AS aNom, COUNT(DISTINCT aPlu) AS aCta, COUNT(aCta) AS aPlu, SUM(aCan) AS aCan, SUM(aImp) AS aImp, 0.0000 AS aAju, 0.0000 AS aTot, 0.0000 AS aPor, 0.0000 AS aPaj, aLoc FROM vwPlus18 GROUP BY aMeo, aLoc ORDER BY aCve"
+            strVersion = "CREATE VIEW vwVtaMeoLoc AS SELECT TOP (100) PERCENT aMeo AS aCve, '""' AS aNom, COUNT(DISTINCT aPlu) AS aCta, COUNT(aCta) AS aPlu, SUM(aCan) AS aCan, SUM(aImp) AS aImp, 0.0000 AS aAju, 0.0000 AS aTot, 0.0000 AS aPor, 0.0000 AS aPaj, aLoc FROM vwPlus18 GROUP BY aMeo, aLoc ORDER BY aCve"
             Actualiza_BDAvt()
 
             Mid(strVector, 28, 1) = "1"
