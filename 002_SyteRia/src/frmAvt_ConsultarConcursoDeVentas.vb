@@ -338,7 +338,7 @@ Public Class frmAvt_ConsultarConcursoDeVentas
         ' Quotes are doubled so that a name containing an apostrophe doesn't break the RowFilter
         ' expression. The asterisks match the text anywhere in the name, so "D'A" becomes (aNol
         ' LIKE '*D''A*').
-        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFiltro = ""
 
         If Not txtNombre.Text = "" Then

@@ -323,7 +323,7 @@ Public Class frmAvt_ConsultarEys
     Private Sub Ejecuta_Proceso()
         ' Single quotes are doubled for the RowFilter literal, and * on both sides matches the
         ' text anywhere in the name, e.g. O'Neil becomes (aNol LIKE '*O''Neil*').
-        strFilNombre = "(aNol LIKE " & "'" & "*" & Replace(txtNombre.Text, "'", "''") & "*" & "'" & ")"
+        strFilNombre = "(aNol LIKE " & "'" & "*" & EscapaLike(txtNombre.Text) & "*" & "'" & ")"
         strFilLoc = "(aLoc = " + PreparaStr(txtLoc.Text) + ")"
         strFilZro = "(aPro <> " + PreparaStr(0) + ")"
 

@@ -224,7 +224,7 @@ Public Class frmAvt_ConsultarPluCanc
     Private Sub Ejecuta_Proceso()
         ' Quotes are doubled so a name with an apostrophe stays a valid filter. The asterisks make
         ' this a contains search.
-        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         strFiltro = ""
         If txtNombre.Text <> "" Then

@@ -172,7 +172,7 @@ Public Class frmAvt_ConsultarPlus
     Private Sub Ejecuta_Proceso()
         ' Quotes are doubled so a name containing an apostrophe stays a valid RowFilter literal;
         ' the asterisks match the text anywhere in the name.
-        strFilNombre = "(aNol LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNol LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilPlu = "(aPlu >= " & PreparaStr(ctxtPluIni.Text) & " AND aPlu <= " & PreparaStr(ctxtPluFin.Text) & ")"
         strFilMod = "(aMo1 <> " & PreparaStr(CStr(0)) & " AND aMo2 <> " & PreparaStr(CStr(0)) & ")"
         strFilPag = "(aSup <> " & PreparaStr(CStr(9)) & ")"

@@ -184,7 +184,7 @@ Public Class frmAvt_ConsultarPropDet
     Private Sub Ejecuta_Proceso()
         ' Matches aNoc, the item short name stored by Cargar_Grid, anywhere in the text. Quotes
         ' are doubled to keep the DataView expression valid.
-        strFilNombre = "(aNoc LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNoc LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         ' PreparaStr receives 0 converted to "0", giving the expression (aPro <> '0').
         strFilZro = "(aPro <> " & PreparaStr(0) & ")"

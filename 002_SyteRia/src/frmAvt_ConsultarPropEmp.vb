@@ -226,7 +226,7 @@ Public Class frmAvt_ConsultarPropEmp
     Private Sub Ejecuta_Proceso()
         ' DataView expressions use * as the LIKE wildcard. Apostrophes are doubled so a name
         ' containing one still parses.
-        strFilNombre = "(aNma LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNma LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         ' The zero filter compares aPro with the quoted text '0', which the DataView converts to
         ' the column's type.

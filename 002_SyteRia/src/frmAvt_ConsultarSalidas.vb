@@ -309,7 +309,7 @@ Public Class frmAvt_ConsultarSalidas
 
         ' RowFilter LIKE uses * as the wildcard; single quotes are doubled so a name such as
         ' O'Neil stays inside the literal.
-        strFilNombre = "(aNoc LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNoc LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFilLoc = "(aLoc = " & PreparaStr(txtLoc.Text) & ")"
         strFilZro = "(aPro <> " & PreparaStr(0) & ")"
 

@@ -258,7 +258,7 @@ Partial Public Class frmAvt_ConsultarTransf
         ' Contains-match on the sender name. Quotes are doubled for the DataView expression, so
         ' a'b gives (aNma LIKE '*a''b*'). aNma holds the names Cargar_Grid filled in, not the raw
         ' codes.
-        strFilNombre = "(aNma LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNma LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
 
         ' txtLoc takes at most one character, so "3" gives (aLoc = '3'). Calcular_Totales and
         ' Calcular_Grid reuse strFilLoc, so it must be rebuilt here before they run.

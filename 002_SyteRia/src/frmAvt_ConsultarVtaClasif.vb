@@ -204,7 +204,7 @@ Public Class frmAvt_ConsultarVtaClasif
     Private Sub Ejecuta_Proceso()
         ' RowFilter LIKE uses '*' as the wildcard, and quotes are doubled for the filter literal.
         ' Example: "Don's" becomes (aDes LIKE '*Don''s*').
-        strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aDes LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFiltro = ""
 
         'Búsqueda por Nombre

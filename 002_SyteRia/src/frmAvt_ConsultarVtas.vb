@@ -109,7 +109,7 @@ Public Class frmAvt_ConsultarVtas
     Private Sub Procesa_grid()
         ' The name filter limits the rows shown, not the totals.
         strFiltro = ""
-        If txtNombre.Text <> "" Then strFiltro = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        If txtNombre.Text <> "" Then strFiltro = "(aNom LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         davPlu.RowFilter = strFiltro
         modStrFiltro = strFiltro
         Exhibe_Totales()

@@ -299,7 +299,7 @@ Public Class frmAvt_ConsultarVtasRangoCtas
     ''' </summary>
     Private Sub Ejecuta_Proceso()
         ' Inicialización de filtros.
-        strFilNombre = "(aNol LIKE '*" + Replace(txtNombre.Text, "'", "''") + "*')"
+        strFilNombre = "(aNol LIKE '*" + EscapaLike(txtNombre.Text) + "*')"
         strFilPlu = "(aPlu LIKE " + (PreparaStr((txtPlu.Text) + "*")) + ")"
         strFiltro = ""
 

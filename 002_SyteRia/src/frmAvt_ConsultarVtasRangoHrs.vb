@@ -278,7 +278,7 @@ Public Class frmAvt_ConsultarVtasRangoHrs
     ''' </summary>
     Private Sub Ejecuta_Proceso()
         ' The name matches anywhere in aNol.
-        strFilNombre = "(" & "aNol LIKE " & "'*" + Replace(txtNombre.Text, "'", "''") & "*'" & ")"
+        strFilNombre = "(" & "aNol LIKE " & "'*" + EscapaLike(txtNombre.Text) & "*'" & ")"
         ' The PLU matches as a prefix, so "12" keeps "12" and "123".
         strFilPlu = "(" & "aPlu LIKE " & PreparaStr(txtPlu.Text & "*") & ")"
         strFiltro = ""

@@ -252,7 +252,7 @@ Public Class frmAvt_ConsultarVtasTipo
     Private Sub Ejecuta_Proceso()
         ' DataView LIKE uses * as the wildcard, and single quotes are doubled to keep the text
         ' inside the literal. Example: O'Brien becomes '*O''Brien*'.
-        strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aDes LIKE '*" & EscapaLike(txtNombre.Text) & "*')"
         strFiltro = ""
         If txtNombre.Text <> "" Then
             If strFiltro = "" Then
