@@ -793,7 +793,7 @@ Public Class frmAvt_ConsultarAnticipos
             frmAvt_ImpReportes.Dispose()
 
             ' Logging happens only after the report dialog closes. If anything above throws, the
-            ' empty Catch skips both the log entry and the message.
+            ' Catch shows the error and skips the log entry.
             strTipo = "R"
             Select Case modRep
                 Case 61
@@ -805,7 +805,7 @@ Public Class frmAvt_ConsultarAnticipos
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

@@ -900,7 +900,7 @@ Public Class frmAvt_ConsultarConcursoDeVentas
             Registra_seguridad()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

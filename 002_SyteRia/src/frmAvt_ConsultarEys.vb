@@ -262,9 +262,10 @@ Public Class frmAvt_ConsultarEys
             Registra_seguridad()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        ' This runs even when an exception was swallowed above, so the wait cursor is always
+        ' This runs even when an exception was shown above, so the wait cursor is always
         ' restored.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

@@ -982,7 +982,7 @@ Public Class frmAvt_ConsultarNota2
             Call Registra_seguridad()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

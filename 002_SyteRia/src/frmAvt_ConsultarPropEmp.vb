@@ -527,7 +527,7 @@ Public Class frmAvt_ConsultarPropEmp
             modFecha = modDatVenta.ToShortDateString
             Dim ObjForm As New frmAvt_ImpReportes
             ' The dialog is modal, so the security record is written only after it closes. Any
-            ' exception before Registra_seguridad is swallowed and skips the record.
+            ' exception before Registra_seguridad is shown and skips the record.
             ObjForm.ShowDialog()
             ObjForm.Dispose()
             strTipo = "R"
@@ -537,6 +537,7 @@ Public Class frmAvt_ConsultarPropEmp
             End Select
             Call Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

@@ -892,10 +892,10 @@ Public Class frmAvt_ConsultarSalidas
             Registra_seguridad()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        ' Errors while printing are swallowed, and the cursor is restored anyway.
+        ' Errors while printing are shown, and the cursor is restored anyway.
         Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub

@@ -726,7 +726,7 @@ Partial Public Class frmAvt_ConsultarTransf
             ConPrint.Dispose()
 
             ' The print is logged only after the report dialog closes. If anything earlier throws,
-            ' the empty Catch skips the log entry. For any modRep other than 60, strActividad
+            ' the Catch shows it and skips the log entry. For any modRep other than 60, strActividad
             ' keeps whatever value it held before.
             strTipo = "R"
             Select Case modRep
@@ -736,6 +736,7 @@ Partial Public Class frmAvt_ConsultarTransf
             Registra_seguridad()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

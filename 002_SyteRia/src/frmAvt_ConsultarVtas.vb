@@ -466,6 +466,7 @@ Public Class frmAvt_ConsultarVtas
             strActividad = strRep & strTitulo & " del " & modDatVenta.ToShortDateString & "   " & modLoca
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         modRep = intRep
         Cursor.Current = Cursors.Default

@@ -1252,11 +1252,11 @@ Partial Public Class frmAvt_ConsultarVtasHorario
             End Select
 
             ' The print is logged only after the report dialog closes without an exception. Any
-            ' exception in this block is swallowed and leaves no log entry.
+            ' exception in this block is shown and leaves no log entry.
             Call Registra_seguridad()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Cursor.Current = Cursors.Default

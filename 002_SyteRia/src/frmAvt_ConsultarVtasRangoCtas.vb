@@ -670,6 +670,7 @@ Public Class frmAvt_ConsultarVtasRangoCtas
             End Select
             Registra_seguridad()
         Catch exc As Exception
+            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

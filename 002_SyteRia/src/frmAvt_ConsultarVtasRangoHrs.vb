@@ -666,6 +666,7 @@ Public Class frmAvt_ConsultarVtasRangoHrs
             End Select
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

@@ -953,6 +953,7 @@ Public Class frmAvt_ConsultarVtasTipo
             ' before this point is not logged.
             Registra_seguridad()
         Catch exc As Exception
+            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

@@ -1001,7 +1001,7 @@ Public Class frmAvt_ConsultarVtasTipo2
             Registra_seguridad()
 
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
