@@ -868,7 +868,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdPlu.Dispose()
             dapPlu.Dispose()
-            darPlu.Close()
+            If darPlu IsNot Nothing Then darPlu.Close()
         End Try
     End Sub
     Private Sub Cargar_Grid()
@@ -937,7 +937,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdLoc.Dispose()
             dapLoc.Dispose()
-            DarLoc.Close()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDLoc.Close()
             cnnBDLoc.Dispose()
         End Try

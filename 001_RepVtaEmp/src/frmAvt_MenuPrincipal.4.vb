@@ -535,7 +535,7 @@ Partial Public Class frmAvt_MenuPrincipal
             MessageBox.Show("Error al leer registro: " & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try
@@ -671,7 +671,7 @@ Partial Public Class frmAvt_MenuPrincipal
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try

@@ -148,7 +148,7 @@ Partial Public Class frmAvt_MenuPrincipal
             ' ConnectionString again before it opens.
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try

@@ -442,7 +442,7 @@ Public Class frmAvt_AltPos
         Finally
             cmdPos.Dispose()
             dapPos.Dispose()
-            darPos.Close()
+            If darPos IsNot Nothing Then darPos.Close()
             cnnBDAvtLoc.Close()
             cnnBDAvtLoc.Dispose()
         End Try

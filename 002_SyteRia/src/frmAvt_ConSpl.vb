@@ -474,7 +474,7 @@ Public Class frmAvt_ConSpl
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
 
@@ -499,7 +499,7 @@ Public Class frmAvt_ConSpl
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
 
@@ -584,7 +584,7 @@ Public Class frmAvt_ConSpl
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
@@ -619,7 +619,7 @@ Public Class frmAvt_ConSpl
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
 
     End Sub

@@ -542,7 +542,7 @@ Public Class frmAvt_ConsultarAnticipos
             'Libera los recursos
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
         End Try
 
     End Sub
@@ -577,7 +577,7 @@ Public Class frmAvt_ConsultarAnticipos
             'Libera los recursos
             cmdCta2.Dispose()
             dapCta2.Dispose()
-            darCta2.Close()
+            If darCta2 IsNot Nothing Then darCta2.Close()
         End Try
 
     End Sub
@@ -614,7 +614,7 @@ Public Class frmAvt_ConsultarAnticipos
             'Libera los recursos
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
 
     End Sub
@@ -647,7 +647,7 @@ Public Class frmAvt_ConsultarAnticipos
             'Libera los recursos
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
 
     End Sub

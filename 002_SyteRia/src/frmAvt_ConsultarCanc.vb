@@ -516,7 +516,7 @@ Public Class frmAvt_ConsultarCanc
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
     Private Sub LeerNombre_Hora()
@@ -541,7 +541,7 @@ Public Class frmAvt_ConsultarCanc
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
     Private Sub Inicializar_filtros()
@@ -621,7 +621,7 @@ Public Class frmAvt_ConsultarCanc
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
@@ -662,7 +662,7 @@ Public Class frmAvt_ConsultarCanc
             dapEmp.Dispose()
             ' The reader is closed here because the same open connection serves every row, and a
             ' second ExecuteReader fails while a reader is still open on it.
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
     End Sub
 

@@ -518,7 +518,7 @@ Public Class frmAvt_ConsultarConcursoDeVentas
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
 
@@ -827,7 +827,7 @@ Public Class frmAvt_ConsultarConcursoDeVentas
         Finally
             cmdCat.Dispose()
             dapCat.Dispose()
-            darCat.Close()
+            If darCat IsNot Nothing Then darCat.Close()
             cnnBDCat.Close()
             cnnBDCat.Dispose()
         End Try

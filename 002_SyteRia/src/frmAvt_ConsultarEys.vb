@@ -575,7 +575,7 @@ Public Class frmAvt_ConsultarEys
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
         End Try
     End Sub
 
@@ -604,7 +604,7 @@ Public Class frmAvt_ConsultarEys
         Finally
             cmdCta2.Dispose()
             dapCta2.Dispose()
-            darCta2.Close()
+            If darCta2 IsNot Nothing Then darCta2.Close()
         End Try
     End Sub
 
@@ -647,7 +647,7 @@ Public Class frmAvt_ConsultarEys
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
     End Sub
 
@@ -677,7 +677,7 @@ Public Class frmAvt_ConsultarEys
         Finally
             cmdPue.Dispose()
             dapPue.Dispose()
-            darPue.Close()
+            If darPue IsNot Nothing Then darPue.Close()
         End Try
     End Sub
 
@@ -705,7 +705,7 @@ Public Class frmAvt_ConsultarEys
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
     End Sub
 

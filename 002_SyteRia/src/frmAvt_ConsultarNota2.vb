@@ -788,7 +788,7 @@ Public Class frmAvt_ConsultarNota2
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
 
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
@@ -824,7 +824,7 @@ Public Class frmAvt_ConsultarNota2
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
     End Sub
 
@@ -860,7 +860,7 @@ Public Class frmAvt_ConsultarNota2
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
 
         End Try
     End Sub

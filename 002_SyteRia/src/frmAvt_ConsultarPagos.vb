@@ -612,7 +612,7 @@ Public Class frmAvt_ConsultarPagos
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
             cnnBDCta.Close()
             cnnBDCta.Dispose()
         End Try
@@ -648,7 +648,7 @@ Public Class frmAvt_ConsultarPagos
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
             cnnBDEmp.Close()
             cnnBDEmp.Dispose()
         End Try
@@ -839,7 +839,7 @@ Public Class frmAvt_ConsultarPagos
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
     Private Sub LeerNombre_Hora()
@@ -864,7 +864,7 @@ Public Class frmAvt_ConsultarPagos
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
     Private Sub Inicializar_filtros()
@@ -931,7 +931,7 @@ Public Class frmAvt_ConsultarPagos
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try

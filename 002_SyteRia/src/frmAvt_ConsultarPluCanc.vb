@@ -480,7 +480,7 @@ Public Class frmAvt_ConsultarPluCanc
         Finally
             cmdPlu.Dispose()
             dapPlu.Dispose()
-            darPlu.Close()
+            If darPlu IsNot Nothing Then darPlu.Close()
         End Try
     End Sub
 
@@ -510,7 +510,7 @@ Public Class frmAvt_ConsultarPluCanc
         Finally
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
 
@@ -536,7 +536,7 @@ Public Class frmAvt_ConsultarPluCanc
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
 
@@ -624,7 +624,7 @@ Public Class frmAvt_ConsultarPluCanc
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try

@@ -455,7 +455,7 @@ Public Class frmAvt_ConsultarPlusTransf
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
         End Try
     End Sub
     Private Sub Leer_Cta2()
@@ -484,7 +484,7 @@ Public Class frmAvt_ConsultarPlusTransf
         Finally
             cmdCta2.Dispose()
             dapCta2.Dispose()
-            darCta2.Close()
+            If darCta2 IsNot Nothing Then darCta2.Close()
         End Try
     End Sub
     Private Sub Leer_Plu()
@@ -522,7 +522,7 @@ Public Class frmAvt_ConsultarPlusTransf
         Finally
             cmdPlu2.Dispose()
             dapPlu2.Dispose()
-            darPlu2.Close()
+            If darPlu2 IsNot Nothing Then darPlu2.Close()
         End Try
     End Sub
     Private Sub Leer_Emp()
@@ -560,7 +560,7 @@ Public Class frmAvt_ConsultarPlusTransf
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
     End Sub
     Private Sub Calcular_Totales()

@@ -420,7 +420,7 @@ Public Class frmAvt_ConsultarPropDet
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
             cnnBDCta.Close()
             cnnBDCta.Dispose()
         End Try
@@ -462,7 +462,7 @@ Public Class frmAvt_ConsultarPropDet
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
             cnnBDEmp.Close()
             cnnBDEmp.Dispose()
         End Try
@@ -598,7 +598,7 @@ Public Class frmAvt_ConsultarPropDet
         Finally
             cmdPlu2.Dispose()
             dapPlu2.Dispose()
-            darPlu2.Close()
+            If darPlu2 IsNot Nothing Then darPlu2.Close()
         End Try
     End Sub
     ''' <summary>
@@ -653,7 +653,7 @@ Public Class frmAvt_ConsultarPropDet
 
             cmdMro.Dispose()
             dapMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
 
     End Sub
@@ -681,7 +681,7 @@ Public Class frmAvt_ConsultarPropDet
         Finally
             cmdHor.Dispose()
             dapHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
 
@@ -768,7 +768,7 @@ Public Class frmAvt_ConsultarPropDet
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try

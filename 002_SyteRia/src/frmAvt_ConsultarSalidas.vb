@@ -593,7 +593,7 @@ Public Class frmAvt_ConsultarSalidas
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
         End Try
 
     End Sub
@@ -631,7 +631,7 @@ Public Class frmAvt_ConsultarSalidas
         Finally
             cmdCta2.Dispose()
             dapCta2.Dispose()
-            darCta2.Close()
+            If darCta2 IsNot Nothing Then darCta2.Close()
         End Try
 
     End Sub
@@ -672,7 +672,7 @@ Public Class frmAvt_ConsultarSalidas
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
 
     End Sub
@@ -708,7 +708,7 @@ Public Class frmAvt_ConsultarSalidas
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
 
     End Sub

@@ -509,7 +509,7 @@ Partial Public Class frmAvt_ConsultarTransf
         Finally
             cmdCta.Dispose()
             dapCta.Dispose()
-            darCta.Close()
+            If darCta IsNot Nothing Then darCta.Close()
         End Try
 
     End Sub
@@ -544,7 +544,7 @@ Partial Public Class frmAvt_ConsultarTransf
         Finally
             cmdCta2.Dispose()
             dapCta2.Dispose()
-            darCta2.Close()
+            If darCta2 IsNot Nothing Then darCta2.Close()
         End Try
 
     End Sub
@@ -587,7 +587,7 @@ Partial Public Class frmAvt_ConsultarTransf
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If darEmp IsNot Nothing Then darEmp.Close()
         End Try
 
     End Sub

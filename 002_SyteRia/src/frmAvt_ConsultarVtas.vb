@@ -382,7 +382,7 @@ Public Class frmAvt_ConsultarVtas
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdMro.Dispose()
-            darMro.Close()
+            If darMro IsNot Nothing Then darMro.Close()
         End Try
     End Sub
 
@@ -403,7 +403,7 @@ Public Class frmAvt_ConsultarVtas
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdHor.Dispose()
-            darHor.Close()
+            If darHor IsNot Nothing Then darHor.Close()
         End Try
     End Sub
 

@@ -263,7 +263,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Finally
             cmdLoc.Dispose()
             dapLoc.Dispose()
-            DarLoc.Close()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDLoc.Close()
             cnnBDLoc.Dispose()
         End Try

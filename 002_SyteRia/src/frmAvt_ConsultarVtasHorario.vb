@@ -832,7 +832,7 @@ Partial Public Class frmAvt_ConsultarVtasHorario
         Finally
             cmdPl2.Dispose()
             dapPl2.Dispose()
-            darPl2.Close()
+            If darPl2 IsNot Nothing Then darPl2.Close()
         End Try
 
     End Sub

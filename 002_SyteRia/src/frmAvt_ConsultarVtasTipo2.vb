@@ -750,7 +750,7 @@ Public Class frmAvt_ConsultarVtasTipo2
 
             cmdPl2.Dispose()
             dapPl2.Dispose()
-            darPl2.Close()
+            If darPl2 IsNot Nothing Then darPl2.Close()
         End Try
     End Sub
     ''' <summary>

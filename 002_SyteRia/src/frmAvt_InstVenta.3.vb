@@ -462,7 +462,7 @@ Partial Public Class frmAvt_InstVenta
             dapPos.Dispose()
             ' The reader is closed on every path because cnnBDAvtPos is reused for the next line's
             ' lookup.
-            darPos.Close()
+            If darPos IsNot Nothing Then darPos.Close()
         End Try
     End Sub
 End Class

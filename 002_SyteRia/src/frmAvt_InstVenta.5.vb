@@ -109,7 +109,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             dapCat.Dispose()
             dasCat.Dispose()
-            darCat.Close()
+            If darCat IsNot Nothing Then darCat.Close()
         End Try
     End Sub
     Private Sub Leer_NolPlu2()
@@ -460,7 +460,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
     End Sub
 End Class

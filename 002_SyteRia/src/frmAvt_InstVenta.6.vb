@@ -162,7 +162,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             cmdLoc.Dispose()
             dapLoc.Dispose()
-            DarLoc.Close()
+            If DarLoc IsNot Nothing Then DarLoc.Close()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
@@ -255,7 +255,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             dapCat.Dispose()
             dasCat.Dispose()
-            darCat.Close()
+            If darCat IsNot Nothing Then darCat.Close()
         End Try
     End Sub
     Private Sub Exhibe_Errores()
@@ -380,7 +380,7 @@ Partial Public Class frmAvt_InstVenta
         Finally
             cmdAvt.Dispose()
             dapAvt.Dispose()
-            darAvt.Close()
+            If darAvt IsNot Nothing Then darAvt.Close()
         End Try
     End Sub
     Private Sub Actualizar_AvtPlus()

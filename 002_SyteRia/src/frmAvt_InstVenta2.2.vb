@@ -545,7 +545,7 @@ Partial Public Class frmAvt_InstVenta2
         Finally
             cmdPos.Dispose()
             dapPos.Dispose()
-            darPos.Close()
+            If darPos IsNot Nothing Then darPos.Close()
         End Try
     End Sub
 
@@ -712,7 +712,7 @@ Partial Public Class frmAvt_InstVenta2
         Finally
             cmdImp.Dispose()
             dapImp.Dispose()
-            DarImp.Close()
+            If DarImp IsNot Nothing Then DarImp.Close()
         End Try
     End Sub
 

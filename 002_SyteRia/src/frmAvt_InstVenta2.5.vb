@@ -198,7 +198,7 @@ Partial Public Class frmAvt_InstVenta2
         Finally
             dapCat.Dispose()
             dasCat.Dispose()
-            darCat.Close()
+            If darCat IsNot Nothing Then darCat.Close()
         End Try
 
     End Sub

@@ -144,7 +144,7 @@ Partial Public Class frmAvt_ManParametros
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
         End Try
 
     End Sub

@@ -214,7 +214,7 @@ Partial Public Class frmAvt_MenuPrincipal
             End Select
         Finally
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try
@@ -365,7 +365,7 @@ Partial Public Class frmAvt_MenuPrincipal
             End Select
         Finally
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try

@@ -544,7 +544,7 @@ Partial Public Class frmAvt_MenuPrincipal
         Finally
             cmdLoc.Dispose()
             dapLoc.Dispose()
-            darLoc.Close()
+            If darLoc IsNot Nothing Then darLoc.Close()
             cnnBDAvtLoc.Close()
             cnnBDAvtLoc.Dispose()
         End Try
