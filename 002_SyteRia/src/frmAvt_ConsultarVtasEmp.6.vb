@@ -646,7 +646,6 @@ sal:
                         Try
                             decCort = dr1("aAju")
                         Catch ex As Exception
-                            decImpCat = 0
                             decCort = 0
                         End Try
                         'strVecSup contiene las claves de superv.
