@@ -548,7 +548,7 @@ Partial Public Class frmAvt_ConsultarVtasEmp
         Catch ex As Exception
             decTot = 0
         End Try
-        If modDecIvaLoc <> "1" Then
+        If modDecIva <> "1" Then
             strIva = "SELECT SUM(AvtCta_Iva) FROM AvtCta "
             cnnBDIva.ConnectionString = modstrcnnBDAvt
             cnnBDIva.Open()
