@@ -247,7 +247,7 @@ Partial Public Class frmAvt_MenuPrincipal
     Private Sub Grabar_ErrLog()
         Dim file As System.IO.StreamWriter
         file = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir, 1, 2) & "\SierraDocs\Bitacoras\Bitacora_Avt.log", True)
-        file.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog, False)
+        file.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog)
         file.Close()
     End Sub
 
