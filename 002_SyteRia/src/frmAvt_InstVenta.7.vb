@@ -64,7 +64,11 @@ Partial Public Class frmAvt_InstVenta
         End Try
         intMax = intReg
         Try
-            datFecVta = DateSerial(CInt(Val(Mid$(strFecVta, 5, 2))), CInt(Val(Mid$(strFecVta, 1, 2))), CInt(Val(Mid$(strFecVta, 3, 2))))
+            If Len(strFecVta) < 6 Then
+                datFecVta = Today
+            Else
+                datFecVta = DateSerial(CInt(Val(Mid$(strFecVta, 5, 2))), CInt(Val(Mid$(strFecVta, 1, 2))), CInt(Val(Mid$(strFecVta, 3, 2))))
+            End If
         Catch ex As Exception
             datFecVta = Today
         End Try
