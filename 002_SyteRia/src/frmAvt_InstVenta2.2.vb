@@ -633,12 +633,14 @@ Partial Public Class frmAvt_InstVenta2
                 decCarX = CDec(obj)
             End If
         Catch mexc As Exception
-            decCarX = 0
+            cnnBDSum.Close()
+            cnnBDSum.Dispose()
+            Exit Sub
         End Try
         cnnBDSum.Close()
         cnnBDSum.Dispose()
-        ' A zero sum deletes the account row, and so does a NULL sum or a failed query, since both
-        ' leave decCarX at 0.
+        ' A zero sum deletes the account row, and so does a NULL sum. A failed query leaves the
+        ' account row as it is.
         If decCarX = 0 Then
             strAvt = "DELETE FROM avtCta  WHERE AvtCta_Reg = " & PreparaStr(strRegX)
             dapAvt.UpdateCommand = New SqlCommand(strAvt, cnnBDAvt)
