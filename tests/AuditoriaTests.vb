@@ -90,6 +90,11 @@ Public Class AuditoriaTests
             Localizacion(frm, "3")
             Assert.Equal({"0", "0", "0.00"}, {Texto(frm, "lblReg"), Texto(frm, "lblCan"), Texto(frm, "lblImp")})
             Localizacion(frm, "")
+            ' Un comodín escrito en el nombre se busca tal cual.
+            Dim txtNombre = frm.Controls.Find("txtNombre", True)(0)
+            txtNombre.Text = "CO*LA"
+            Assert.Equal(0, Vista(frm).Count)
+            txtNombre.Text = ""
             Dim n As Integer
             Assert.Equal("cyrLista", Reporte(frm, n)(0))
             Assert.Equal(3, n)

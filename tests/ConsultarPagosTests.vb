@@ -91,6 +91,8 @@ Public Class ConsultarPagosTests
             Assert.Contains(lineas, Function(l) l.StartsWith("Importe: ") AndAlso CDec(l.Substring(9)) = 50D)
             Assert.Contains("Loc: Loc: 2", lineas)
             Assert.Equal(2, intRenglones)
+            ' La bitácora anota el reporte que se imprimió.
+            Assert.Equal(15, SyteRia.modRep)
         End Using
     End Sub
 

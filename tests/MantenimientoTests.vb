@@ -69,6 +69,8 @@ Public Class MantenimientoTests
             Assert.False(frm.Visible)
         End Sub)
         Assert.Equal("1", Mid(CStr(Valor(csAvt, "SELECT AvtPrm_VecAvt FROM AvtPrm")), 7, 1))
+        ' La ciudad y el RFC de la localización elegida se guardan cada uno en su columna.
+        Assert.Equal({"-", "XAXX010101000"}, {CStr(Valor(csAvt, "SELECT AvtPrm_Ciu FROM AvtPrm")).Trim(), CStr(Valor(csAvt, "SELECT AvtPrm_Rfc FROM AvtPrm")).Trim()})
         MenuPrueba.Abrir(Of SyteRia.frmAvt_ManParametros)(menu, "ParámetrosToolStripMenuItem", Sub(frm)
             Assert.True(Control(Of CheckBox)(frm, "chkHp").Checked)
             Assert.Equal("CONTADO", Control(Of TextBox)(frm, "txt91").Text)
