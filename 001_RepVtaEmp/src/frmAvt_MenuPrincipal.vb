@@ -1,3 +1,6 @@
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.Win32
+
 Namespace RepVtaEmp
     Partial Public Class frmAvt_MenuPrincipal
         Inherits System.Windows.Forms.Form

@@ -1,5 +1,6 @@
 Partial Class frmAvt_AltaLoc
     Inherits System.Windows.Forms.Form
+#Region " Código generado por el Diseñador de Windows Forms "
 
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
     'Se puede modificar usando el Diseñador de Windows Forms.  
@@ -1792,5 +1793,6 @@ Partial Class frmAvt_AltaLoc
         Me.PerformLayout()
 
     End Sub
+#End Region
 
 End Class

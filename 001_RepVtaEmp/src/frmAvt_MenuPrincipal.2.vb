@@ -1,6 +1,0 @@
-Namespace RepVtaEmp
-Partial Public Class frmAvt_MenuPrincipal
-    Inherits System.Windows.Forms.Form
-
-End Class
-End Namespace
