@@ -1,5 +1,5 @@
-' Lo que la forma llama y no estaba: constructor, Load, Imprimir_Reporte y procedimientos como los de la copia de
-' 002 (SyteRia.frmAvt_ConsultarVtasEmp), con los campos de esta copia.
+' Constructor, Load, Imprimir_Reporte y procedimientos como los de la copia de 002
+' (SyteRia.frmAvt_ConsultarVtasEmp), con los campos de esta copia.
 Namespace RepVtaEmp
 Partial Public Class frmAvt_ConsultarVtasEmp
     Inherits System.Windows.Forms.Form

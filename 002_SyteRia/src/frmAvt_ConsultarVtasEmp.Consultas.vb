@@ -1,5 +1,4 @@
-' Procedimientos que la forma llama y no estaban: Exhibe_grid, Exhibe_Ajustes, Exhibe_Horario, Cargar_Grid y
-' Leer_Loc como los de frmAvt_ConsultarVtaClasif; los demás escritos para esta forma.
+' Exhibe_grid, Exhibe_Ajustes, Exhibe_Horario, Cargar_Grid y Leer_Loc siguen a los de frmAvt_ConsultarVtaClasif.
 Partial Public Class frmAvt_ConsultarVtasEmp
     Inherits System.Windows.Forms.Form
 
