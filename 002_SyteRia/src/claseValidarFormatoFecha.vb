@@ -80,8 +80,10 @@ Public Class claseValidarFormatoFecha
     Private Sub Grabar_ErrLog()
         Dim file As System.IO.StreamWriter
         file = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir, 1, 2) & "\SierraDocs\Bitacoras\Bitacora_Avt.log", True)
-        ' The month abbreviation follows the current culture and is upper-cased.
-        file.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog)
+        ' The text is used as a composite format string, with False as its unused argument, so
+        ' messages must not contain braces. The month abbreviation follows the current culture and
+        ' is upper-cased.
+        file.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog, False)
         file.Close()
     End Sub
 
