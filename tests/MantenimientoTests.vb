@@ -106,8 +106,12 @@ Public Class MantenimientoTests
                 Boton(frm, "GuardarToolStripButton").PerformClick()
                 Control(Of TextBox)(frm, "txtClave").Text = "005"
                 Assert.Equal("Salón", Control(Of TextBox)(frm, "txtTip1").Text)
+                ' Al modificarla, el plu del tipo de venta también se graba.
+                Control(Of TextBox)(frm, "txtPlu1").Text = "11109"
+                Boton(frm, "GuardarToolStripButton").PerformClick()
             End Sub, Sub() Boton(par, "AltaLocToolStripButton1").PerformClick())
         End Sub)
+        Assert.Equal("11109", CStr(Valor(csAvt, "SELECT AvtTve_Plu FROM AvtTve WHERE AvtTve_Cve = '0051'")).Trim())
         Assert.Equal(5, CInt(Valor(csAvt, "SELECT COUNT(*) FROM AvtTve WHERE AvtTve_Loc = '005'")))
         Assert.Equal(0D, CDec(Valor(csAvt, "SELECT AvtTve_Cms FROM AvtTve WHERE AvtTve_Cve = '0051'")))
         Consulta(Of SyteRia.frmAvt_ConsultaLoc)("005", Sub() MenuPrueba.Opcion(menu, "ConsultarLocalizacionesToolStripMenuItem").PerformClick())

@@ -42,12 +42,12 @@ Partial Public Class frmAvt_AltaLoc
             End Select
 
             ' bolExisteRegistro comes from Leer_Loc. When the location was found, the five rows
-            ' are taken to exist already. Only their descriptions are rewritten, and the PLU
-            ' fields are not written in this branch.
+            ' are taken to exist already, and their descriptions and PLU codes are rewritten.
             If bolExisteRegistro Then
 
                 Try
                     strLoc = "UPDATE AvtTve SET AvtTve_Des = " & PreparaStr(strDesc) & _
+                            " ,AvtTve_Plu = " & PreparaStr(strPlu) & _
                             " WHERE AvtTve_Cve = " & PreparaStr(strCve)
                     dapLoc.UpdateCommand = New SqlCommand(strLoc, cnnBDAvt)
                     strDatos = strLoc
