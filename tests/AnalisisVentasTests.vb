@@ -184,6 +184,9 @@ Public Class AnalisisVentasTests
                 Dim intEnc As Integer
                 MenuPrueba.Esperar(Of SyteRia.frmAvt_ConsultarPlus)(
                     Sub(plus)
+                        ' Un nombre que no está en el catálogo deja los totales en cero.
+                        plus.Controls.Find("txtNombre", True)(0).Text = "ZZZ"
+                        Assert.Equal({"0", "0"}, {Texto(plus, "lblTot"), Texto(plus, "lblPlu")})
                         plus.Controls.Find("txtNombre", True)(0).Text = "REFRES"
                         intEnc = CType(CType(plus.Controls.Find("grdIns", True)(0), DataGrid).DataSource, DataView).Count
                         Boton(plus, "InsertarToolStripButton1").PerformClick()

@@ -162,11 +162,11 @@ Public Class frmAvt_ConsultarPlus
 
     Private Sub Procesa_grid()
         Ejecuta_Proceso()
+        ' A new binding rebuilds the grid's rows; a refiltered view keeps the old row count under Mono.
+        grdIns.DataSource = Nothing
         grdIns.DataSource = davIns
-        ' Totals are recomputed only when the filtered view still has a current row.
-        If grdIns.CurrentRowIndex <> -1 Then
-            Calcular_totales()
-        End If
+        ' Totals are recomputed for every filter, so one that matches no rows gives zeros.
+        Calcular_totales()
     End Sub
 
     Private Sub Ejecuta_Proceso()
@@ -287,7 +287,8 @@ Public Class frmAvt_ConsultarPlus
         mSub = CStr(intSub)
         mPlu = CStr(intPlu)
         ' The loop leaves the last row current; this moves the selection back to the first row.
-        If grdIns.CurrentRowIndex <> -1 Then
+        ' An empty view has no row to select, and under Mono its grid keeps the old current row.
+        If davIns.Count > 0 Then
             grdIns.CurrentRowIndex = 0
             grdIns.Select(grdIns.CurrentRowIndex)
         End If
