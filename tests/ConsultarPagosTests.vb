@@ -97,6 +97,21 @@ Public Class ConsultarPagosTests
     End Sub
 
     <Fact>
+    Public Sub EntradasYSalidasDeEfectivo_SuTotalVaAlReporte()
+        Dim strIns = "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES "
+        SqlServerFixture.Ejecutar(cs, strIns & "('97101', '0900', '000011', 'EntEfe', 500, 0, '0001', '0002', '1', 'P0001')", strIns & "('97102', '1800', '000011', 'SalEfe', -80, 0, '0001', '0002', '1', 'P0001')")
+        Try
+            Using frm = Abrir(22)
+                Assert.Equal("2", Texto(frm, "lblReg"))
+                ' El parámetro EysEfe del reporte lleva su total, no el de los descuentos 94.
+                Assert.Equal(420D, SyteRia.mdecEysEfe)
+            End Using
+        Finally
+            SqlServerFixture.Ejecutar(cs, "DELETE FROM AvtPlu WHERE AvtPlu_Noc = 'EntEfe' OR AvtPlu_Noc = 'SalEfe'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnaForma_Efectivo()
         Using frm = Abrir(16)
             Dim dav = CType(CType(frm.Controls.Find("grdPlu", True)(0), DataGrid).DataSource, DataView)

@@ -55,6 +55,16 @@ Public Class SqlServerFixture
         Return cat
     End Function
 
+    ''' <summary>Runs each statement on the catalog of cs.</summary>
+    Public Shared Sub Ejecutar(cs As String, ParamArray sentencias() As String)
+        Using c As New SqlClient.SqlConnection(cs)
+            c.Open()
+            For Each strSql In sentencias
+                Call New SqlClient.SqlCommand(strSql, c).ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()
         proc.WaitForExit()

@@ -757,10 +757,11 @@ Public Class frmAvt_ConsultarPagos
                 mdecCam = 0
             End Try
 
+            ' Cash in and out are the EntEfe and SalEfe lines that report 22 lists.
             If txtLoc.Text = "" Then
-                strSum = "SELECT SUM(aImp) FROM vwPagos WHERE SUBSTRING(aPlu,1,2) = '94'"
+                strSum = "SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE (AvtPlu_Noc = 'SalEfe' OR AvtPlu_Noc = 'EntEfe')"
             Else
-                strSum = "SELECT SUM(aImp) FROM vwPagos WHERE SUBSTRING(aPlu,1,2) = '94' AND aLoc = " + PreparaStr(txtLoc.Text)
+                strSum = "SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE (AvtPlu_Noc = 'SalEfe' OR AvtPlu_Noc = 'EntEfe') AND AvtPlu_Loc = " + PreparaStr(txtLoc.Text)
             End If
             cmdSum = New SqlCommand(strSum, cnnBDSum)
             Try
