@@ -130,19 +130,25 @@ Public Class AnalisisVentasTests
 
     <Fact>
     Public Sub Tipo_CuentasCortesiasYComisionPorTipoDeVenta()
-        Abrir(Of SyteRia.frmAvt_ConsultarVtasTipo)("VentasPorTipoToolStripMenuItem",
-            Sub(frm)
-                ' Tipo 1: cuentas 000011 (250, cortesía 25) y 000012 (300); tipo 2: 000013. Comisión 5% y 10%.
-                Assert.Equal({"COMEDOR 2 6 550 25 525 26.25", "LLEVAR 1 2 100 0 100 10", "DOMICILIO 0 0 0 0 0 0", "EVENTOS 0 0 0 0 0 0", "OTROS 0 0 0 0 0 0"},
-                             Renglones(frm, "aDes aCta aCan aImp aAju aTot aImpCms"))
-                Totales(frm, 5, 8, 650, 25, 3.8D)
-                Assert.Equal("3", Texto(frm, "lblCtas"))
-                frm.Controls.Find("txtLoc", True)(0).Text = "2"
-                Assert.Equal({"COMEDOR 1 3 300 15", "LLEVAR 0 0 0 0"}, Renglones(frm, "aDes aCta aCan aImp aImpCms").Take(2))
-                Totales(frm, 5, 3, 300)
-                Assert.Equal("1", Texto(frm, "lblCtas"))
-                Reportes(frm, "cyrVtasPlu1", "cyrGrafPlu1", "cyrGrafPlu2")
-            End Sub)
+        ' La cuenta de folio 000000 no se cuenta.
+        SqlServerFixture.Ejecutar(cs, "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Loc, AvtCta_Tip, AvtCta_Car, AvtCta_Fol, AvtCta_Ptr) VALUES ('000014', '1', 1, 0, '000000', 'P0014')")
+        Try
+            Abrir(Of SyteRia.frmAvt_ConsultarVtasTipo)("VentasPorTipoToolStripMenuItem",
+                Sub(frm)
+                    ' Tipo 1: cuentas 000011 (250, cortesía 25) y 000012 (300); tipo 2: 000013. Comisión 5% y 10%.
+                    Assert.Equal({"COMEDOR 2 6 550 25 525 26.25", "LLEVAR 1 2 100 0 100 10", "DOMICILIO 0 0 0 0 0 0", "EVENTOS 0 0 0 0 0 0", "OTROS 0 0 0 0 0 0"},
+                                 Renglones(frm, "aDes aCta aCan aImp aAju aTot aImpCms"))
+                    Totales(frm, 5, 8, 650, 25, 3.8D)
+                    Assert.Equal("3", Texto(frm, "lblCtas"))
+                    frm.Controls.Find("txtLoc", True)(0).Text = "2"
+                    Assert.Equal({"COMEDOR 1 3 300 15", "LLEVAR 0 0 0 0"}, Renglones(frm, "aDes aCta aCan aImp aImpCms").Take(2))
+                    Totales(frm, 5, 3, 300)
+                    Assert.Equal("1", Texto(frm, "lblCtas"))
+                    Reportes(frm, "cyrVtasPlu1", "cyrGrafPlu1", "cyrGrafPlu2")
+                End Sub)
+        Finally
+            SqlServerFixture.Ejecutar(cs, "DELETE FROM AvtCta WHERE AvtCta_Fol = '000000'")
+        End Try
     End Sub
 
     <Fact>

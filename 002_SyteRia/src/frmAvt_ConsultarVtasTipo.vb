@@ -620,7 +620,7 @@ Public Class frmAvt_ConsultarVtasTipo
                 ' Types 1 to 5 are written to the first five rows of davCla, outside any Try, so
                 ' this path needs at least five rows in tabCla.
                 For intI = 1 To 5
-                    strSum = "SELECT COUNT(aFol) FROM vwAudCta WHERE aTip = " & PreparaStr(CStr(intI))
+                    strSum = "SELECT COUNT(aFol) FROM vwAudCta WHERE aTip = " & PreparaStr(CStr(intI)) & " AND NOT aFol = " & PreparaStr("000000")
                     If txtLoc.Text <> "" Then strSum = strSum & " AND aLoc = @aLoc"
                     cmdSum = New SqlCommand(strSum, cnnBDSum)
                     cmdSum.Parameters.AddWithValue("@aLoc", txtLoc.Text.Trim)
