@@ -109,6 +109,8 @@ Public Class CajaTests
             Dim n As Integer
             Assert.Equal("cyrAnticipos", Reporte(frm, n)(0))
             Assert.Equal(1, n)
+            ' La bitácora anota el reporte que se imprimió.
+            Assert.StartsWith("Reporte: Anticipos", SyteRia.strActividad)
         End Sub)
         MenuPrueba.Abrir(Of SyteRia.frmAvt_ConsultarSalidas)(MenuDia(fx), "SalidasDeEfectivoToolStripMenuItem", Sub(frm)
             Assert.Equal({"PROVEEDOR"}, Columna(Vista(frm), "aNoc"))
@@ -119,6 +121,7 @@ Public Class CajaTests
             Dim n As Integer
             Assert.Equal("cyrAnticipos", Reporte(frm, n)(0))
             Assert.Equal(1, n)
+            Assert.StartsWith("Reporte: Salidas de Efectivo", SyteRia.strActividad)
         End Sub)
     End Sub
 

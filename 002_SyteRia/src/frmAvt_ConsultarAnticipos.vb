@@ -797,9 +797,9 @@ Public Class frmAvt_ConsultarAnticipos
             strTipo = "R"
             Select Case modRep
                 Case 61
-                    ' Only modRep 61 sets the activity text. For other values, strActividad keeps
-                    ' whatever it held before.
                     strActividad = "Reporte: Cuentas por Cobrar " & modDatVenta.ToShortDateString & "   " & modLoca
+                Case 69
+                    strActividad = "Reporte: Anticipos " & modDatVenta.ToShortDateString & "   " & modLoca
             End Select
             Registra_seguridad()
 

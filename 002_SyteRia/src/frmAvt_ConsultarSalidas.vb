@@ -887,6 +887,8 @@ Public Class frmAvt_ConsultarSalidas
             Select Case MODrep
                 Case 61
                     strActividad = "Reporte: Cuentas por Cobrar " & modDatVenta.ToShortDateString & "   " & modLoca
+                Case 69
+                    strActividad = "Reporte: Salidas de Efectivo " & modDatVenta.ToShortDateString & "   " & modLoca
             End Select
 
             Registra_seguridad()
