@@ -36,6 +36,7 @@ Public Class ConsultarVtasEmpTests
                     sqls.Add($"INSERT INTO {t} ({t}_Plu, {t}_Noc, {t}_Imp, {t}_Pro, {t}_Loc, {t}_Ptr, {t}_Can, {t}_Fec) VALUES ({r}, 1, '20261214')")
                 Next
             Next
+            sqls.Add("UPDATE AvtPlus SET AvtPlus_DscPlu = 10 WHERE AvtPlus_Ptr = 'P0003' AND AvtPlus_Plu = '10101'")
             For Each strSql In sqls
                 Call New SqlCommand(strSql, c).ExecuteNonQuery()
             Next
@@ -66,7 +67,7 @@ Public Class ConsultarVtasEmpTests
                   Etiquetas(frm, "lblImp", 650, "lblAju", 50, "lblTot", 600, "txtCla1", 436.67, "txtCla2", 163.33,
                             "lblCob", 615, "lblProp", -45, "lblCobNet", 570, "lbl91", 355, "lbl92", 215, "lblDep", 570, "lbl94", 50,
                             "lblDoc", 50, "lblCobNeto", 620, "lblEntEfe", 50, "lblSalEfe", -30, "lblTotEntSal", 20,
-                            "txtTip1", 450, "txtTip2", 150, "lblTotTipCon", 600, "lblVentaTotal", 600, "lblComprobado", 620, "lblAbierto", 30)
+                            "txtTip1", 450, "txtTip2", 150, "lblTotTipCon", 600, "lblVentaTotal", 600, "lblComprobado", 620, "lblAbierto", 30, "lblDsc", 10)
                   Assert.Equal({"9", "3"}, {Texto(frm, "lblCli"), Texto(frm, "lblCta")})
               End Sub)
     End Sub
@@ -78,7 +79,8 @@ Public Class ConsultarVtasEmpTests
                   Assert.Equal({350D, 100D}, Vista(frm).Cast(Of DataRowView).Select(Function(r) CDec(r("aImp"))))
                   Assert.DoesNotContain("SalEfe", Columna(Vista(frm, "grdPag"), "aNoc"))
                   Etiquetas(frm, "lblImp", 450, "lblAju", 50, "lblCob", 425, "lblProp", -25, "lblCobNet", 400, "lbl91", 185,
-                            "lbl92", 215, "lblDep", 400, "lblEntEfe", 50, "lblSalEfe", 0, "txtTip1", 250, "txtTip2", 150, "lblAbierto", 0)
+                            "lbl92", 215, "lblDep", 400, "lblEntEfe", 50, "lblSalEfe", 0, "txtTip1", 250, "txtTip2", 150, "lblAbierto", 0,
+                            "lblDsc", 0)
                   Assert.Equal("5", Texto(frm, "lblCli"))
               End Sub)
     End Sub

@@ -576,26 +576,30 @@ Partial Public Class frmAvt_ConsultarVtasEmp
             End If
         Next
 
-        cnnBDSum.ConnectionString = modstrcnnBDAvt
-        cnnBDSum.Open()
-        strSum = "SELECT SUM(aDscPLu) FROM vwPlus "
-        cmdSum = New System.Data.SqlClient.SqlCommand(strSum, cnnBDSum)
-        Dim objTotDsc As Object
+        If Mid(modVecAvt, 22, 1) = "1" Then 'Formato Pdv: el descuento de cada plu viene en AvtPlus
+            cnnBDSum.ConnectionString = modstrcnnBDAvt
+            cnnBDSum.Open()
+            strSum = "SELECT SUM(aDscPLu) FROM vwPlus "
+            If txtLoc.Text <> "" Then strSum = strSum & "WHERE aLoc = @aLoc"
+            cmdSum = New System.Data.SqlClient.SqlCommand(strSum, cnnBDSum)
+            cmdSum.Parameters.AddWithValue("@aLoc", ValorParametro(txtLoc.Text))
+            Dim objTotDsc As Object
 
-        Try
-            objTotDsc = cmdSum.ExecuteScalar
-            If IsDBNull(objTotDsc) Then
-                mDsc = 0
-                GoTo sal
-            End If
-            mDsc = objTotDsc
+            Try
+                objTotDsc = cmdSum.ExecuteScalar
+                If IsDBNull(objTotDsc) Then
+                    mDsc = 0
+                    GoTo sal
+                End If
+                mDsc = objTotDsc
 sal:
-        Catch ex As Exception
-            mDsc = 0
-        End Try
+            Catch ex As Exception
+                mDsc = 0
+            End Try
 
-        cnnBDSum.Close()
-        cnnBDSum.Dispose()
+            cnnBDSum.Close()
+            cnnBDSum.Dispose()
+        End If
 
         lblDsc.Text = Format(mDsc, "#,##0.00")
         ' Tabla de venta total por super
