@@ -482,35 +482,43 @@ Partial Public Class frmAvt_InstVenta
 #Region " Restaura_ventaAnterior "
     ''' <summary>
     ''' Copies each "VA" file back over the current one and then deletes the "VA" files, so a saved
-    ''' sale can be restored only once.
+    ''' sale can be restored only once. A "VA" file that exists but could not be copied back keeps
+    ''' every "VA" file, so the restore can run again.
     ''' </summary>
     Private Sub Restaura_ventaAnterior()
+        Dim bolErrRestaura As Boolean = False
         ChDir(mstrPathAvt)
         Try
             FileCopy("VA" & strPosb, strPosb)
         Catch excX As Exception
+            If Dir("VA" & strPosb, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
         Try
             FileCopy("VA" & strPosbxxx, strPosbxxx)
         Catch excX As Exception
+            If Dir("VA" & strPosbxxx, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
         Try
             FileCopy("VA" & strSales, strSales)
         Catch excX As Exception
+            If Dir("VA" & strSales, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
         Try
             FileCopy("VA" & strSalesxxx, strSalesxxx)
         Catch excX As Exception
+            If Dir("VA" & strSalesxxx, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
         Try
             FileCopy("VA" & strOrder1, strOrder1)
         Catch excX As Exception
+            If Dir("VA" & strOrder1, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
         Try
             FileCopy("VA" & strPluToCsv, strPluToCsv)
         Catch excX As Exception
+            If Dir("VA" & strPluToCsv, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
-        Borra_archivosVentaAnterior()
+        If Not bolErrRestaura Then Borra_archivosVentaAnterior()
     End Sub
 #End Region
 

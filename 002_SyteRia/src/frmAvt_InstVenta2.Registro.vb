@@ -26,9 +26,9 @@ Partial Public Class frmAvt_InstVenta2
     Private strSum As String
 
     Private dapCta As New SqlDataAdapter
-    Private dasCta As DataSet
+    Private dasCta As New DataSet
     Private strCta As String
-    Private davCta As DataView
+    Private davCta As New DataView
     Private datCta As DataTable
 
     Private intMax As Integer
@@ -868,42 +868,50 @@ Partial Public Class frmAvt_InstVenta2
 
     ''' <summary>
     ''' Each "VA" backup overwrites its current file on its own. A missing backup leaves that file
-    ''' unchanged, and the backups are deleted afterwards, so a restore can run only once.
+    ''' unchanged, and the backups are deleted afterwards, so a restore can run only once. A backup
+    ''' that exists but could not be copied back keeps every backup, so the restore can run again.
     ''' </summary>
     Private Sub Restaura_ventaAnterior()
+        Dim bolErrRestaura As Boolean = False
         ChDir(mstrPathAvt)
 
         Try
             FileCopy("VA" & strPosb, strPosb)
         Catch ex As Exception
+            If Dir("VA" & strPosb, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
         Try
             FileCopy("VA" & strPosbxxx, strPosbxxx)
         Catch ex As Exception
+            If Dir("VA" & strPosbxxx, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
         Try
             FileCopy("VA" & strSales, strSales)
         Catch ex As Exception
+            If Dir("VA" & strSales, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
         Try
             FileCopy("VA" & strSalesxxx, strSalesxxx)
         Catch ex As Exception
+            If Dir("VA" & strSalesxxx, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
         Try
             FileCopy("VA" & strOrder1, strOrder1)
         Catch ex As Exception
+            If Dir("VA" & strOrder1, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
         Try
             FileCopy("VA" & strPluToCsv, strPluToCsv)
         Catch ex As Exception
+            If Dir("VA" & strPluToCsv, FileAttribute.Normal) <> "" Then bolErrRestaura = True
         End Try
 
-        Borra_archivosVentaAnterior()
+        If Not bolErrRestaura Then Borra_archivosVentaAnterior()
 
     End Sub
 
