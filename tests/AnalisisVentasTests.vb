@@ -42,12 +42,7 @@ Public Class AnalisisVentasTests
                 Next
             Next
         Next
-        Using cnn As New SqlConnection(cs)
-            cnn.Open()
-            For Each strSql In lst
-                Call New SqlCommand(strSql, cnn).ExecuteNonQuery()
-            Next
-        End Using
+        SqlServerFixture.Ejecutar(cs, lst.ToArray())
     End Sub
 
     ' Da clic a la opción del menú principal (detrás de la licencia) y aplica la acción a la forma que abre.

@@ -13,19 +13,14 @@ Public Class CatalogosDolaresTests
         csAvt = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
         csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
         Call New dllActualizaBDAvt.claActBDAvt().AutVerAvt(csAvt)
-        Using c As New SqlConnection(csAvt)
-            c.Open()
-            For Each strSql In {
-                "INSERT INTO AvtCpc (AvtCpc_Plu, AvtCpc_Nol, AvtCpc_Noc, AvtCpc_Pr1) VALUES ('10101', 'TACOS AL PASTOR', 'TACOS', 45)",
-                "INSERT INTO AvtCpc (AvtCpc_Plu, AvtCpc_Nol, AvtCpc_Noc, AvtCpc_Pr1) VALUES ('20101', 'AGUA FRESCA', 'AGUA', 20)",
-                "INSERT INTO AvtEmp (AvtEmp_Cve, AvtEmp_Nol, AvtEmp_Noc) VALUES ('0001', 'JUAN PEREZ', 'JUAN')",
-                "INSERT INTO AvtCli (AvtCli_Cve, AvtCli_Nol, AvtCli_Dom) VALUES ('00000001', 'HOTEL CENTRAL', 'AV. JUAREZ 1')",
-                "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Not, AvtCta_Per, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr) VALUES ('000011', 1, 2, 0, 'F00001', '1', 'P0001')",
-                "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91102', '1400', '000011', 'DOLARES', 300, 0, '0001', '0001', '1', 'P0001')",
-                "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91101', '1400', '000011', 'EFECTIVO', 80, 0, '0001', '0001', '1', 'P0001')"}
-                Call New SqlCommand(strSql, c).ExecuteNonQuery()
-            Next
-        End Using
+        SqlServerFixture.Ejecutar(csAvt,
+            "INSERT INTO AvtCpc (AvtCpc_Plu, AvtCpc_Nol, AvtCpc_Noc, AvtCpc_Pr1) VALUES ('10101', 'TACOS AL PASTOR', 'TACOS', 45)",
+            "INSERT INTO AvtCpc (AvtCpc_Plu, AvtCpc_Nol, AvtCpc_Noc, AvtCpc_Pr1) VALUES ('20101', 'AGUA FRESCA', 'AGUA', 20)",
+            "INSERT INTO AvtEmp (AvtEmp_Cve, AvtEmp_Nol, AvtEmp_Noc) VALUES ('0001', 'JUAN PEREZ', 'JUAN')",
+            "INSERT INTO AvtCli (AvtCli_Cve, AvtCli_Nol, AvtCli_Dom) VALUES ('00000001', 'HOTEL CENTRAL', 'AV. JUAREZ 1')",
+            "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Not, AvtCta_Per, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr) VALUES ('000011', 1, 2, 0, 'F00001', '1', 'P0001')",
+            "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91102', '1400', '000011', 'DOLARES', 300, 0, '0001', '0001', '1', 'P0001')",
+            "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91101', '1400', '000011', 'EFECTIVO', 80, 0, '0001', '0001', '1', 'P0001')")
     End Sub
 
     Shared Function Renglones(frm As Form, strGrid As String) As String()

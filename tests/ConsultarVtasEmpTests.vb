@@ -23,24 +23,19 @@ Public Class ConsultarVtasEmpTests
                          "'10101', 'TACOS', 120, 0, '2', 'P0003'", "'20101', 'REFRESCO', 80, 0, '2', 'P0003'",
                          "'91101', 'EFECTIVO', 220, 20, '2', 'P0003'",
                          "'91101', 'EntEfe', 50, 0, '1', 'P0004'", "'91101', 'SalEfe', -30, 0, '2', 'P0005'"}
-        Using c As New SqlConnection(cs)
-            c.Open()
-            Dim sqls As New List(Of String) From {
-                "UPDATE AvtPrm SET AvtPrm_UltFec = '20261214'", "UPDATE AvtLoc SET AvtLoc_VecSup = '01000000'",
-                "INSERT INTO AvtLocPos VALUES ('1', 'CENTRO')", "INSERT INTO AvtLocPos VALUES ('2', 'NORTE')",
-                "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000011', '20261214', 3, 300, 0, 0, 'F00001', '1', 'P0001', 1)",
-                "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000012', '20261214', 2, 150, 0, 0, 'F00002', '1', 'P0002', 2)",
-                "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000021', '20261214', 4, 200, 0, 0, 'F00003', '2', 'P0003', 1)"}
-            For Each t In {"AvtPlu", "AvtPlus"}
-                For Each r In renglones
-                    sqls.Add($"INSERT INTO {t} ({t}_Plu, {t}_Noc, {t}_Imp, {t}_Pro, {t}_Loc, {t}_Ptr, {t}_Can, {t}_Fec) VALUES ({r}, 1, '20261214')")
-                Next
+        Dim sqls As New List(Of String) From {
+            "UPDATE AvtPrm SET AvtPrm_UltFec = '20261214'", "UPDATE AvtLoc SET AvtLoc_VecSup = '01000000'",
+            "INSERT INTO AvtLocPos VALUES ('1', 'CENTRO')", "INSERT INTO AvtLocPos VALUES ('2', 'NORTE')",
+            "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000011', '20261214', 3, 300, 0, 0, 'F00001', '1', 'P0001', 1)",
+            "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000012', '20261214', 2, 150, 0, 0, 'F00002', '1', 'P0002', 2)",
+            "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Fec, AvtCta_Per, AvtCta_Car, AvtCta_Iva, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr, AvtCta_Tip) VALUES ('000021', '20261214', 4, 200, 0, 0, 'F00003', '2', 'P0003', 1)"}
+        For Each t In {"AvtPlu", "AvtPlus"}
+            For Each r In renglones
+                sqls.Add($"INSERT INTO {t} ({t}_Plu, {t}_Noc, {t}_Imp, {t}_Pro, {t}_Loc, {t}_Ptr, {t}_Can, {t}_Fec) VALUES ({r}, 1, '20261214')")
             Next
-            sqls.Add("UPDATE AvtPlus SET AvtPlus_DscPlu = 10 WHERE AvtPlus_Ptr = 'P0003' AND AvtPlus_Plu = '10101'")
-            For Each strSql In sqls
-                Call New SqlCommand(strSql, c).ExecuteNonQuery()
-            Next
-        End Using
+        Next
+        sqls.Add("UPDATE AvtPlus SET AvtPlus_DscPlu = 10 WHERE AvtPlus_Ptr = 'P0003' AND AvtPlus_Plu = '10101'")
+        SqlServerFixture.Ejecutar(cs, sqls.ToArray())
     End Sub
 
     ' Abre Ventas por empresa desde el menú, detrás de la licencia, y aplica acc a la forma.

@@ -75,10 +75,7 @@ PAGO|92101|65.00"
     End Sub
 
     Shared Sub Sql(strSql As String)
-        Using c As New SqlConnection(cs)
-            c.Open()
-            Call New SqlCommand(strSql, c).ExecuteNonQuery()
-        End Using
+        SqlServerFixture.Ejecutar(cs, strSql)
     End Sub
 
     Shared Function Valor(strSql As String) As Object

@@ -12,15 +12,10 @@ Public Class MenuPrincipalTests
         If csAvt IsNot Nothing Then Return
         csAvt = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDAvt.sql")))
         csSeg = fx.ConnectionString(fx.NewCatalog(ActualizaBDAvtTests.Esquema("BDSeg.sql")))
-        Using c As New SqlConnection(csAvt)
-            c.Open()
-            For Each strSql In {
-                "INSERT INTO AvtEmp (AvtEmp_Cve, AvtEmp_Nol, AvtEmp_Noc) VALUES ('0001', 'JUAN PEREZ', 'JUAN')",
-                "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Not, AvtCta_Per, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr) VALUES ('000011', 2, 3, 0, 'F00001', '1', 'P0001')",
-                "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91101', '1400', '000011', 'EFECTIVO', 120, 10, '0001', '0001', '1', 'P0001')"}
-                Call New SqlCommand(strSql, c).ExecuteNonQuery()
-            Next
-        End Using
+        SqlServerFixture.Ejecutar(csAvt,
+            "INSERT INTO AvtEmp (AvtEmp_Cve, AvtEmp_Nol, AvtEmp_Noc) VALUES ('0001', 'JUAN PEREZ', 'JUAN')",
+            "INSERT INTO AvtCta (AvtCta_Cta, AvtCta_Not, AvtCta_Per, AvtCta_Cam, AvtCta_Fol, AvtCta_Loc, AvtCta_Ptr) VALUES ('000011', 2, 3, 0, 'F00001', '1', 'P0001')",
+            "INSERT INTO AvtPlu (AvtPlu_Plu, AvtPlu_Hor, AvtPlu_Cta, AvtPlu_Noc, AvtPlu_Imp, AvtPlu_Pro, AvtPlu_Mea, AvtPlu_Meo, AvtPlu_Loc, AvtPlu_Ptr) VALUES ('91101', '1400', '000011', 'EFECTIVO', 120, 10, '0001', '0001', '1', 'P0001')")
     End Sub
 
     Shared Function Bitacora(strTipo As String) As Integer

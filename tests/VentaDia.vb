@@ -54,12 +54,7 @@ Public Module VentaDia
             "INSERT INTO AvtAn9 (AvtAn9_Cta, AvtAn9_Hor, AvtAn9_Plu, AvtAn9_Noc, AvtAn9_Imp, AvtAn9_Mea, AvtAn9_Meo, AvtAn9_Ptr, AvtAn9_Rcd, AvtAn9_Loc) VALUES ('000011', '1302', '91101', 'EFECTIVO', 200, '0001', '0002', '00001', '00022', '1')",
             "INSERT INTO AvtAn9 (AvtAn9_Cta, AvtAn9_Hor, AvtAn9_Plu, AvtAn9_Noc, AvtAn9_Imp, AvtAn9_Mea, AvtAn9_Meo, AvtAn9_Ptr, AvtAn9_Rcd, AvtAn9_Loc) VALUES ('000011', '1303', '92101', 'VISA', 100, '0001', '0002', '00001', '00023', '1')",
             "INSERT INTO AvtSa0 VALUES ('000012', '1415', '96101', 'PROVEEDOR', -80, '0004', '0001', '00002', '00030', '2')"})
-        Using c As New SqlConnection(cs)
-            c.Open()
-            For Each strSql In sql
-                Call New SqlCommand(strSql, c).ExecuteNonQuery()
-            Next
-        End Using
+        SqlServerFixture.Ejecutar(cs, sql.ToArray())
         Return cs
     End Function
 
